@@ -150,7 +150,7 @@ Partial Public Class Form1
                             ' double the totals.
                             Dim stringa1 As String = "Delete from Sedimensiligiornaliere where nominativo = '" & nominativo & "' and anno = '" & annoTesto & "' and mese = '" & meseTesto & "' and giorno = '" & giornoRiga & "' and descrizione <> 'Ordinarie'"
 
-                            Aggiorna(stringa1, PercorsoDatabase, "")
+                            GestioneDB.Aggiorna(stringa1, PercorsoDatabase, "")
                         End If
                         For Each riga1 As DataRow In ods.Tables(0).Rows
 
@@ -189,11 +189,11 @@ Partial Public Class Form1
                                             ' Decimal commas are turned into dots so the value is
                                             ' written with a dot separator under any culture.
                                             Dim stringa2 As String = "Insert into SediMensiligiornaliere (Nominativo, Anno, Mese, Giorno, Sede, Descrizione, TotaleOre) values ('" & nominativo & "', '" & annoRiga & "', '" & Mese1 & "', '" & giornoRiga & "', '" & sede & "', '" & riga1(1).ToString.Replace("'", "''") & "', '" & oreMaggiorate.ToString.Replace(",", ".") & "')"
-                                            Aggiorna(stringa2, PercorsoDatabase, "")
+                                            GestioneDB.Aggiorna(stringa2, PercorsoDatabase, "")
                                             If trovafestivo Then
 
                                                 stringa2 = "Insert into SediMensiligiornaliere (Nominativo, Anno, Mese, Giorno, Sede, Descrizione, TotaleOre) values ('" & nominativo & "', '" & annoRiga & "', '" & Mese1 & "', '" & giornoRiga & "', '" & sede & "', 'Festivo 50%', '" & oreMaggiorate.ToString.Replace(",", ".") & "')"
-                                                Aggiorna(stringa2, PercorsoDatabase, "")
+                                                GestioneDB.Aggiorna(stringa2, PercorsoDatabase, "")
                                             End If
                                         Else
                                             ' A row that already exists for the same site and
@@ -201,13 +201,13 @@ Partial Public Class Form1
                                             ' sum into one row.
                                             oreMaggiorate = oreMaggiorate + CDbl(ds4.Tables(0).Rows(0)(7).ToString)
                                             Dim stringa2 As String = "Update SediMensiligiornaliere set Totaleore = '" & oreMaggiorate.ToString.Replace(",", ".") & "' where nominativo = '" & nominativo & "' and anno = '" & annoTesto & "' and mese = '" & meseTesto & "' and giorno = '" & giornoRiga & "' and sede = '" & sede & "' and descrizione = '" & riga1(1).ToString.Replace("'", "''") & "'"
-                                            Aggiorna(stringa2, PercorsoDatabase, "")
+                                            GestioneDB.Aggiorna(stringa2, PercorsoDatabase, "")
                                             If trovafestivo Then
 
                                                 ' The holiday row always mirrors the surcharge row's
                                                 ' new total.
                                                 stringa2 = "Update SediMensiligiornaliere set Totaleore = '" & oreMaggiorate.ToString.Replace(",", ".") & "' where nominativo = '" & nominativo & "' and anno = '" & annoTesto & "' and mese = '" & meseTesto & "' and giorno = '" & giornoRiga & "' and sede = '" & sede & "' and descrizione = 'Festivo 50%'"
-                                                Aggiorna(stringa2, PercorsoDatabase, "")
+                                                GestioneDB.Aggiorna(stringa2, PercorsoDatabase, "")
                                             End If
                                         End If
                                     End If
@@ -303,9 +303,9 @@ Partial Public Class Form1
                         If codicesede = riga1(1) And ComboBox3.Text = giorno Then
                             Dim Queryinsert As String
                             Queryinsert = "DELETE FROM DettaglioStraordinari2 WHERE Anno = " & anno & " AND Mese = " & mese & " AND Giorno = " & giornata & " AND CodDip = " & Coddip & " and descrizione = 'Festivo 50%'"
-                            Aggiorna(Queryinsert, PercorsoDatabase, "")
+                            GestioneDB.Aggiorna(Queryinsert, PercorsoDatabase, "")
                             Queryinsert = "Insert into DettaglioStraordinari2 (CodDip, CognomeNome, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) values (" & Coddip & " , '" & CognomeNome.Replace("'", "''") & "', " & anno & ", " & giorno & ", " & riga1(1) & ", 'Festivo 50%', '50' , " & difOre.ToString.Replace(",", ".") & ")"
-                            Aggiorna(Queryinsert, PercorsoDatabase, "")
+                            GestioneDB.Aggiorna(Queryinsert, PercorsoDatabase, "")
 
                             Continue For
 

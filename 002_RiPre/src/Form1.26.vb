@@ -423,7 +423,7 @@ primoExit:
         Form38.ShowDialog()
     End Sub
 
-    Private Sub ImpostaIDAccountWelmeNixToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpostaIDAccountWelmeNixToolStripMenuItem.Click
+    Private Sub ImpostaIDAccountWelmeNixToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImpostaIDAccountInOutPresenzeToolStripMenuItem.Click
         Form36.Show()
     End Sub
 

@@ -64,7 +64,7 @@ Partial Public Class Form1
             If Not Long.TryParse(numdip, codice) OrElse Not Integer.TryParse(ComboBox2.Text, annoNum) OrElse Not Integer.TryParse(ComboBox3.Text, meseNum) Then Exit Sub
             Dim s6 As String = "DELETE FROM CARTELLINO WHERE CodDip = " & codice.ToString & _
                     " AND ANNO = " & annoNum.ToString & " AND Mese = " & meseNum.ToString
-            Aggiorna(s6, PercorsoDatabase, "")
+            GestioneDB.Aggiorna(s6, PercorsoDatabase, "")
             Button3.PerformClick()
         End If
     End Sub

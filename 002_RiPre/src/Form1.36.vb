@@ -3,7 +3,7 @@ Partial Public Class Form1
 
     'Richiesto da Progettazione Windows Form
 
-    Private Function SelezionaParametri(ByVal query As String, ByVal ParamArray valori() As Object) As DataSet
+    Private Function SelezionaParametriPosizionali(ByVal query As String, ByVal ParamArray valori() As Object) As DataSet
         Dim ds As New DataSet
         Using cn As New SQLite.SQLiteConnection("Providername=System.Data.SQLite;Data Source=" + PercorsoDatabase)
             Using cmd As New SQLite.SQLiteCommand(query, cn)
@@ -40,7 +40,7 @@ Partial Public Class Form1
 
             Dim cercaut As String = "Select * from dipendenti where id = @p0 order by id asc"
             Dim dutd As New DataSet
-            dutd = SelezionaParametri(cercaut, If(codiceutente, ""))
+            dutd = SelezionaParametriPosizionali(cercaut, If(codiceutente, ""))
 
             ' Columns 54 and 55 of the first row decide whether the employee is processed at all.
             ' If the id matches no row, Rows(0) throws and the outer Catch ends the run silently.
@@ -62,7 +62,7 @@ Partial Public Class Form1
                     Dim cerca As String = "Select * from cartellino where anno = @p0 and mese = @p1 and coddip = @p2"
 
                     Dim dtff As New DataSet
-                    dtff = SelezionaParametri(cerca, If(anno, ""), If(mese, ""), cod)
+                    dtff = SelezionaParametriPosizionali(cerca, If(anno, ""), If(mese, ""), cod)
 
 
                     ' The connection is opened for each employee and closed after the commit, so
@@ -225,7 +225,7 @@ Partial Public Class Form1
                 Dim mvstring2 As String
                 mvstring2 = "SELECT * FROM Dipendenti WHERE Azienda = @p0 AND Dimissione <= date(@p1) AND Dimissione >= date(@p2) Order by Dimissione, Cognome"
                 Dim mvDtsrc2 As New DataSet
-                mvDtsrc2 = SelezionaParametri(mvstring2, If(Me.pivaSel, ""), convertidata(DataA), convertidata(DataDa))
+                mvDtsrc2 = SelezionaParametriPosizionali(mvstring2, If(Me.pivaSel, ""), Form8.convertidata(DataA), Form8.convertidata(DataDa))
                 Dim pp As Integer
                 For pp = 0 To mvDtsrc2.Tables(0).Rows.Count - 1
                     Dim row2 As String() = New String(4) {mvDtsrc2.Tables(0).Rows(pp)(11).ToString, mvDtsrc2.Tables(0).Rows(pp)(1).ToString + " " + mvDtsrc2.Tables(0).Rows(pp)(2).ToString, mvDtsrc2.Tables(0).Rows(pp)(1).ToString, "Fine Contratto", mvDtsrc2.Tables(0).Rows(pp)(7).ToString.Substring(0, 10)}

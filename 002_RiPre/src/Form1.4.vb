@@ -23,7 +23,7 @@ Partial Public Class Form1
                 'non esegue l'istruzione successiva
             Else
                 Dim istruzione As String = "CREATE TABLE [Dove] ([anno] INTEGER NOT NULL, [mese] INTEGER NOT NULL, [giorno] INTEGER NOT NULL, [Coddip] vARCHAR(10) NOT NULL, [Dispositivo] vARCHAR(10) NOT NULL);"
-                Aggiorna(istruzione, percorsodb, "")
+                GestioneDB.Aggiorna(istruzione, percorsodb, "")
             End If
         End If
 
@@ -32,7 +32,7 @@ Partial Public Class Form1
             'non esegue l'istruzione successiva
         Else
             Dim istruzione As String = "CREATE TABLE [DifPrec] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, [Periodo] vARCHAR(6) NOT NULL, [Coddip] vARCHAR(10) NOT NULL, [Valore] Numeric);"
-            Aggiorna(istruzione, percorsodb, "")
+            GestioneDB.Aggiorna(istruzione, percorsodb, "")
         End If
 
         Try
@@ -71,14 +71,14 @@ Partial Public Class Form1
                     'non esegue l'istruzione successiva
                 Else
                     Dim istruzione As String = "CREATE TABLE [ImpiantiOrari] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, [Impianto] vARCHAR(3) NOT NULL, [CodDip] vARCHAR(10) NOT NULL, [Nome] vARCHAR(30) NULL, [Giorno] vARCHAR(2) NOT NULL, [Mese] vARCHAR(2) NOT NULL, [Anno] vARCHAR(4) NOT NULL, [entrata] vARCHAR(4) NULL, [uscita] vARCHAR(4) NULL, [OreLavorate] vARCHAR(4) NULL);"
-                    Aggiorna(istruzione, percorsodb, "")
+                    GestioneDB.Aggiorna(istruzione, percorsodb, "")
                 End If
 
                 If controlla("SELECT * FROM [ImpiantiTotali]", percorsodb) = True Then
                     'non esegue l'istruzione successiva
                 Else
                     Dim istruzione As String = "CREATE TABLE [ImpiantiTotali] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, [Impianto] vARCHAR(3) NOT NULL, [CodDip] vARCHAR(10) NOT NULL, [Nome] vARCHAR(30) NULL, [Mese] vARCHAR(2) NOT NULL, [Anno] vARCHAR(4) NOT NULL, [TotaleOre] vARCHAR(5) NULL);"
-                    Aggiorna(istruzione, percorsodb, "")
+                    GestioneDB.Aggiorna(istruzione, percorsodb, "")
                 End If
 
             ElseIf letturaopzione = "MelvoNix" Then
@@ -175,20 +175,20 @@ Partial Public Class Form1
                     'non esegue l'istruzione successiva
                 Else
                     Dim istruzione As String = "CREATE TABLE [Causali] ([Codice] vARCHAR(6) NOT NULL, [Descrizione] vARCHAR(30) NOT NULL, [Segno] vARCHAR(1) NOT NULL);"
-                    Aggiorna(istruzione, percorsodb, "")
+                    GestioneDB.Aggiorna(istruzione, percorsodb, "")
                 End If
                 If controlla("SELECT * FROM [StoricoCausali]", percorsodb) = True Then
                     'non esegue l'istruzione successiva
                 Else
                     Dim istruzione As String = "CREATE TABLE [StoricoCausali] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, [Codice] vARCHAR(6) NOT NULL, [Coddip] vARCHAR(10) NOT NULL, [Data] vARCHAR(10) NOT NULL, [Uscita] vARCHAR(10) NULL, [Rientro] vARCHAR(10) NULL);"
-                    Aggiorna(istruzione, percorsodb, "")
+                    GestioneDB.Aggiorna(istruzione, percorsodb, "")
                 End If
 
                 If controlla("SELECT * FROM [DifPrec]", percorsodb) = True Then
                     'non esegue l'istruzione successiva
                 Else
                     Dim istruzione As String = "CREATE TABLE [DifPrec] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, [Periodo] vARCHAR(6) NOT NULL, [Coddip] vARCHAR(10) NOT NULL, [Valore] Numeric);"
-                    Aggiorna(istruzione, percorsodb, "")
+                    GestioneDB.Aggiorna(istruzione, percorsodb, "")
                 End If
 
             ElseIf letturaopzione = "capaci" Then
@@ -219,7 +219,7 @@ Partial Public Class Form1
                 ' causali are deleted each time, and any error from the delete is ignored.
                 Try
                     Dim istruzione As String = "DELETE FROM AssenzeGiorni WHERE Causale = 'Non assunto' or Causale = 'Dimissioni'"
-                    Aggiorna(istruzione, percorsodb, "")
+                    GestioneDB.Aggiorna(istruzione, percorsodb, "")
                 Catch ex As Exception
                     'non dovrebbe trovare straordinari
                 End Try
@@ -267,7 +267,7 @@ Partial Public Class Form1
                             adattatore1.Fill(ds1)
                             If ds1.Tables(0).Rows.Count = 0 Then
                                 str1 = "INSERT INTO straordinari (Descrizione, Maggiorazione, TipoOre, Qualifica) VALUES ('" & lae(rigaex) & "', '" & laep(rigaex) & "', 'straordinario', '" & ds.Tables(0).Rows(rigadipendente).Item(1).ToString.Replace("'", "''") & "')"
-                                Aggiorna(str1, percorsodb, "")
+                                GestioneDB.Aggiorna(str1, percorsodb, "")
                             End If
                         Next
                     Next
@@ -307,7 +307,7 @@ Partial Public Class Form1
                             adattatore1.Fill(ds1)
                             If ds1.Tables(0).Rows.Count = 0 Then
                                 str1 = "INSERT INTO straordinari (Descrizione, Maggiorazione, TipoOre, Qualifica) VALUES ('" & lae(rigaex) & "', '" & laep(rigaex) & "', 'straordinario', '" & ds.Tables(0).Rows(rigadipendente).Item(1).ToString.Replace("'", "''") & "')"
-                                Aggiorna(str1, percorsodb, "")
+                                GestioneDB.Aggiorna(str1, percorsodb, "")
                             End If
                         Next
                     Next
@@ -443,7 +443,7 @@ Partial Public Class Form1
                     'non esegue l'istruzione successiva
                 Else
                     Dim istruzione As String = "CREATE TABLE [CompensazioneWelrono] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, [anno] vARCHAR(6) NOT NULL, [mese] vARCHAR(6) NOT NULL,  [Coddip] vARCHAR(10) NOT NULL, [CompensazioneSospesa] vARCHAR(10) NOT NULL);"
-                    Aggiorna(istruzione, percorsodb, "")
+                    GestioneDB.Aggiorna(istruzione, percorsodb, "")
                 End If
 
             ElseIf letturaopzione = "dordanix" Then
@@ -455,7 +455,7 @@ Partial Public Class Form1
                     'non esegue l'istruzione successiva
                 Else
                     Dim istruzione As String = "CREATE TABLE [CompensazioneWelrono] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, [anno] vARCHAR(6) NOT NULL, [mese] vARCHAR(6) NOT NULL,  [Coddip] vARCHAR(10) NOT NULL, [CompensazioneSospesa] vARCHAR(10) NOT NULL);"
-                    Aggiorna(istruzione, percorsodb, "")
+                    GestioneDB.Aggiorna(istruzione, percorsodb, "")
                 End If
             ElseIf letturaopzione = "galdano" Then
                 Opzione = "galdano"

@@ -66,6 +66,23 @@ Partial Public Class Form8
     Friend WithEvents TextBox59 As System.Windows.Forms.TextBox
     Friend WithEvents Button18 As System.Windows.Forms.Button
 
+    ' Settings read by aggiornaGlobali from Impostazioni.txt.
+    Friend FrazioneOraria As Integer
+    Friend TolleranzaRitardo As Integer
+    Friend CodiceUtentePred As Integer
+    Friend PIVAPredefinita As String
+    Friend CodiceOrario As Integer
+    Friend PercorsoDB As String
+    Friend PercorsoStampe As String
+    ' The employee list as loaded and its filtered view on DataGridView1.
+    Friend Table As DataTable
+    Friend dv As DataView
+    ' Weekday and Saturday hours of the chosen job order (valnevia).
+    Friend oreordinariecommesse As String
+    Friend oresabatocommesse As String
+    ' Set when a save changed the employee list.
+    Friend elencomodificato As Boolean
+
     ''' <summary>
     ''' Reloads the global settings from Impostazioni.txt in the startup folder, then refills the
     ''' schedule, level and deadline-category lists. Errors while reading the file are not caught

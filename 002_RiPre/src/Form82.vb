@@ -646,4 +646,8 @@ Public Class Form82
     Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox2.SelectedIndexChanged
         carica()
     End Sub
+    Public Sub stampersonalizzatadorlelia()
+
+    End Sub
+
 End Class

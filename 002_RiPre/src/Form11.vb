@@ -1,0 +1,3 @@
+Public Class Form11
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form12
+
+End Class

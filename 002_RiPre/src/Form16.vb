@@ -1,0 +1,3 @@
+Public Class Form16
+
+End Class

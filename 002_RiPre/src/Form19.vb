@@ -1,0 +1,7 @@
+Public Class Form19
+
+    Public Sub ApriSito()
+
+    End Sub
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form24
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form30
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form32
+
+End Class

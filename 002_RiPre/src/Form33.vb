@@ -1,0 +1,3 @@
+Public Class Form33
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form34
+
+End Class

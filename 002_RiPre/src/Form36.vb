@@ -1,0 +1,3 @@
+Public Class Form36
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form44
+
+End Class

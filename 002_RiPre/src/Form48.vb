@@ -1,0 +1,3 @@
+Public Class Form48
+
+End Class

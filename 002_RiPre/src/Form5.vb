@@ -1,0 +1,3 @@
+Public Class Form5
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form50
+
+End Class

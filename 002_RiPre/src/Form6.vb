@@ -1,0 +1,3 @@
+Public Class Form6
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form63
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form64
+
+End Class

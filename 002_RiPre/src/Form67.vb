@@ -1,0 +1,3 @@
+Public Class Form67
+
+End Class

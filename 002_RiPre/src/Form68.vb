@@ -1,0 +1,3 @@
+Public Class Form68
+
+End Class

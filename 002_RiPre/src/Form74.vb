@@ -1,0 +1,3 @@
+Public Class Form74
+
+End Class

@@ -1,0 +1,7 @@
+Public Class Form77
+
+    Public Sub caricaelenco()
+
+    End Sub
+
+End Class

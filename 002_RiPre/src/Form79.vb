@@ -1,0 +1,3 @@
+Public Class Form79
+
+End Class

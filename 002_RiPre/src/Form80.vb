@@ -1,0 +1,3 @@
+Public Class Form80
+
+End Class

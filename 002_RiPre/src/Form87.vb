@@ -1,0 +1,3 @@
+Public Class Form87
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form88
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form89
+
+End Class

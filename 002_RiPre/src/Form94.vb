@@ -1,0 +1,3 @@
+Public Class Form94
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Registr
+
+End Class
