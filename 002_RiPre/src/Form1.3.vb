@@ -42,6 +42,11 @@ Partial Public Class Form1
 
                 End Try
             End If
+            ' A fresh install has no database: it is made from the schema script shipped beside the
+            ' program, and the upgrade below adds the rest.
+            If Not System.IO.File.Exists(PercorsoDatabase) Then
+                GestioneDB.Aggiorna(System.IO.File.ReadAllText(Application.StartupPath & "\Presenze.sql"), PercorsoDatabase)
+            End If
             stringacon = "Server=tcp:presenze-db.example,1433;Initial Catalog=<database>;Persist Security Info=False;User ID=<user>;Password=<password>;MultipleActiveResultSets=False;Encrypt=True;TrustServerCertificate=False;Connection Timeout=120;"
             Try
                 ' skebby.txt is read as three lines: user, password, closing time. Missing lines

@@ -285,7 +285,7 @@ Partial Public Class Form1
                 ' Lists the employees of pivaSel whose hiring date is strictly before the day
                 ' and whose Dimissione is strictly after it.
                 Dim dsDipendentiDimessiAssunti As DataSet = GestioneDB.Seleziona("SELECT * FROM Dipendenti WHERE Azienda = '" & pivaSel & "' AND Dimissione > date('" &
-                                                                                 Form8.convertidata(DataCorrente) & "') AND Assunzione < date('" & Form8.convertidata(DataCorrente) & "')", PercorsoDatabase, "")
+                                                                                 Form86.convertidata(DataCorrente) & "') AND Assunzione < date('" & Form86.convertidata(DataCorrente) & "')", PercorsoDatabase, "")
 
                 Try
                     For contat3 As Integer = 0 To dsDipendentiDimessiAssunti.Tables(0).Rows.Count - 1

@@ -414,7 +414,7 @@ Partial Public Class Form1
 
             Dim sql As String = "SELECT Scadenze.Coddip, Scadenze.CognomeNome, Dipendenti.Qualifica, Scadenze.DescrizioneScadenza, Scadenze.DataScadenza" _
  & " " _
- & " FROM Scadenze JOIN Dipendenti ON Scadenze.Coddip = Dipendenti.CodRilVir where Scadenze.DataScadenza <= date('" & Form8.convertidata(datafine) & "') and Scadenze.datascadenza >= '" & Form8.convertidata(datainizio2) & "'" _
+ & " FROM Scadenze JOIN Dipendenti ON Scadenze.Coddip = Dipendenti.CodRilVir where Scadenze.DataScadenza <= date('" & Form86.convertidata(datafine) & "') and Scadenze.datascadenza >= '" & Form86.convertidata(datainizio2) & "'" _
  & " " _
  & " Order by Scadenze.CognomeNome"
 
@@ -448,7 +448,7 @@ Partial Public Class Form1
 
             If Not Opzione = "renberix" Then
                 'qui visualizzo i dipendenti che scadono
-                Dim sql2 As String = "SELECT * FROM Dipendenti WHERE Azienda = " & "'" & pivaSel & "' AND Dimissione <= date('" & Form8.convertidata(datafine) & "') AND Dimissione >= date('" & Form8.convertidata(datainizio2) & "') Order by Cognome"
+                Dim sql2 As String = "SELECT * FROM Dipendenti WHERE Azienda = " & "'" & pivaSel & "' AND Dimissione <= date('" & Form86.convertidata(datafine) & "') AND Dimissione >= date('" & Form86.convertidata(datainizio2) & "') Order by Cognome"
 
                 Dim ds2 As New DataSet
 
@@ -501,7 +501,7 @@ Partial Public Class Form1
 
             Dim sql As String = "SELECT Scadenze.Coddip, Scadenze.CognomeNome, Dipendenti.Qualifica, Scadenze.DescrizioneScadenza, Scadenze.DataScadenza" _
  & " " _
- & " FROM Scadenze JOIN Dipendenti ON Scadenze.Coddip = Dipendenti.CodRilVir where Scadenze.DataScadenza <= '" & Form8.convertidata(datafine) & "'" _
+ & " FROM Scadenze JOIN Dipendenti ON Scadenze.Coddip = Dipendenti.CodRilVir where Scadenze.DataScadenza <= '" & Form86.convertidata(datafine) & "'" _
  & " Order by Scadenze.CognomeNome"
 
             Dim ds As New DataSet
@@ -528,7 +528,7 @@ Partial Public Class Form1
 
             If Not Opzione = "renberix" Then
                 'qui visualizzo i dipendenti che scadono
-                Dim sql2 As String = "SELECT * FROM Dipendenti WHERE Azienda = " & "'" & pivaSel & "' AND Dimissione <= date('" & Form8.convertidata(datafine) & "') Order by Cognome"
+                Dim sql2 As String = "SELECT * FROM Dipendenti WHERE Azienda = " & "'" & pivaSel & "' AND Dimissione <= date('" & Form86.convertidata(datafine) & "') Order by Cognome"
                 Dim ds2 As New DataSet
                 ds2 = GestioneDB.Seleziona(sql2, PercorsoDatabase, "")
                 Dim b As Integer
@@ -582,7 +582,7 @@ Partial Public Class Form1
 
             Dim sql As String = "SELECT Scadenze.Coddip, Scadenze.CognomeNome, Dipendenti.Qualifica, Scadenze.DescrizioneScadenza, Scadenze.DataScadenza" _
  & " " _
- & " FROM Scadenze JOIN Dipendenti ON Scadenze.Coddip = Dipendenti.CodRilVir where Scadenze.datascadenza >= '" & Form8.convertidata(datafine2) & "' and Scadenze.DataScadenza <= '" & Form8.convertidata(datafine) & "'" _
+ & " FROM Scadenze JOIN Dipendenti ON Scadenze.Coddip = Dipendenti.CodRilVir where Scadenze.datascadenza >= '" & Form86.convertidata(datafine2) & "' and Scadenze.DataScadenza <= '" & Form86.convertidata(datafine) & "'" _
  & " Order by Scadenze.CognomeNome"
 
             Dim ds As New DataSet
@@ -609,7 +609,7 @@ Partial Public Class Form1
 
             If Not Opzione = "renberix" Then
                 'qui visualizzo i dipendenti che scadono
-                Dim sql2 As String = "SELECT * FROM Dipendenti WHERE Azienda = " & "'" & pivaSel & "' AND Dimissione <= date('" & Form8.convertidata(datafine) & "') AND Dimissione >= date('" & Form8.convertidata(datafine2) & "') Order by Cognome"
+                Dim sql2 As String = "SELECT * FROM Dipendenti WHERE Azienda = " & "'" & pivaSel & "' AND Dimissione <= date('" & Form86.convertidata(datafine) & "') AND Dimissione >= date('" & Form86.convertidata(datafine2) & "') Order by Cognome"
                 Dim ds2 As New DataSet
                 ds2 = GestioneDB.Seleziona(sql2, PercorsoDatabase, "")
                 Dim b As Integer

@@ -14,7 +14,7 @@ Partial Public Class Form1
             data2 = data1.AddYears(1)
             data2 = data2.AddDays(-1)
 
-            sql = "SELECT Scadenze.Coddip, Scadenze.CognomeNome, Dipendenti.Qualifica, Scadenze.DescrizioneScadenza, Scadenze.DataScadenza  FROM Scadenze JOIN Dipendenti ON Scadenze.Coddip = Dipendenti.CodRilVir where Scadenze.datascadenza >= '" + Form8.convertidata(data1) + "' and Scadenze.DataScadenza <= '" + Form8.convertidata(data2) + "' Order by Scadenze.CognomeNome asc, Scadenze.DataScadenza desc"
+            sql = "SELECT Scadenze.Coddip, Scadenze.CognomeNome, Dipendenti.Qualifica, Scadenze.DescrizioneScadenza, Scadenze.DataScadenza  FROM Scadenze JOIN Dipendenti ON Scadenze.Coddip = Dipendenti.CodRilVir where Scadenze.datascadenza >= '" + Form86.convertidata(data1) + "' and Scadenze.DataScadenza <= '" + Form86.convertidata(data2) + "' Order by Scadenze.CognomeNome asc, Scadenze.DataScadenza desc"
 
             Dim ds9 As New DataSet
             ds9 = GestioneDB.Seleziona(sql, PercorsoDatabase, "")
@@ -35,7 +35,7 @@ Partial Public Class Form1
 
             If Opzione <> "renberix" Then
                 Dim sql2 As String
-                sql2 = "SELECT * FROM Dipendenti WHERE Azienda = '" + pivaSel + "' AND Dimissione <= date('" + Form8.convertidata(data2) + "') AND Dimissione >= date('" + Form8.convertidata(data1) + "') Order by Dimissione, Cognome"
+                sql2 = "SELECT * FROM Dipendenti WHERE Azienda = '" + pivaSel + "' AND Dimissione <= date('" + Form86.convertidata(data2) + "') AND Dimissione >= date('" + Form86.convertidata(data1) + "') Order by Dimissione, Cognome"
                 Dim i2 As Integer
 
                 Dim ds2 As New DataSet

@@ -245,7 +245,7 @@ Partial Public Class Form1
             Dim Oggi As Date = Today.Date
             ' Only employees whose Dimissione is after today are listed. Rows inserted by
             ' popolatabella carry a fixed Dimissione, so they drop out once it has passed.
-            Dim query As String = "Select * from Dipendenti where Dimissione > date('" & Form8.convertidata(Oggi) & "') order by cognome asc"
+            Dim query As String = "Select * from Dipendenti where Dimissione > date('" & Form86.convertidata(Oggi) & "') order by cognome asc"
             Dim VisualizzaDip As New DataSet
             VisualizzaDip = GestioneDB.Seleziona(query, PercorsoDatabase, "")
 

@@ -225,7 +225,7 @@ Partial Public Class Form1
                 Dim mvstring2 As String
                 mvstring2 = "SELECT * FROM Dipendenti WHERE Azienda = @p0 AND Dimissione <= date(@p1) AND Dimissione >= date(@p2) Order by Dimissione, Cognome"
                 Dim mvDtsrc2 As New DataSet
-                mvDtsrc2 = SelezionaParametriPosizionali(mvstring2, If(Me.pivaSel, ""), Form8.convertidata(DataA), Form8.convertidata(DataDa))
+                mvDtsrc2 = SelezionaParametriPosizionali(mvstring2, If(Me.pivaSel, ""), Form86.convertidata(DataA), Form86.convertidata(DataDa))
                 Dim pp As Integer
                 For pp = 0 To mvDtsrc2.Tables(0).Rows.Count - 1
                     Dim row2 As String() = New String(4) {mvDtsrc2.Tables(0).Rows(pp)(11).ToString, mvDtsrc2.Tables(0).Rows(pp)(1).ToString + " " + mvDtsrc2.Tables(0).Rows(pp)(2).ToString, mvDtsrc2.Tables(0).Rows(pp)(1).ToString, "Fine Contratto", mvDtsrc2.Tables(0).Rows(pp)(7).ToString.Substring(0, 10)}

@@ -61,7 +61,7 @@ Partial Public Class Form1
                     Dim day = Today.Date
                     ' Only employees whose Dimissione is later than today count as current staff.
                     ' pivaSel must already be set by the company selection.
-                    Dim dtAttivi As String = "SELECT * FROM Dipendenti WHERE Azienda = '" & Replace(pivaSel, "'", "''") & "' AND Dimissione > date('" & Form8.convertidata(day) & "') Order by Cognome"
+                    Dim dtAttivi As String = "SELECT * FROM Dipendenti WHERE Azienda = '" & Replace(pivaSel, "'", "''") & "' AND Dimissione > date('" & Form86.convertidata(day) & "') Order by Cognome"
                     Dim dtSelAziende As New DataSet
                     dtSelAziende = GestioneDB.Seleziona(dtAttivi, PercorsoDatabase, "")
                     Dim aa As Integer

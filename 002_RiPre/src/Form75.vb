@@ -15,7 +15,7 @@ Public Class Form75
             'ora cerco i dipendenti con tutte le loro informazioni, se non hanno una data di dimissioni oppure se ce l'hanno maggiore o uguale a questo mese.
             Dim DATA4 As Date = CDate("01/07/" & Form74.ComboBox1.Text)
             ' Only employees whose Dimissione is after 1 July of the starting year are listed.
-            Dim Sqldipendenti = "Select * from dipendenti where azienda = '" & Letterale(dtsdip.Tables(0).Rows(0).Item(0).ToString()) & "' AND Dimissione > date('" & Letterale(Form8.convertidata(DATA4)) & "') order by cognome asc"
+            Dim Sqldipendenti = "Select * from dipendenti where azienda = '" & Letterale(dtsdip.Tables(0).Rows(0).Item(0).ToString()) & "' AND Dimissione > date('" & Letterale(Form86.convertidata(DATA4)) & "') order by cognome asc"
             Dim DataSet As New DataSet
             DataSet = GestioneDB.Seleziona(Sqldipendenti, Form1.PercorsoDatabase, "")
             For f = 0 To DataSet.Tables(0).Rows.Count - 1
@@ -41,7 +41,7 @@ Public Class Form75
             DataSet = GestioneDB.Seleziona(sqlquery, Form1.PercorsoDatabase, "")
             'ora cerco i dipendenti con tutte le loro informazioni, se non hanno una data di dimissioni oppure se ce l'hanno maggiore o uguale a questo mese.
             Dim DATA4 As Date = CDate("01/07/" & Form74.ComboBox1.Text)
-            Dim Sqldipendenti = "Select * from dipendenti where azienda = '" & Letterale(DataSet.Tables(0).Rows(0).Item(0).ToString()) & "' AND Dimissione > date('" & Letterale(Form8.convertidata(DATA4)) & "') order by cognome asc"
+            Dim Sqldipendenti = "Select * from dipendenti where azienda = '" & Letterale(DataSet.Tables(0).Rows(0).Item(0).ToString()) & "' AND Dimissione > date('" & Letterale(Form86.convertidata(DATA4)) & "') order by cognome asc"
             Dim DataSet3 As New DataSet
             DataSet3 = GestioneDB.Seleziona(Sqldipendenti, Form1.PercorsoDatabase, "")
             ' CInt turns the year text into digits for the query. Non-numeric text throws, and the

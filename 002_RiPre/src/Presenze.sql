@@ -1,0 +1,21 @@
+-- RiPre: base tables of a new Presenze.s3db, run before the start-up upgrade in Form1_Load.
+CREATE TABLE Aziende (PartitaIva TEXT, Denominazione TEXT);
+CREATE TABLE Inail (PosInail TEXT, CodiceAzienda TEXT);
+CREATE TABLE Qualifica (ID INTEGER PRIMARY KEY, Descrizione TEXT);
+CREATE TABLE Dipendenti (ID INTEGER PRIMARY KEY, Cognome TEXT, Nome TEXT, Matricola TEXT, Qualifica TEXT, Livello INTEGER, Assunzione TEXT, Dimissione TEXT, CodiceOrario INTEGER, Azienda TEXT, PosInail TEXT, CodRilVir TEXT);
+CREATE TABLE Cartellino (ID INTEGER PRIMARY KEY, CodDip INTEGER, Anno INTEGER, Mese INTEGER, Giorno INTEGER, GiornoSet TEXT, entrata1 TEXT, uscita1 TEXT, entrata2 TEXT, uscita2 TEXT, entrata3 TEXT, uscita3 TEXT, Ordinarie REAL, TipoStraord TEXT, Straordinarie REAL, Assenza1 TEXT, OreAss1 REAL, Assenza2 TEXT, OreAss2 REAL);
+CREATE TABLE Assenze (ID TEXT PRIMARY KEY, Descrizione TEXT, TotDisponibile TEXT);
+CREATE TABLE AssenzeGiorni (ID INTEGER PRIMARY KEY, CodDip INTEGER, Anno INTEGER, Mese INTEGER, Giorno INTEGER, Causale TEXT, Ore REAL);
+CREATE TABLE Straordinari (Qualifica TEXT, Descrizione TEXT, Maggiorazione REAL, TipoOre TEXT, TipoGiorno TEXT, OreMassime TEXT, OreSoglia TEXT, Inizio TEXT, Fine TEXT);
+CREATE TABLE OrariLavoro (ID INTEGER PRIMARY KEY, inizio1 TEXT, fine1 TEXT, inizio2 TEXT, fine2 TEXT, Lu TEXT, Ma TEXT, Me TEXT, Gi TEXT, Ve TEXT, Sa TEXT, Do TEXT);
+CREATE TABLE Riepiloghi (ID INTEGER PRIMARY KEY, CognomeNome TEXT, Anno INTEGER, Mese INTEGER, TipoTotale TEXT, Ore REAL, Azienda TEXT, Qualifica TEXT, PosInail TEXT);
+CREATE TABLE Presenze (ID INTEGER PRIMARY KEY, CodDip INTEGER, CognomeNome TEXT, Anno INTEGER, Mese INTEGER, RigaOre TEXT, [1] TEXT, [2] TEXT, [3] TEXT, [4] TEXT, [5] TEXT, [6] TEXT, [7] TEXT, [8] TEXT, [9] TEXT, [10] TEXT, [11] TEXT, [12] TEXT, [13] TEXT, [14] TEXT, [15] TEXT, [16] TEXT, [17] TEXT, [18] TEXT, [19] TEXT, [20] TEXT, [21] TEXT, [22] TEXT, [23] TEXT, [24] TEXT, [25] TEXT, [26] TEXT, [27] TEXT, [28] TEXT, [29] TEXT, [30] TEXT, [31] TEXT, Tot TEXT, Azienda TEXT, Qualifica TEXT, PosInail TEXT);
+CREATE TABLE Periodo (MeseIniziale TEXT);
+CREATE TABLE OpzioniCartellino (ID INTEGER PRIMARY KEY, Op1 TEXT, Op2 TEXT, Op3 TEXT, Op4 TEXT);
+CREATE TABLE Festivi (ID INTEGER PRIMARY KEY, Giorno INTEGER, Mese INTEGER);
+CREATE TABLE DettaglioStraordinari (ID INTEGER PRIMARY KEY, CodDip INTEGER, CognomeNome TEXT, Anno INTEGER, Mese INTEGER, Descrizione TEXT, Maggiorazione REAL, TotaleOre REAL);
+CREATE TABLE Incongruenze (ID INTEGER PRIMARY KEY, CodDip INTEGER, Anno INTEGER, Mese INTEGER, GiorniNonCongrui TEXT);
+CREATE TABLE CompFest (ID INTEGER PRIMARY KEY, Qualifica TEXT, Giorno1 REAL, Giorno2 REAL);
+CREATE TABLE Impianti (Codice TEXT, Descrizione TEXT);
+CREATE TABLE [Totali] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, CodiceAzienda TEXT NULL, CodDip TEXT  NULL, CognomeNome TEXT NULL, Anno TEXT  NULL, Descrizione TEXT NULL, Totale TEXT NULL, TotDisponibile TEXT  NULL, TotResiduo TEXT  NULL);
+CREATE TABLE [TotDisponibili] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, CodiceAzienda TEXT NULL, CodDip TEXT  NULL, Anno TEXT  NULL, Descrizione TEXT NULL, TotDisponibile TEXT  NULL);
