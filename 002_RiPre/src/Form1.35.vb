@@ -464,7 +464,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub CaricaElencoNominativiSuPresenzePIToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CaricaElencoNominativiSuPresenzePIToolStripMenuItem.Click
+    Private Sub CaricaElencoNominativiSuPresenzePIToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CaricaElencoNominativiSuPresenzePIToolStripMenuItem.Click, InvioDatiUtilityPresenzePIToolStripMenuItem.Click
         Try
             If MsgBox("Caricare l'elenco sul dispositivo?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 Form77.Show()
