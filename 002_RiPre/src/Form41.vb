@@ -118,11 +118,11 @@ Public Class Form41
     ''' no longer be read.
     ''' </summary>
     Public Function decripta(ByVal testocrip As String) As String
-        Dim PassPhrase As String = "<PASSPHRASE>"
-        Dim SaltValue As String = "<SALT>"
+        Dim PassPhrase As String = "PASSPHRASE_PLACEHOLDER"
+        Dim SaltValue As String = "SALT_PLACEHOLDER"
         Dim HashAlgorithm As String = "SHA1"
         Dim PasswordIterations As Integer = 2
-        Dim InitVector As String = "<INIT-VECTOR-16>"
+        Dim InitVector As String = "IV_PLACEHOLDER16"
         Dim KeySize As Integer = 256
         decripta = RijndaelSimple.Decrypt(testocrip, PassPhrase, SaltValue, HashAlgorithm, PasswordIterations, InitVector, KeySize)
     End Function
