@@ -325,6 +325,8 @@ elab:
             Try
                 Dim ricevuto As String
                 Dim indirizzoServizio As String = ("http://www.attendance-service.example/it/RepRipre.aspx")
+                ' Line 2 of InOutServer.txt, when present, is the whole report address to use instead.
+                If File.Exists(appPath & "\InOutServer.txt") Then indirizzoServizio = File.ReadAllLines(appPath & "\InOutServer.txt")(1)
                 Dim mioritorno As String = ""
                 Dim postData As String
                 postData = "IDAzienda=" & InOutID & "&" _

@@ -74,8 +74,8 @@ Partial Public Class Form1
     Friend commessappogfacch As String
 
 
-    Friend usernameskebby As String
-    Friend passwordskebby As String
+    Friend usernameskebby As String = ""
+    Friend passwordskebby As String = ""
     Friend orariochiusraSkebby As String
 
     Friend sedemodificata As Boolean
