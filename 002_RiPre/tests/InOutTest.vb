@@ -225,8 +225,7 @@ Public Class InOutTest
             Dim lavoratori = RiPre.My.MyProject.Forms.Form8
             Try
                 lavoratori.Show()
-                ' The list as the window loads it (Form8.2.vb aggiorna); the button is hidden.
-                GetType(RiPre.Form8).GetMethod("aggiorna", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lavoratori, Nothing)
+                ' The window lists the company's employees; the button is hidden, nothing shows it.
                 lavoratori.Button7.Visible = True
                 lavoratori.Button7.PerformClick()
                 Dim elenco = inout.Righe("SELECT code_id, Full_name, Other_code, Categoria, Username, Personal_Password FROM ElencoPersone ORDER BY Username, code_id")
