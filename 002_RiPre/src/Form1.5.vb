@@ -180,7 +180,7 @@ Partial Public Class Form1
         Form7.Show()
 
     End Sub
-    Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
+    Friend Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
         If ComboBox1.Text <> "" Then
 
             Dim codSel As String = ""
