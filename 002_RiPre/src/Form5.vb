@@ -1,3 +1,77 @@
 Public Class Form5
 
+    Private Sub Form5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        caricaqualifiche()
+    End Sub
+
+    Sub caricaqualifiche()
+        Try
+            Dim ds As DataSet = GestioneDB.Seleziona("SELECT ID, Descrizione FROM Qualifica ORDER BY Descrizione", Form1.PercorsoDatabase, "")
+            DataGridView1.DataSource = ds.Tables(0)
+            DataGridView1.AutoResizeColumns()
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Sub pulisci()
+        TextBox1.Text = ""
+        TextBox2.Text = ""
+    End Sub
+
+    ''' <summary>
+    ''' The main window fills its Qualifica list (ComboBox4) when a company is chosen, so that
+    ''' choice is run again for the company it shows.
+    ''' </summary>
+    Sub aggiornaprincipale()
+        Form1.ComboBox1_SelectedIndexChanged(Form1.ComboBox1, EventArgs.Empty)
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        pulisci()
+    End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        If TextBox1.Text = "" Then
+            MsgBox("E' necessario selezionare una riga prima di effettuare una cancellazione")
+            Exit Sub
+        End If
+        If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+            Try
+                GestioneDB.AggiornaParametri("DELETE FROM Qualifica WHERE ID = @id", Form1.PercorsoDatabase, "@id", TextBox1.Text)
+                pulisci()
+                caricaqualifiche()
+                aggiornaprincipale()
+            Catch ex As Exception
+                MsgBox("errore " & ex.Message)
+            End Try
+        End If
+    End Sub
+
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        If TextBox2.Text = "" Then
+            MsgBox("Compilare tutti i campi")
+            Exit Sub
+        End If
+        Try
+            ' An empty code box means a new grade; SQLite gives it the next ID.
+            If TextBox1.Text = "" Then
+                GestioneDB.AggiornaParametri("INSERT INTO Qualifica (Descrizione) VALUES (@descr)", Form1.PercorsoDatabase, "@descr", TextBox2.Text)
+            Else
+                GestioneDB.AggiornaParametri("UPDATE Qualifica SET Descrizione = @descr WHERE ID = @id", Form1.PercorsoDatabase, "@descr", TextBox2.Text, "@id", TextBox1.Text)
+            End If
+            pulisci()
+            caricaqualifiche()
+            aggiornaprincipale()
+        Catch ex As Exception
+            MsgBox("errore " & ex.Message)
+        End Try
+    End Sub
+
+    Private Sub DataGridView1_Click(sender As Object, e As EventArgs) Handles DataGridView1.Click
+        If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
+        TextBox1.Text = DataGridView1.SelectedRows(0).Cells(0).Value.ToString
+        TextBox2.Text = DataGridView1.SelectedRows(0).Cells(1).Value.ToString
+    End Sub
+
 End Class
