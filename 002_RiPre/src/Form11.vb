@@ -54,7 +54,7 @@ Public Class Form11
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                GestioneDB.AggiornaParametri("DELETE FROM Straordinari WHERE rowid = @riga", Form1.PercorsoDatabase, "@riga", riga)
+                Form1.AggiornaParametri("DELETE FROM Straordinari WHERE rowid = @riga", "@riga", riga)
                 pulisci()
                 caricastraordinari()
             Catch ex As Exception
@@ -78,10 +78,10 @@ Public Class Form11
             Dim parametri As New List(Of Object) From {"@qual", ComboBox1.Text, "@descr", TextBox1.Text, "@magg", CDbl(TextBox2.Text), "@tipoore", ComboBox2.Text, "@tipogiorno", ComboBox3.Text,
                 "@max", TextBox3.Text, "@soglia", TextBox5.Text, "@inizio", TextBox6.Text, "@fine", TextBox7.Text}
             If riga = "" Then
-                GestioneDB.AggiornaParametri("INSERT INTO Straordinari (Qualifica, Descrizione, Maggiorazione, TipoOre, TipoGiorno, OreMassime, OreSoglia, Inizio, Fine) VALUES (@qual, @descr, @magg, @tipoore, @tipogiorno, @max, @soglia, @inizio, @fine)", Form1.PercorsoDatabase, parametri.ToArray())
+                Form1.AggiornaParametri("INSERT INTO Straordinari (Qualifica, Descrizione, Maggiorazione, TipoOre, TipoGiorno, OreMassime, OreSoglia, Inizio, Fine) VALUES (@qual, @descr, @magg, @tipoore, @tipogiorno, @max, @soglia, @inizio, @fine)", parametri.ToArray())
             Else
                 parametri.AddRange({"@riga", riga})
-                GestioneDB.AggiornaParametri("UPDATE Straordinari SET Qualifica = @qual, Descrizione = @descr, Maggiorazione = @magg, TipoOre = @tipoore, TipoGiorno = @tipogiorno, OreMassime = @max, OreSoglia = @soglia, Inizio = @inizio, Fine = @fine WHERE rowid = @riga", Form1.PercorsoDatabase, parametri.ToArray())
+                Form1.AggiornaParametri("UPDATE Straordinari SET Qualifica = @qual, Descrizione = @descr, Maggiorazione = @magg, TipoOre = @tipoore, TipoGiorno = @tipogiorno, OreMassime = @max, OreSoglia = @soglia, Inizio = @inizio, Fine = @fine WHERE rowid = @riga", parametri.ToArray())
             End If
             pulisci()
             caricastraordinari()

@@ -33,7 +33,7 @@ Public Class Form12
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                GestioneDB.AggiornaParametri("DELETE FROM Assenze WHERE ID = @id", Form1.PercorsoDatabase, "@id", TextBox1.Text)
+                Form1.AggiornaParametri("DELETE FROM Assenze WHERE ID = @id", "@id", TextBox1.Text)
                 pulisci()
                 caricaassenze()
             Catch ex As Exception
@@ -50,10 +50,10 @@ Public Class Form12
         Try
             ' The code is the key: an existing code is updated, a new one inserted.
             Dim parametri() As Object = {"@id", TextBox1.Text, "@descr", TextBox2.Text, "@disp", TextBox3.Text, "@mese", TextBox4.Text, "@esp", TextBox5.Text}
-            If GestioneDB.SelezionaParametri("SELECT ID FROM Assenze WHERE ID = @id", Form1.PercorsoDatabase, "@id", TextBox1.Text).Tables(0).Rows.Count = 1 Then
-                GestioneDB.AggiornaParametri("UPDATE Assenze SET Descrizione = @descr, TotDisponibile = @disp, TotMese = @mese, CodiceEsportazione = @esp WHERE ID = @id", Form1.PercorsoDatabase, parametri)
+            If Form1.SelezionaParametri("SELECT ID FROM Assenze WHERE ID = @id", "@id", TextBox1.Text).Tables(0).Rows.Count = 1 Then
+                Form1.AggiornaParametri("UPDATE Assenze SET Descrizione = @descr, TotDisponibile = @disp, TotMese = @mese, CodiceEsportazione = @esp WHERE ID = @id", parametri)
             Else
-                GestioneDB.AggiornaParametri("INSERT INTO Assenze (ID, Descrizione, TotDisponibile, TotMese, CodiceEsportazione) VALUES (@id, @descr, @disp, @mese, @esp)", Form1.PercorsoDatabase, parametri)
+                Form1.AggiornaParametri("INSERT INTO Assenze (ID, Descrizione, TotDisponibile, TotMese, CodiceEsportazione) VALUES (@id, @descr, @disp, @mese, @esp)", parametri)
             End If
             pulisci()
             caricaassenze()

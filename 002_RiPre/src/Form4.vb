@@ -45,7 +45,7 @@ Public Class Form4
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                GestioneDB.AggiornaParametri("DELETE FROM Aziende WHERE rowid = @riga", Form1.PercorsoDatabase, "@riga", riga)
+                Form1.AggiornaParametri("DELETE FROM Aziende WHERE rowid = @riga", "@riga", riga)
                 pulisci()
                 caricaaziende()
                 aggiornaprincipale()
@@ -62,9 +62,9 @@ Public Class Form4
         End If
         Try
             If riga = "" Then
-                GestioneDB.AggiornaParametri("INSERT INTO Aziende (PartitaIva, Denominazione) VALUES (@piva, @nome)", Form1.PercorsoDatabase, "@piva", TextBox1.Text, "@nome", TextBox2.Text)
+                Form1.AggiornaParametri("INSERT INTO Aziende (PartitaIva, Denominazione) VALUES (@piva, @nome)", "@piva", TextBox1.Text, "@nome", TextBox2.Text)
             Else
-                GestioneDB.AggiornaParametri("UPDATE Aziende SET PartitaIva = @piva, Denominazione = @nome WHERE rowid = @riga", Form1.PercorsoDatabase, "@piva", TextBox1.Text, "@nome", TextBox2.Text, "@riga", riga)
+                Form1.AggiornaParametri("UPDATE Aziende SET PartitaIva = @piva, Denominazione = @nome WHERE rowid = @riga", "@piva", TextBox1.Text, "@nome", TextBox2.Text, "@riga", riga)
             End If
             pulisci()
             caricaaziende()

@@ -38,7 +38,7 @@ Public Class Form5
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                GestioneDB.AggiornaParametri("DELETE FROM Qualifica WHERE ID = @id", Form1.PercorsoDatabase, "@id", TextBox1.Text)
+                Form1.AggiornaParametri("DELETE FROM Qualifica WHERE ID = @id", "@id", TextBox1.Text)
                 pulisci()
                 caricaqualifiche()
                 aggiornaprincipale()
@@ -56,9 +56,9 @@ Public Class Form5
         Try
             ' An empty code box means a new grade; SQLite gives it the next ID.
             If TextBox1.Text = "" Then
-                GestioneDB.AggiornaParametri("INSERT INTO Qualifica (Descrizione) VALUES (@descr)", Form1.PercorsoDatabase, "@descr", TextBox2.Text)
+                Form1.AggiornaParametri("INSERT INTO Qualifica (Descrizione) VALUES (@descr)", "@descr", TextBox2.Text)
             Else
-                GestioneDB.AggiornaParametri("UPDATE Qualifica SET Descrizione = @descr WHERE ID = @id", Form1.PercorsoDatabase, "@descr", TextBox2.Text, "@id", TextBox1.Text)
+                Form1.AggiornaParametri("UPDATE Qualifica SET Descrizione = @descr WHERE ID = @id", "@descr", TextBox2.Text, "@id", TextBox1.Text)
             End If
             pulisci()
             caricaqualifiche()

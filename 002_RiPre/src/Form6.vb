@@ -49,7 +49,7 @@ Public Class Form6
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                GestioneDB.AggiornaParametri("DELETE FROM OrariLavoro WHERE ID = @id", Form1.PercorsoDatabase, "@id", TextBox1.Text)
+                Form1.AggiornaParametri("DELETE FROM OrariLavoro WHERE ID = @id", "@id", TextBox1.Text)
                 pulisci()
                 caricaorari()
             Catch ex As Exception
@@ -73,10 +73,10 @@ Public Class Form6
                 "@tot", If(TextBox15.Text = "", DBNull.Value, CDbl(TextBox15.Text))}
             ' An empty code box means a new schedule; SQLite gives it the next ID.
             If TextBox1.Text = "" Then
-                GestioneDB.AggiornaParametri("INSERT INTO OrariLavoro (Descrizione, inizio1, fine1, inizio2, fine2, Lu, Ma, Me, Gi, Ve, Sa, Do, TotSett) VALUES (@descr, @inizio1, @fine1, @inizio2, @fine2, @lu, @ma, @me, @gi, @ve, @sa, @do, @tot)", Form1.PercorsoDatabase, parametri.ToArray())
+                Form1.AggiornaParametri("INSERT INTO OrariLavoro (Descrizione, inizio1, fine1, inizio2, fine2, Lu, Ma, Me, Gi, Ve, Sa, Do, TotSett) VALUES (@descr, @inizio1, @fine1, @inizio2, @fine2, @lu, @ma, @me, @gi, @ve, @sa, @do, @tot)", parametri.ToArray())
             Else
                 parametri.AddRange({"@id", TextBox1.Text})
-                GestioneDB.AggiornaParametri("UPDATE OrariLavoro SET Descrizione = @descr, inizio1 = @inizio1, fine1 = @fine1, inizio2 = @inizio2, fine2 = @fine2, Lu = @lu, Ma = @ma, Me = @me, Gi = @gi, Ve = @ve, Sa = @sa, Do = @do, TotSett = @tot WHERE ID = @id", Form1.PercorsoDatabase, parametri.ToArray())
+                Form1.AggiornaParametri("UPDATE OrariLavoro SET Descrizione = @descr, inizio1 = @inizio1, fine1 = @fine1, inizio2 = @inizio2, fine2 = @fine2, Lu = @lu, Ma = @ma, Me = @me, Gi = @gi, Ve = @ve, Sa = @sa, Do = @do, TotSett = @tot WHERE ID = @id", parametri.ToArray())
             End If
             pulisci()
             caricaorari()

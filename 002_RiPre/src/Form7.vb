@@ -53,7 +53,7 @@ Public Class Form7
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                GestioneDB.AggiornaParametri("DELETE FROM Inail WHERE rowid = @riga", Form1.PercorsoDatabase, "@riga", riga)
+                Form1.AggiornaParametri("DELETE FROM Inail WHERE rowid = @riga", "@riga", riga)
                 pulisci()
                 caricaposizioni()
                 aggiornaprincipale()
@@ -70,9 +70,9 @@ Public Class Form7
         End If
         Try
             If riga = "" Then
-                GestioneDB.AggiornaParametri("INSERT INTO Inail (PosInail, CodiceAzienda) VALUES (@pos, @azienda)", Form1.PercorsoDatabase, "@pos", TextBox1.Text, "@azienda", ComboBox1.Text)
+                Form1.AggiornaParametri("INSERT INTO Inail (PosInail, CodiceAzienda) VALUES (@pos, @azienda)", "@pos", TextBox1.Text, "@azienda", ComboBox1.Text)
             Else
-                GestioneDB.AggiornaParametri("UPDATE Inail SET PosInail = @pos, CodiceAzienda = @azienda WHERE rowid = @riga", Form1.PercorsoDatabase, "@pos", TextBox1.Text, "@azienda", ComboBox1.Text, "@riga", riga)
+                Form1.AggiornaParametri("UPDATE Inail SET PosInail = @pos, CodiceAzienda = @azienda WHERE rowid = @riga", "@pos", TextBox1.Text, "@azienda", ComboBox1.Text, "@riga", riga)
             End If
             pulisci()
             caricaposizioni()

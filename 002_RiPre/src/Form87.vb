@@ -34,7 +34,7 @@ Public Class Form87
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                GestioneDB.AggiornaParametri("DELETE FROM FestiviCalnorix WHERE ID = @id", Form1.PercorsoDatabase, "@id", TextBox1.Text)
+                Form1.AggiornaParametri("DELETE FROM FestiviCalnorix WHERE ID = @id", "@id", TextBox1.Text)
                 pulisci()
                 caricafestivi()
             Catch ex As Exception
@@ -52,9 +52,9 @@ Public Class Form87
         End If
         Try
             If TextBox1.Text = "" Then
-                GestioneDB.AggiornaParametri("INSERT INTO FestiviCalnorix (Giorno, Mese) VALUES (@giorno, @mese)", Form1.PercorsoDatabase, "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text))
+                Form1.AggiornaParametri("INSERT INTO FestiviCalnorix (Giorno, Mese) VALUES (@giorno, @mese)", "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text))
             Else
-                GestioneDB.AggiornaParametri("UPDATE FestiviCalnorix SET Giorno = @giorno, Mese = @mese WHERE ID = @id", Form1.PercorsoDatabase, "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text), "@id", TextBox1.Text)
+                Form1.AggiornaParametri("UPDATE FestiviCalnorix SET Giorno = @giorno, Mese = @mese WHERE ID = @id", "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text), "@id", TextBox1.Text)
             End If
             pulisci()
             caricafestivi()

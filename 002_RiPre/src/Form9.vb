@@ -31,7 +31,7 @@ Public Class Form9
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                GestioneDB.AggiornaParametri("DELETE FROM Festivi WHERE ID = @id", Form1.PercorsoDatabase, "@id", TextBox1.Text)
+                Form1.AggiornaParametri("DELETE FROM Festivi WHERE ID = @id", "@id", TextBox1.Text)
                 pulisci()
                 caricafestivi()
             Catch ex As Exception
@@ -49,9 +49,9 @@ Public Class Form9
         End If
         Try
             If TextBox1.Text = "" Then
-                GestioneDB.AggiornaParametri("INSERT INTO Festivi (Giorno, Mese) VALUES (@giorno, @mese)", Form1.PercorsoDatabase, "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text))
+                Form1.AggiornaParametri("INSERT INTO Festivi (Giorno, Mese) VALUES (@giorno, @mese)", "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text))
             Else
-                GestioneDB.AggiornaParametri("UPDATE Festivi SET Giorno = @giorno, Mese = @mese WHERE ID = @id", Form1.PercorsoDatabase, "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text), "@id", TextBox1.Text)
+                Form1.AggiornaParametri("UPDATE Festivi SET Giorno = @giorno, Mese = @mese WHERE ID = @id", "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text), "@id", TextBox1.Text)
             End If
             pulisci()
             caricafestivi()

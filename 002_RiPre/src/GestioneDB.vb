@@ -43,36 +43,4 @@ Module GestioneDB
         End Try
     End Function
 
-    ''' <summary>
-    ''' Like Seleziona, with the values passed as parameters: name/value pairs after the path, e.g.
-    ''' SelezionaParametri("SELECT * FROM Aziende WHERE PartitaIva = @piva", percorso, "@piva", piva).
-    ''' </summary>
-    Public Function SelezionaParametri(ByVal sql As String, ByVal percorso As String, ByVal ParamArray parametri() As Object) As DataSet
-        Dim ds As New DataSet
-        Using connection As New SQLiteConnection("Data Source=" & percorso)
-            Using accessoTabella As New SQLiteDataAdapter(sql, connection)
-                For i As Integer = 0 To parametri.Length - 2 Step 2
-                    accessoTabella.SelectCommand.Parameters.AddWithValue(CStr(parametri(i)), parametri(i + 1))
-                Next
-                accessoTabella.Fill(ds)
-            End Using
-        End Using
-        Return ds
-    End Function
-
-    ''' <summary>
-    ''' Like Aggiorna, with the values passed as name/value pairs after the path.
-    ''' </summary>
-    Public Sub AggiornaParametri(ByVal sql As String, ByVal percorso As String, ByVal ParamArray parametri() As Object)
-        Using connection As New SQLiteConnection("Data Source=" & percorso)
-            connection.Open()
-            Using comando As New SQLiteCommand(sql, connection)
-                For i As Integer = 0 To parametri.Length - 2 Step 2
-                    comando.Parameters.AddWithValue(CStr(parametri(i)), parametri(i + 1))
-                Next
-                comando.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
 End Module
