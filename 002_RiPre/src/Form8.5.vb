@@ -481,4 +481,59 @@ Partial Public Class Form8
             aggiorna()
         End If
     End Sub
+
+    Private Sub DataGridView3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView3.Click
+        Try
+            ' Cells follow the Caricascadenze column order; the ID makes Aggiungi update this row.
+            ' The dates come last, so a row without a Data still fills the other fields.
+            TextBox30.Text = DataGridView3.SelectedRows(0).Cells(0).Value.ToString
+            ComboBox18.Text = DataGridView3.SelectedRows(0).Cells(3).Value.ToString
+            TextBox58.Text = DataGridView3.SelectedRows(0).Cells(4).Value.ToString
+            TextBox57.Text = DataGridView3.SelectedRows(0).Cells(5).Value.ToString
+            TextBox56.Text = DataGridView3.SelectedRows(0).Cells(6).Value.ToString
+            DateTimePicker3.Value = DataGridView3.SelectedRows(0).Cells(2).Value.ToString
+            DateTimePicker6.Value = DataGridView3.SelectedRows(0).Cells(1).Value.ToString
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
+        ' Form95 refreshes ComboBox18 through categoriescadenze when it closes.
+        Form95.Show()
+    End Sub
+
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
+        pulisciscadenze()
+    End Sub
+
+    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
+        ' Without the ID the selected deadline's fields make a new one: the user sets the new dates
+        ' and Aggiungi inserts it, leaving the old one as it is.
+        TextBox56.Text = ""
+    End Sub
+
+    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
+        ' The deadlines grid goes to SampleForm the same way Button5 sends the list.
+        SampleForm.Show()
+
+        Dim columnIndex As Integer
+        Dim rowIndex As Integer
+        For columnIndex = 0 To DataGridView3.ColumnCount - 1
+            SampleForm.dataGridView.Columns.Add(DataGridView3.Columns(columnIndex).Name, DataGridView3.Columns(columnIndex).HeaderText)
+            SampleForm.dataGridView.Columns(columnIndex).Width = DataGridView3.Columns(columnIndex).Width
+        Next columnIndex
+        For rowIndex = 0 To DataGridView3.RowCount - 1
+            SampleForm.dataGridView.Rows.Add(1)
+
+            For columnIndex = 0 To DataGridView3.Rows(rowIndex).Cells.Count - 1
+                If IsNumeric(DataGridView3.Rows(rowIndex).Cells(columnIndex).Value) = True Then
+                    SampleForm.dataGridView.Rows(rowIndex).Cells(columnIndex).Value = DataGridView3.Rows(rowIndex).Cells(columnIndex).Value.ToString.Replace(",", ".")
+                Else
+                    SampleForm.dataGridView.Rows(rowIndex).Cells(columnIndex).Value = DataGridView3.Rows(rowIndex).Cells(columnIndex).Value.ToString.Replace(";", "_")
+                End If
+            Next columnIndex
+
+        Next rowIndex
+        SampleForm.dataGridView.ColumnHeadersHeight = DataGridView3.ColumnHeadersHeight
+    End Sub
 End Class
