@@ -482,7 +482,7 @@ fine:
                 cmdd = New SQLiteCommand(link, mycon2)
                 cmdd.Parameters.AddWithValue("@piva", pivaSel)
                 cmdd.Parameters.AddWithValue("@coddip", coddipe)
-                cmdd.Parameters.AddWithValue("@nome", ds.Tables(0).Rows(a).Item(8).ToString)
+                cmdd.Parameters.AddWithValue("@nome", ds.Tables(0).Rows(a).Item(3).ToString)
                 cmdd.Parameters.AddWithValue("@anno", annoatt)
                 cmdd.Parameters.AddWithValue("@descr", descript)
                 cmdd.Parameters.AddWithValue("@tot", TotResid)

@@ -72,7 +72,7 @@ nomensile:
         Ds3 = New DataSet
 
         ' Matches day and month only, so a holiday row applies in every year.
-        Ds3 = Seleziona("SELECT * FROM FESTIVI WHERE Giorno = " & Val(ComboBox6.Text) & " AND Mese = " & Val(ComboBox8.Text), PercorsoDatabase, "")
+        Ds3 = Seleziona("SELECT * FROM FESTIVI WHERE Giorno = " & Val(ComboBox6.Text) & " AND Mese = " & Val(ComboBox3.Text), PercorsoDatabase, "")
 
         Try
             ' Only exactly one matching row zeroes the expected hours. If the query fails, the

@@ -73,12 +73,10 @@ Partial Public Class Form1
             Next
 
             Dim MyStringArray() As String
-            ' Spaces are removed from every site name, and later comparisons and stored Sede
-            ' values use this stripped form. The trailing ";" leaves one empty last element, which
-            ' is why the site loops stop at Length - 2. With no sites, sedicaricare stays Nothing
-            ' and this line throws, so the outer Catch closes the progress form and shows the
-            ' error.
-            MyStringArray = sedicaricare.ToString.Replace(" ", "").Split(";")
+            ' The trailing ";" leaves one empty last element, which is why the site loops stop at
+            ' Length - 2. With no sites, sedicaricare stays Nothing and this line throws, so the
+            ' outer Catch closes the progress form and shows the error.
+            MyStringArray = sedicaricare.ToString.Split(";")
 
 
             Dim queryinfo As String = "SELECT distinct coddip FROM [Cartellino] WHERE ANNO = " & ComboBox2.Text & " AND Mese = " & ComboBox3.Text & ""

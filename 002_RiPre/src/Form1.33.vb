@@ -368,7 +368,8 @@ Partial Public Class Form1
             id = DataGridView8.SelectedRows(0).Cells(0).Value.ToString
 
             Dim ds As New DataSet
-            ds = GestioneDB.Seleziona("SELECT * FROM [Dipendenti] WHERE ID = " & id, PercorsoDatabase, "")
+            ' Column 0 of the site hours grid is the Nominativo, written as "cognome nome".
+            ds = SelezionaParametri("SELECT * FROM [Dipendenti] WHERE Cognome || ' ' || Nome = @nominativo", "@nominativo", id)
 
             Form10.Show()
             Form10.TextBox17.Text = ds.Tables(0).Rows(0).Item(0).ToString

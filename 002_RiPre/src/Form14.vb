@@ -335,7 +335,9 @@ NextATTRIBUTE:
 
                         End If
 
-                        Stringa2 = "UPDATE Cartellino SET Assenza1 = @Causale, OreAss1 = " & CDbl(TextBox2.Text).ToString.Replace(",", ".") & "  WHERE CodDip = @CodDip AND Anno = " & DtStart.Year & " AND Mese = " & DtStart.Month & " AND Giorno = " & DtStart.Day
+                        ' A further absence on the same day goes into the second absence columns.
+                        Dim nAss As String = If(giorasscode <> 0 And EsisteAssenza = False, "2", "1")
+                        Stringa2 = "UPDATE Cartellino SET Assenza" & nAss & " = @Causale, OreAss" & nAss & " = " & CDbl(TextBox2.Text).ToString.Replace(",", ".") & "  WHERE CodDip = @CodDip AND Anno = " & DtStart.Year & " AND Mese = " & DtStart.Month & " AND Giorno = " & DtStart.Day
                         Dim Com3 = New SQLiteCommand(Stringa2, Connect2)
                         Com3.Parameters.AddWithValue("@Causale", ComboBox3.Text)
                         Com3.Parameters.AddWithValue("@CodDip", TextBox4.Text)

@@ -176,7 +176,7 @@ Public Class Form20
 
             If risposta Then
                 'calcolo il totale residuo
-                Dim residuo As Double = (CDbl(TextBox4.Text)) - (CDbl(Totale))
+                Dim residuo As Double = (CDbl(TextBox4.Text)) - (CDbl(ds.Tables(0).Rows(0).Item(6)))
                 ' The negative residue is cleared only when the text is exactly "0". For example,
                 ' a total of "0" with Totale 5 gives 0, not -5.
                 If residuo < 0 And TextBox4.Text = "0" Then
@@ -186,9 +186,8 @@ Public Class Form20
                 cm = New SQLiteCommand(Sql, conn)
                 cm.Parameters.AddWithValue("@TotDisponibile", TextBox4.Text)
                 cm.Parameters.AddWithValue("@TotResiduo", CStr(residuo))
-                ' The row updated is the one with ID IDtot, set by the caller. The key lookup
-                ' above only chooses between update and insert.
-                cm.Parameters.AddWithValue("@ID", If(IDtot, ""))
+                ' The row updated is the one the key lookup above found.
+                cm.Parameters.AddWithValue("@ID", ds.Tables(0).Rows(0).Item(0))
                 Dim ris As Integer = cm.ExecuteNonQuery
             Else
                 ' A new row has nothing used yet, so Totale is '0' and the residue equals the

@@ -230,7 +230,7 @@ Partial Public Class Form8
                     ' This runs only when the dismissal date is not the first of its month.
                     If giornod <> 1 Then
                         Do Until date_value.Month = mesed
-                            query = "DELETE From AssenzeGiorni WHERE CodDip = '" & TextBox1.Text & "' AND " & annod & " AND Mese = " & mesed & " AND Giorno = " & giornod
+                            query = "DELETE From AssenzeGiorni WHERE CodDip = '" & TextBox1.Text & "' AND Anno = " & annod & " AND Mese = " & mesed & " AND Giorno = " & giornod
                             GestioneDB.Aggiorna(query, Form1.PercorsoDatabase, "")
 
                             date_value = date_value.AddDays(1)
@@ -244,7 +244,7 @@ Partial Public Class Form8
                     ' month number. For example, hired on the 4th removes days 1, 2 and 3. Hired
                     ' on the 1st removes nothing.
                     Do Until giornod >= DateTimePicker1.Value.Day
-                        query = "DELETE From AssenzeGiorni WHERE CodDip = '" & TextBox1.Text & "' AND " & annod & " AND Mese = " & mesed & " AND Giorno = " & giornod
+                        query = "DELETE From AssenzeGiorni WHERE CodDip = '" & TextBox1.Text & "' AND Anno = " & annod & " AND Mese = " & mesed & " AND Giorno = " & giornod
                         GestioneDB.Aggiorna(query, Form1.PercorsoDatabase, "")
                         giornod += 1
                     Loop

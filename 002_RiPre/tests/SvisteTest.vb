@@ -1,0 +1,222 @@
+Imports System.Reflection
+
+''' <summary>
+''' Plain slips of the first commit's code: each test runs the job a slip touches on data that
+''' shows it.
+''' </summary>
+Public Class SvisteTest
+    Implements IDisposable
+
+    Private Const Piva As String = "01234567890"
+
+    ' The main window's Load writes Op.txt and Archivio.s3db beside the tests.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        RiPre.My.MyProject.Forms.Form8 = Nothing
+        RiPre.My.MyProject.Forms.Form10 = Nothing
+        RiPre.My.MyProject.Forms.Form14 = Nothing
+        RiPre.My.MyProject.Forms.Form20 = Nothing
+        File.Delete(Path.Combine(Application.StartupPath, "Op.txt"))
+        File.Delete(Path.Combine(Application.StartupPath, "Archivio.s3db"))
+    End Sub
+
+    ' The main window with the company chosen in its list.
+    Private Function Avvia(ByVal amb As Ambiente) As RiPre.Form1
+        amb.Esegui("INSERT INTO Aziende (PartitaIva, Denominazione) VALUES ('" & Piva & "', 'Rossi Srl')")
+        Dim principale = amb.Principale()
+        principale.ComboBox1.SelectedItem = "Rossi Srl"
+        Assert.Equal(Piva, principale.pivaSel)
+        Return principale
+    End Function
+
+    Private Shared Sub Imposta(ByVal principale As RiPre.Form1, ByVal campo As String, ByVal valore As Object)
+        GetType(RiPre.Form1).GetField(campo, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(principale, valore)
+    End Sub
+
+    ''' <summary>
+    ''' Carrying the residuals into the new period: the new Totali row keeps the employee's name.
+    ''' </summary>
+    <Fact>
+    Public Sub RiportaResiduiScriveIlNominativoNelNuovoAnno()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO Totali (CodiceAzienda, CodDip, CognomeNome, Anno, Descrizione, Totale, TotDisponibile, TotResiduo) " _
+                & "VALUES ('" & Piva & "', '1', 'Rossi Mario', '2023', 'Ferie', '10', '20', '10')")
+            principale.ComboBox2.Text = "2024"
+            principale.ComboBox3.Text = "01"
+            Premi(principale.Button4)
+            Dim riga = amb.Righe("SELECT CognomeNome, TotDisponibile, TotResiduo FROM Totali WHERE Anno = '2024'")(0)
+            Assert.Equal({"Rossi Mario", "10", "10"}, riga.ItemArray.Select(Function(v) v.ToString).ToArray)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Saving an employee removes the absences before the hiring day in the hiring year only.
+    ''' </summary>
+    <Fact>
+    Public Sub SalvaLavoratoreTogliLeAssenzePrimaDellAssunzioneSoloDiQuellAnno()
+        Using amb As New Ambiente()
+            Avvia(amb)
+            principaleSenzaServer()
+            Dim f = RiPre.My.MyProject.Forms.Form8
+            f.Show()
+            Application.DoEvents()
+            f.Button1.PerformClick()
+            f.TextBox2.Text = "Rossi"
+            f.TextBox3.Text = "Mario"
+            f.DateTimePicker1.Value = New Date(2024, 3, 4)
+            amb.Esegui("INSERT INTO AssenzeGiorni (CodDip, Anno, Mese, Giorno, Causale, Ore) VALUES " _
+                & "(" & f.TextBox1.Text & ", 2024, 3, 2, 'Ferie', 8), (" & f.TextBox1.Text & ", 2023, 3, 2, 'Ferie', 8)")
+            f.Button3.PerformClick()
+            Dim righe = amb.Righe("SELECT Anno FROM AssenzeGiorni")
+            Assert.Equal(1, righe.Count)
+            Assert.Equal(2023L, righe(0)(0))
+        End Using
+    End Sub
+
+    ' Elimina and the Skebby alerts would reach the InOut server the code names: an empty
+    ' connection string keeps it out.
+    Private Shared Sub principaleSenzaServer()
+        RiPre.My.MyProject.Forms.Form1.stringacon = ""
+    End Sub
+
+    ''' <summary>
+    ''' The day recalculation on a holiday of the month shown: no hours are expected, so the
+    ''' worked hours are not ordinary.
+    ''' </summary>
+    <Fact>
+    Public Sub RicalcoloDelGiornoRiconosceIlFestivoDelMeseMostrato()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO OrariLavoro (ID, inizio1, fine1, inizio2, fine2, Lu, Ma, Me, Gi, Ve, Sa, Do) VALUES " _
+                & "(1, '30/12/1899 08:00:00', '30/12/1899 12:00:00', '30/12/1899 13:00:00', '30/12/1899 17:00:00', 'x', 'x', 'x', 'x', 'x', 'x', 'x')")
+            amb.Esegui("INSERT INTO Festivi (Giorno, Mese) VALUES (25, 4)")
+            principale.ComboBox2.Text = "2024"
+            principale.ComboBox3.Text = "04"
+            principale.ComboBox6.Text = "25"
+            Imposta(principale, "codiceOrariogg", "1")
+            principale.cerchiamoilgiorno()
+            principale.MaskedTextBox1.Text = "08:00"
+            principale.MaskedTextBox2.Text = "12:00"
+            principale.MaskedTextBox3.Text = "13:00"
+            principale.MaskedTextBox4.Text = "17:00"
+            principale.Ricalcolagg()
+            Assert.Equal({"0", "8"}, {principale.TextBox8.Text, principale.TextBox9.Text})
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A double click on a row of the site hours opens that employee's timecard.
+    ''' </summary>
+    <Fact>
+    Public Sub DoppioClicSulleOreDelleSediApreIlCartellinoDelLavoratore()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Azienda) VALUES (7, 'Rossi', 'Mario', '" & Piva & "')")
+            amb.Esegui("INSERT INTO SediMensili (Nominativo, Anno, Mese, Sede, Descrizione, TotaleOre) VALUES ('Rossi Mario', '2024', '03', 'Nord', 'Ordinarie', 8)")
+            principale.ComboBox2.Text = "2024"
+            principale.ComboBox3.Text = "03"
+            Premi(principale.Button24)
+            Dim griglia = principale.DataGridView8
+            Assert.Equal(1, griglia.Rows.Count)
+            griglia.ClearSelection()
+            griglia.Rows(0).Selected = True
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(griglia, New Object() {EventArgs.Empty})
+            Application.DoEvents()
+            Assert.Equal("7", RiPre.My.MyProject.Forms.Form10.TextBox17.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Editing the yearly totals after choosing another absence type: the new total goes into
+    ''' that type's row and the first type's row stays as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub ModificaTotaliDiUnAltraAssenzaScriveLaSuaRiga()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO Assenze (ID, Descrizione, TotDisponibile) VALUES ('FE', 'Ferie', '160'), ('PE', 'Permesso', '40')")
+            amb.Esegui("INSERT INTO Totali (CodiceAzienda, CodDip, CognomeNome, Anno, Descrizione, Totale, TotDisponibile, TotResiduo) VALUES " _
+                & "('" & Piva & "', '1', 'Rossi Mario', '2024', 'Ferie', '5', '20', '15'), ('" & Piva & "', '1', 'Rossi Mario', '2024', 'Permesso', '2', '10', '8')")
+            principale.ComboBox2.Text = "2024"
+            principale.aggiornatotali()
+            Assert.Equal(2, principale.DataGridView5.Rows.Count)
+            Dim griglia = principale.DataGridView5
+            Dim ferie = Enumerable.Range(0, griglia.Rows.Count).First(Function(r) CStr(griglia.Rows(r).Cells(5).Value) = "Ferie")
+            griglia.ClearSelection()
+            griglia.Rows(ferie).Selected = True
+            Premi(principale.Button7)
+            Dim f = RiPre.My.MyProject.Forms.Form20
+            f.TextBox3.SelectedItem = "Permesso"
+            Assert.Equal("10", f.TextBox4.Text)
+            f.TextBox4.Text = "12"
+            f.Button3.PerformClick()
+            Dim righe = amb.Righe("SELECT Descrizione, TotDisponibile, TotResiduo FROM Totali ORDER BY Descrizione")
+            Assert.Equal({"Ferie", "20", "15"}, righe(0).ItemArray.Select(Function(v) v.ToString).ToArray)
+            Assert.Equal({"Permesso", "12", "10"}, righe(1).ItemArray.Select(Function(v) v.ToString).ToArray)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A second absence added on the same day goes into the timecard's second absence columns and
+    ''' the first one stays.
+    ''' </summary>
+    <Fact>
+    Public Sub AssenzaSingolaAggiuntaNelloStessoGiornoTieneLaPrima()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO OrariLavoro (ID, inizio1, fine1, inizio2, fine2, Lu, Ma, Me, Gi, Ve, Sa, Do) VALUES " _
+                & "(1, '08:00', '12:00', '13:00', '17:00', 'x', 'x', 'x', 'x', 'x', '', '')")
+            amb.Esegui("INSERT INTO Assenze (ID, Descrizione, TotDisponibile) VALUES ('FE', 'Ferie', '160'), ('PE', 'Permesso', '40')")
+            principale.InserimentoAssenzaSingolaToolStripMenuItem.PerformClick()
+            Dim f = RiPre.My.MyProject.Forms.Form14
+            ' As the employees window hands them over.
+            f.TextBox4.Text = "1"
+            f.TextBox5.Text = "1"
+            For Each assenza In {"Ferie|2", "Permesso|3"}
+                f.TextBox1.Text = "4"
+                f.ComboBox4.Text = "03"
+                f.ComboBox1.Text = "03"
+                f.ComboBox5.Text = "2024"
+                f.ComboBox2.Text = "2024"
+                f.ComboBox3.Text = assenza.Split("|"c)(0)
+                f.TextBox2.Text = assenza.Split("|"c)(1)
+                ' Yes to "insert?", then No to "an absence exists: modify it?", which adds one.
+                Dim prima = amb.Messaggi.Count
+                Dim cambio As New Timer With {.Interval = 10}
+                AddHandler cambio.Tick, Sub() amb.Risposta = If(amb.Messaggi.Count > prima, DialogResult.No, DialogResult.Yes)
+                amb.Risposta = DialogResult.Yes
+                cambio.Start()
+                f.Button3.PerformClick()
+                cambio.Dispose()
+            Next
+            Assert.Contains(amb.Messaggi, Function(m) m.StartsWith("Esiste già un'assenza"))
+            Assert.Equal(2, amb.Righe("SELECT * FROM AssenzeGiorni WHERE Anno = 2024 AND Mese = 3 AND Giorno = 4").Count)
+            Dim riga = amb.Righe("SELECT Assenza1, OreAss1, Assenza2, OreAss2 FROM Cartellino WHERE CodDip = 1 AND Anno = 2024 AND Mese = 3 AND Giorno = 4")(0)
+            Assert.Equal({"Ferie", "2", "Permesso", "3"}, riga.ItemArray.Select(Function(v) v.ToString).ToArray)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Loading the site hours of the month: a site whose name has a space keeps its hours and
+    ''' shows them under the name the sites list gives.
+    ''' </summary>
+    <Fact>
+    Public Sub CaricamentoOreSediTieneLeSediConSpaziNelNome()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("CREATE TABLE [TimbraturaPersonalizzataSedeCalnorix] ([ID] INTEGER  PRIMARY KEY AUTOINCREMENT NOT NULL, [Sede] varChar(200) null)")
+            amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Azienda) VALUES (1, 'Rossi', 'Mario', '" & Piva & "')")
+            amb.Esegui("INSERT INTO Location (Codice, Nominativo, Data, Ora, IO, Descrizione) VALUES ('100', 'Rossi Mario', '05/03/2024', '08:00', 'E', 'Sede Nord')")
+            amb.Esegui("INSERT INTO Cartellino (CodDip, Anno, Mese, Giorno, entrata1, uscita1, Ordinarie, Loc1) VALUES (1, 2024, 3, 5, '08:00', '16:00', 8, 'Sede Nord')")
+            principale.ComboBox2.Text = "2024"
+            principale.ComboBox3.Text = "03"
+            principale.caricasedicalnorix("")
+            Premi(principale.Button24)
+            Dim griglia = principale.DataGridView8
+            Assert.Equal(1, griglia.Rows.Count)
+            Assert.Equal("Sede Nord", griglia.Rows(0).Cells("Sede").Value)
+            Assert.Equal("8", griglia.Rows(0).Cells("Totale Ore").Value.ToString)
+        End Using
+    End Sub
+
+End Class
