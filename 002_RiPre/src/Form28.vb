@@ -114,11 +114,10 @@ Partial Public Class Form28
                 ' Substring(2, 2) needs a year of at least four characters and takes its third and
                 ' fourth.
                 FullMonthDate = "01/" + Form1.ComboBox3.Text.ToString + "/" + Form1.ComboBox2.Text.ToString.Substring(2, 2)
-                ' Steps back to the last day of the previous month, then forward one month.
-                ' AddMonths keeps that day number, lowered to the selected month's length when
-                ' that month is shorter.
-                FullMonthDate = FullMonthDate.AddDays(-1)
+                ' Forward one month to the first of the next, then back one day to the last day
+                ' of the selected month.
                 FullMonthDate = FullMonthDate.AddMonths(1)
+                FullMonthDate = FullMonthDate.AddDays(-1)
 
                 ' Takes the first ten characters of the culture's date text and splits on slashes,
                 ' so day, month and four-digit year must appear there as dd/MM/yyyy for the parts
@@ -503,10 +502,9 @@ Partial Public Class Form28
                 ' Parsed with the current culture, which must read day/month/year. The year needs
                 ' at least four characters.
                 FullMonthDate = "01/" + Form1.ComboBox3.Text.ToString + "/" + Form1.ComboBox2.Text.ToString.Substring(2, 2)
-                ' Last day of the previous month, then one month forward, keeping that day number
-                ' unless the selected month is shorter.
-                FullMonthDate = FullMonthDate.AddDays(-1)
+                ' First of the next month, then one day back: the last day of the selected month.
                 FullMonthDate = FullMonthDate.AddMonths(1)
+                FullMonthDate = FullMonthDate.AddDays(-1)
 
                 FullMonthSplitDate = FullMonthDate.ToString.Substring(0, 10).Split("/")
                 FullMonthGGMMYY = FullMonthSplitDate(0) + FullMonthSplitDate(1) + FullMonthSplitDate(2).Substring(2, 2)

@@ -15,6 +15,9 @@ Public Class SvisteTest
         RiPre.My.MyProject.Forms.Form10 = Nothing
         RiPre.My.MyProject.Forms.Form14 = Nothing
         RiPre.My.MyProject.Forms.Form20 = Nothing
+        RiPre.My.MyProject.Forms.Form28 = Nothing
+        RiPre.My.MyProject.Forms.Form70 = Nothing
+        RiPre.My.MyProject.Forms.Form78 = Nothing
         File.Delete(Path.Combine(Application.StartupPath, "Op.txt"))
         File.Delete(Path.Combine(Application.StartupPath, "Archivio.s3db"))
     End Sub
@@ -216,6 +219,93 @@ Public Class SvisteTest
             Assert.Equal(1, griglia.Rows.Count)
             Assert.Equal("Sede Nord", griglia.Rows(0).Cells("Sede").Value)
             Assert.Equal("8", griglia.Rows(0).Cells("Totale Ore").Value.ToString)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The export to the payroll programs: the header's period ends on the last day of the month
+    ''' (31 for March) in both layouts.
+    ''' </summary>
+    <Fact>
+    Public Sub EsportazioneMetteLUltimoGiornoDelMeseNellIntestazione()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Livello, CodiceOrario, Azienda) VALUES (1, 'Rossi', 'Mario', 3, 1, '" & Piva & "')")
+            principale.ComboBox2.Text = "2024"
+            principale.ComboBox3.Text = "03"
+            Dim file = Path.Combine(amb.Cartella, "export.txt")
+            For Each tracciato In {"skill", "teamsystem"}
+                Dim f = RiPre.My.MyProject.Forms.Form28
+                f.TextBox1.Text = file
+                f.Show()
+                f.DataGridView1.DataSource = amb.Righe("SELECT * FROM Dipendenti")(0).Table
+                f.DataGridView1.Rows(0).Selected = True
+                If tracciato = "skill" Then f.opzioneskill() Else f.opzioneteamsystemstandard()
+                ' Header: code 4, channel 2, code 9, surname 34, name 34, then start and end of
+                ' the period as ddMMyy.
+                Assert.Equal("010324310324", IO.File.ReadAllText(file).Substring(83, 12))
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The period view lists the timecard days from the start day to the end day: within one
+    ''' month, and, filtered by site, across the new year up to a day of January.
+    ''' </summary>
+    <Fact>
+    Public Sub VisualizzazionePeriodoElencaIGiorniDalPrimoAllUltimo()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Azienda) VALUES (1, 'Rossi', 'Mario', '" & Piva & "')")
+            amb.Esegui("INSERT INTO Location (Codice, Nominativo, Data, Ora, IO, Descrizione) VALUES ('100', 'Rossi Mario', '20/12/2024', '08:00', 'E', 'Nord')")
+            amb.Esegui("INSERT INTO Cartellino (CodDip, Anno, Mese, Giorno, entrata1, uscita1, Ordinarie, Loc1) VALUES " _
+                & "(1, 2024, 3, 10, '08:00', '16:00', 8, ''), (1, 2024, 3, 16, '08:00', '16:00', 8, ''), " _
+                & "(1, 2024, 12, 20, '08:00', '16:00', 8, 'Nord'), (1, 2025, 1, 5, '08:00', '16:00', 8, 'Nord'), (1, 2025, 1, 20, '08:00', '16:00', 8, 'Nord')")
+            principale.ComboBox2.Text = "2024"
+            principale.ComboBox3.Text = "12"
+            principale.caricasedicombowill()
+            Dim f = RiPre.My.MyProject.Forms.Form78
+            f.Show()
+            f.MaskedTextBox3.Text = "15/03/2024"
+            f.MaskedTextBox4.Text = "20/03/2024"
+            f.Button11.PerformClick()
+            Assert.Equal({"16"}, Giorni(f.DataGridView7))
+
+            f.ComboBox10.SelectedItem = "Nord"
+            f.MaskedTextBox3.Text = "15/12/2024"
+            f.MaskedTextBox4.Text = "10/01/2025"
+            f.Button11.PerformClick()
+            Assert.Equal({"20/12/2024", "5/1/2025"}, Giorni(f.DataGridView7, True))
+        End Using
+    End Sub
+
+    Private Shared Function Giorni(ByVal griglia As DataGridView, Optional ByVal conData As Boolean = False) As String()
+        Dim elenco As New List(Of String)
+        For r = 0 To griglia.Rows.Count - 1
+            Dim riga = griglia.Rows(r)
+            elenco.Add(If(conData, riga.Cells("Giorno").Value & "/" & riga.Cells("Mese").Value & "/" & riga.Cells("Anno").Value, CStr(riga.Cells("Giorno").Value)))
+        Next
+        Return elenco.ToArray
+    End Function
+
+    ''' <summary>
+    ''' The report by site gives one row per employee with the month's hours of each site.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportDivisoPerSedeDaUnaRigaPerLavoratore()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Azienda) VALUES (1, 'Rossi', 'Mario', '" & Piva & "')")
+            amb.Esegui("INSERT INTO Cartellino (CodDip, Anno, Mese, Giorno, entrata1, uscita1, Ordinarie, Straordinarie, Loc1) VALUES " _
+                & "(1, 2024, 3, 4, '08:00', '16:00', 8, 0, 'Nord'), (1, 2024, 3, 5, '08:00', '14:00', 6, 1, 'Nord')")
+            principale.ComboBox2.Text = "2024"
+            principale.ComboBox3.Text = "03"
+            Dim f = RiPre.My.MyProject.Forms.Form70
+            f.Show()
+            f.Button1.PerformClick()
+            Assert.Equal(1, f.DataGridView1.Rows.Count)
+            Assert.Equal("Rossi Mario", f.DataGridView1.Rows(0).Cells("Nominativo").Value)
+            Assert.Equal("15", f.DataGridView1.Rows(0).Cells("NORD").Value)
         End Using
     End Sub
 
