@@ -59,7 +59,6 @@ Public Class SvisteTest
     Public Sub SalvaLavoratoreTogliLeAssenzePrimaDellAssunzioneSoloDiQuellAnno()
         Using amb As New Ambiente()
             Avvia(amb)
-            principaleSenzaServer()
             Dim f = RiPre.My.MyProject.Forms.Form8
             f.Show()
             Application.DoEvents()
@@ -74,12 +73,6 @@ Public Class SvisteTest
             Assert.Equal(1, righe.Count)
             Assert.Equal(2023L, righe(0)(0))
         End Using
-    End Sub
-
-    ' Elimina and the Skebby alerts would reach the InOut server the code names: an empty
-    ' connection string keeps it out.
-    Private Shared Sub principaleSenzaServer()
-        RiPre.My.MyProject.Forms.Form1.stringacon = ""
     End Sub
 
     ''' <summary>
