@@ -54,10 +54,10 @@ Partial Public Class Form1
     Friend SeparatoreTempo As String
 
     ''' <summary>
-    ''' Array declared without bounds. It stays Nothing until it is assigned or ReDim'd, and an
-    ''' empty result and an unassigned array are not the same value.
+    ''' Site codes looked up by RicavaImpianti. Nothing in the program fills it, so it starts
+    ''' empty: the imports then find no site instead of failing on a Nothing array.
     ''' </summary>
-    Friend ElencoImpianti() As String
+    Friend ElencoImpianti() As String = {}
 
     Private codicesingolo() As String
     Private stringaselezione As String

@@ -44,6 +44,35 @@ Public Class Ambiente
         Next
     End Sub
 
+    ''' <summary>
+    ''' Answers the next file or folder dialog the program opens with this path, as a user choosing
+    ''' it and pressing Open/OK. Paths given in turn answer the dialogs in turn.
+    ''' </summary>
+    Public Sub Scegli(ByVal percorso As String)
+        Percorsi.Enqueue(percorso)
+        GuardiaDialoghi.Enabled = True
+    End Sub
+
+    Private ReadOnly Percorsi As New Queue(Of String)
+    Private WithEvents GuardiaDialoghi As New System.Windows.Forms.Timer With {.Interval = 50}
+
+    Private Sub GuardiaDialoghi_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles GuardiaDialoghi.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Dim campo = f.GetType().GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+            If campo Is Nothing OrElse Not f.Visible OrElse Percorsi.Count = 0 Then Continue For
+            Dim dialogo = campo.GetValue(f)
+            If TypeOf dialogo Is FileDialog Then
+                ' Mono's dialog takes the name typed in its box when Open is pressed.
+                CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialogo), ComboBox).Text = Percorsi.Dequeue()
+                CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialogo), Button).PerformClick()
+            ElseIf TypeOf dialogo Is FolderBrowserDialog Then
+                CType(dialogo, FolderBrowserDialog).SelectedPath = Percorsi.Dequeue()
+                f.DialogResult = DialogResult.OK
+            End If
+        Next
+        If Percorsi.Count = 0 Then GuardiaDialoghi.Enabled = False
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Guardia.Dispose()
         RiPre.My.MyProject.Forms.Form1 = Nothing
