@@ -1,0 +1,52 @@
+''' <summary>
+''' The InOut download window (Form38, from Button8) and the import of the downloaded report.
+''' </summary>
+Public Class InOutTest
+
+    <Fact>
+    Public Sub IlReportScaricatoSiImportaNeiCartellini()
+        Using amb As New Ambiente()
+            Dim principale = ImportazioniTest.Apri(amb)
+            Dim report = Path.Combine(Application.StartupPath, "Report.csv")
+            Try
+                File.WriteAllLines(report, {"Badge;Nome;Data;E1;U1;E2;U2;E3;U3",
+                                            "000001;Rossi Mario;06/03/2024;08:00:00;12:00:00;14:00:00;18:00:00;;"})
+                amb.Scegli(report)
+                principale.ReportInOutScaricatoToolStripMenuItem.PerformClick()
+                Assert.Equal(8.0, amb.Righe("SELECT Ordinarie FROM Cartellino WHERE Anno = 2024 AND Mese = 3 AND Giorno = 6")(0)(0))
+                Assert.Contains("Database Aggiornato!", amb.Messaggi)
+            Finally
+                File.Delete(report)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LoScaricoChiedeAInOutIlMeseScelto()
+        Using amb As New Ambiente()
+            Dim principale = ImportazioniTest.Apri(amb)
+            Dim errori = Path.Combine(Application.StartupPath, "Errore.txt")
+            Try
+                principale.InOutID = "1"
+                Dim proposto As String = ""
+                ImportazioniTest.Quando(Function() RiPre.My.MyProject.Forms.Form38, Sub(f)
+                                                                                        Dim scarica = RiPre.My.MyProject.Forms.Form38
+                                                                                        proposto = scarica.ComboBox1.Text & "-" & scarica.ComboBox2.Text
+                                                                                        scarica.ComboBox2.Text = "02"
+                                                                                        scarica.Button1.PerformClick()
+                                                                                        f.Close()
+                                                                                    End Sub)
+                principale.Button8.PerformClick()
+                ' The month went to the main window, which AggiornaElencoInOut sends; the InOut
+                ' site can't be reached from here, so it records the failure.
+                Assert.Equal("2024-03", proposto)
+                Assert.Equal("02", principale.ComboBox3.Text)
+                Assert.Equal({"Errore nel download dei dati"}, amb.Messaggi)
+                Assert.Contains("Errore in aggiorna elenco InOut", File.ReadAllText(errori))
+            Finally
+                If File.Exists(errori) Then File.Delete(errori)
+            End Try
+        End Using
+    End Sub
+
+End Class
