@@ -166,7 +166,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button25_Click(sender As Object, e As EventArgs)
+    Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click
         caricadettagliosedi()
     End Sub
 
