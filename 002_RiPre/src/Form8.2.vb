@@ -92,7 +92,7 @@ Partial Public Class Form8
 
     End Sub
 
-    Private Sub Form8_Load(sender As Object, e As EventArgs)
+    Private Sub Form8_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         aggiorna()
         aggiornaGlobali()
         nuovo()

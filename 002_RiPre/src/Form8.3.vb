@@ -28,7 +28,7 @@ Partial Public Class Form8
     Friend WithEvents TextBox18 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox20 As System.Windows.Forms.TextBox
 
-    Private Sub DataGridView1_DoubleClick(sender As System.Object, e As System.EventArgs) Handles DataGridView1.DoubleClick
+    Private Sub DataGridView1_DoubleClick(sender As System.Object, e As System.EventArgs) Handles DataGridView1.CellDoubleClick
 
         ' TextBox6 holds a mode code set by the calling form; it picks which form gets the
         ' selected employee and which grid columns it gets.
