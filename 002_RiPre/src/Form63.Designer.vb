@@ -20,41 +20,77 @@ Partial Class Form63
     'NOTA: la procedura che segue è richiesta da Progettazione Windows Form
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label()
         Me.TextBox4 = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
         Me.TextBox7 = New System.Windows.Forms.TextBox()
+        Me.Button1 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 15)
+        Me.Label1.Name = "Label1"
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Codice"
         '
         'TextBox4
         '
-        Me.TextBox4.Location = New System.Drawing.Point(12, 12)
+        Me.TextBox4.Location = New System.Drawing.Point(142, 12)
         Me.TextBox4.Name = "TextBox4"
         Me.TextBox4.Size = New System.Drawing.Size(180, 20)
-        Me.TextBox4.TabIndex = 0
+        Me.TextBox4.TabIndex = 1
         Me.TextBox4.Text = ""
+        Me.TextBox4.ReadOnly = True
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(12, 43)
+        Me.Label2.Name = "Label2"
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "Cognome"
         '
         'TextBox7
         '
-        Me.TextBox7.Location = New System.Drawing.Point(12, 40)
+        Me.TextBox7.Location = New System.Drawing.Point(142, 40)
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(180, 20)
-        Me.TextBox7.TabIndex = 1
+        Me.TextBox7.TabIndex = 3
         Me.TextBox7.Text = ""
+        Me.TextBox7.ReadOnly = True
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(12, 68)
+        Me.Button1.Name = "Button1"
+        Me.Button1.TabIndex = 4
+        Me.Button1.Text = "Seleziona dipendente"
+        Me.Button1.UseVisualStyleBackColor = True
+        Me.Button1.Size = New System.Drawing.Size(140, 25)
         '
         'Form63
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(640, 120)
+        Me.ClientSize = New System.Drawing.Size(400, 120)
+        Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.TextBox7)
+        Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.TextBox4)
+        Me.Controls.Add(Me.Label1)
         Me.Name = "Form63"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Form63"
+        Me.Text = "Dipendente"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
 
+    Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
 End Class
