@@ -85,4 +85,13 @@ Partial Public Class Form1
         Form28.Show()
     End Sub
 
+    Private Sub InformazioniSoftwareToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InformazioniSoftwareToolStripMenuItem.Click
+        Form19.Show()
+    End Sub
+
+    ' The valnevia job orders (Commesseorari), listed and edited in Form64.
+    Private Sub GestioneCommesseValneviaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GestioneCommesseValneviaToolStripMenuItem.Click
+        Form64.Show()
+    End Sub
+
 End Class
