@@ -85,7 +85,16 @@ Public Class Ambiente
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Guardia.Dispose()
-        RiPre.My.MyProject.Forms.Form1 = Nothing
+        ' Every window the test opened is disposed now, the main window last: one left to the
+        ' finalizers at the runner's exit would be disposed after the graphics are gone.
+        Dim finestre = RiPre.My.MyProject.Forms
+        For Each campo In finestre.GetType().GetFields().Where(Function(c) GetType(Form).IsAssignableFrom(c.FieldType)).OrderBy(Function(c) c.FieldType Is GetType(RiPre.Form1))
+            Dim finestra = CType(campo.GetValue(finestre), Form)
+            If finestra IsNot Nothing Then
+                finestra.Dispose()
+                campo.SetValue(finestre, Nothing)
+            End If
+        Next
         Try
             Directory.Delete(Cartella, True)
         Catch ex As IOException

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Customer-option windows, part 1 (Impianti, Jalvizo, commesse, Form8's pick modes): the main
 ''' window started with an option in Op.txt on the test database, with company "Alfa" (IT1)
@@ -47,20 +45,6 @@ Module OpzioniParte1
         File.Delete(Path.Combine(Application.StartupPath, "Archivio.s3db"))
     End Sub
 
-    ''' <summary>A grid row chosen with the mouse: selected, then Click.</summary>
-    Sub Clic(ByVal griglia As DataGridView, ByVal riga As Integer)
-        griglia.ClearSelection()
-        griglia.Rows(riga).Selected = True
-        Solleva(griglia, "OnClick", EventArgs.Empty)
-    End Sub
-
-    ''' <summary>A grid row double-clicked: selected, then CellDoubleClick.</summary>
-    Sub DoppioClic(ByVal griglia As DataGridView, ByVal riga As Integer)
-        griglia.ClearSelection()
-        griglia.Rows(riga).Selected = True
-        Solleva(griglia, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, riga))
-    End Sub
-
     ''' <summary>The row of the employees window (Form8) with this surname.</summary>
     Function RigaDi(ByVal f As RiPre.Form8, ByVal cognome As String) As Integer
         For i As Integer = 0 To f.DataGridView1.Rows.Count - 1
@@ -68,10 +52,5 @@ Module OpzioniParte1
         Next
         Return -1
     End Function
-
-    Private Sub Solleva(ByVal controllo As Control, ByVal metodo As String, ByVal e As EventArgs)
-        controllo.GetType().GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(controllo, {e})
-        Application.DoEvents()
-    End Sub
 
 End Module
