@@ -61,7 +61,12 @@ namespace EvvaTo.Windows.DataGridViewExtension
         {
             if (grid.ContextMenuStrip == null)
                 grid.ContextMenuStrip = new ContextMenuStrip();
-            grid.ContextMenuStrip.Opening += (sender, e) => FillMenu(grid, (ContextMenuStrip)sender);
+            grid.ContextMenuStrip.Opening += (sender, e) =>
+            {
+                FillMenu(grid, (ContextMenuStrip)sender);
+                // A menu that was empty when opening began starts cancelled on .NET Framework.
+                e.Cancel = false;
+            };
         }
 
         /// <summary>The exports the grid may offer now.</summary>

@@ -168,4 +168,13 @@ Partial Public Class Form1
     Friend WithEvents Button36 As Button
     Friend WithEvents EsportazioneCentroPagheToolStripMenuItem As ToolStripMenuItem
 
+    ''' <summary>
+    ''' "Permessi..." in a grid's menu (DataGridViewExtensionComponent1): the rights of that grid,
+    ''' which decide the exports its menu offers.
+    ''' </summary>
+    Private Sub DataGridViewExtensionComponent1_PermissionsRequested(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridViewExtensionComponent1.PermissionsRequested
+        Dim dialogo As New PermissionsDialog(CType(sender, DataGridView).Name)
+        dialogo.ShowDialog()
+    End Sub
+
 End Class

@@ -1,0 +1,124 @@
+Imports System.Drawing
+Imports System.Drawing.Printing
+Imports EvvaTo.Windows.Forms.Permissions
+
+''' <summary>
+''' SampleForm, the print/export window the report windows fill, and the grid extension's menu
+''' with its permissions in RiPre.
+''' </summary>
+Public Class StampaEsportaTest
+
+    Private Shared Function Anteprima(ByVal titolo As String, ByVal righe As Integer) As RiPre.SampleForm
+        RiPre.My.MyProject.Forms.SampleForm = Nothing
+        Dim sf = RiPre.My.MyProject.Forms.SampleForm
+        sf.Show()
+        sf.TextBox2.Text = titolo
+        sf.dataGridView.Columns.Add("Nome", "Nome")
+        sf.dataGridView.Columns.Add("Ore", "Ore")
+        For i = 0 To righe - 1
+            sf.dataGridView.Rows.Add(1)
+            sf.dataGridView.Rows(i).Cells(0).Value = "Riga " & i
+            sf.dataGridView.Rows(i).Cells(1).Value = i
+        Next
+        Return sf
+    End Function
+
+    Private Shared Function VociMenu(ByVal griglia As DataGridView) As String()
+        Dim menu = griglia.ContextMenuStrip
+        menu.Show(griglia, New Point(5, 5))
+        Application.DoEvents()
+        Dim voci = menu.Items.Cast(Of ToolStripItem)().Select(Function(v) v.Text).ToArray()
+        menu.Close()
+        Return voci
+    End Function
+
+    ''' <summary>True when some pixel of the area is not white.</summary>
+    Private Shared Function Disegnato(ByVal pagina As Bitmap, ByVal area As Rectangle) As Boolean
+        For x = area.Left To area.Right - 1
+            For y = area.Top To area.Bottom - 1
+                If pagina.GetPixel(x, y).ToArgb() <> Color.White.ToArgb() Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub LaStampaMetteTitoloIntestazioniERigheSuPiuPagineEntroIMargini()
+        Using amb As New Ambiente()
+            Dim sf = Anteprima("Stampa totali", 60)
+            ' Wider than the page: columns and font shrink to the margins.
+            sf.dataGridView.Columns(0).Width = 300
+            sf.dataGridView.Columns(1).Width = 300
+            Dim pagine As New List(Of Bitmap)
+            Dim altra As Boolean = True
+            Do While altra And pagine.Count < 20
+                Dim pagina As New Bitmap(400, 500)
+                Using g = Graphics.FromImage(pagina)
+                    g.Clear(Color.White)
+                    Dim e As New PrintPageEventArgs(g, New Rectangle(20, 20, 360, 460), New Rectangle(0, 0, 400, 500), Nothing)
+                    sf.PrintDocument1_PrintPage(sf.PrintDocument1, e)
+                    altra = e.HasMorePages
+                End Using
+                pagine.Add(pagina)
+            Loop
+            Assert.InRange(pagine.Count, 2, 10)
+            ' The title opens the first page only; nothing is drawn outside the margins.
+            Assert.True(Disegnato(pagine(0), New Rectangle(20, 20, 360, 10)))
+            Assert.False(Disegnato(pagine(0), New Rectangle(382, 0, 18, 500)))
+            Assert.False(Disegnato(pagine(0), New Rectangle(0, 482, 400, 18)))
+            RiPre.My.MyProject.Forms.SampleForm = Nothing
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaTabellaDiSampleFormSiEsportaInHtmlDalSuoMenu()
+        Using amb As New Ambiente()
+            Dim sf = Anteprima("Eccedenze", 3)
+            Application.DoEvents()
+            Assert.Equal({"Esporta in HTML", "Permessi..."}, VociMenu(sf.dataGridView))
+            Dim html = sf.DataGridViewExtensionComponent1.AllowedExports(sf.dataGridView).Single()
+            Dim uscita = Path.Combine(amb.Cartella, "html", "tabella.html")
+            sf.DataGridViewExtensionComponent1.Export(sf.dataGridView, html, uscita)
+            Dim testo = File.ReadAllText(uscita)
+            Assert.Contains("<th>Nome</th><th>Ore</th>", testo)
+            Assert.Contains("<td>Riga 2</td><td>2</td>", testo)
+            RiPre.My.MyProject.Forms.SampleForm = Nothing
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PermessiDelMenuDiUnaTabellaDiForm1TolgonoLEsportazione()
+        Using amb As New Ambiente()
+            Dim f1 = RiPre.My.MyProject.Forms.Form1
+            f1.Show()
+            Application.DoEvents()
+            Dim griglia = f1.DataGridView1
+            Try
+                Assert.Equal({"Esporta in HTML", "Permessi..."}, VociMenu(griglia))
+                ' PermissionsDialog is modal: the timer unticks "Esportazione" and presses OK.
+                Dim risposta As New Timer With {.Interval = 100}
+                AddHandler risposta.Tick,
+                    Sub()
+                        For Each dialogo In Application.OpenForms.OfType(Of RiPre.PermissionsDialog)().ToList()
+                            risposta.Stop()
+                            CType(dialogo.Controls.Find("cbExport", True)(0), CheckBox).Checked = False
+                            CType(dialogo.Controls.Find("btnOk", True)(0), Button).PerformClick()
+                        Next
+                    End Sub
+                risposta.Start()
+                Dim menu = griglia.ContextMenuStrip
+                menu.Show(griglia, New Point(5, 5))
+                Application.DoEvents()
+                menu.Items.Cast(Of ToolStripItem)().Single(Function(v) v.Text = "Permessi...").PerformClick()
+                risposta.Dispose()
+
+                Assert.False(DGVEPermissions.GridViewPermissions("DataGridView1")(GridViewProperty.Export))
+                Assert.Equal({"Permessi..."}, VociMenu(griglia))
+                Assert.Equal({"Esporta in HTML", "Permessi..."}, VociMenu(f1.DataGridView2))
+            Finally
+                DGVEPermissions.GridViewPermissions("DataGridView1")(GridViewProperty.Export) = True
+            End Try
+        End Using
+    End Sub
+
+End Class
