@@ -464,10 +464,10 @@ Partial Public Class Form28
                             codiceAssenza = "PERNT"
 
                             columnPart = "I"
-                            nameAssenza = IT
+                            nameAssenza = IT.ToString().Replace(",", ".")
                             If nameAssenza.IndexOf(".") = -1 Then
 
-                                For rowlar = nameAssenza.Length To 8
+                                For rowlar = nameAssenza.Length To 7
                                     nameAssenza = "0" & nameAssenza
                                 Next
                                 nameAssenza += "00"
@@ -623,7 +623,7 @@ Partial Public Class Form28
                             nameAssenza = DsStraord.Tables(0).Rows(rowCount)(8).ToString().Replace(",", ".")
                             If nameAssenza.IndexOf(".") = -1 Then
 
-                                For rowlar = nameAssenza.Length To 8
+                                For rowlar = nameAssenza.Length To 7
                                     nameAssenza = "0" & nameAssenza
                                 Next
                                 nameAssenza += "00"

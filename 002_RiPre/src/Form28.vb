@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Data.SQLite
 
 Partial Public Class Form28
     Inherits System.Windows.Forms.Form
@@ -6,6 +7,39 @@ Partial Public Class Form28
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+
+    ''' <summary>
+    ''' Lists the employees of the company chosen in Form1 with the columns the export routines
+    ''' read by position: 0 ID, 1 Cognome, 2 Nome, 5 Matricola (the payroll code), 8 Nota2 (the
+    ''' channel; "LC" for the TeamSystem LC entry), 9-14 the travel and overnight thresholds and
+    ''' rates. Columns 3, 4, 6 and 7 only help the user pick the rows.
+    ''' </summary>
+    Private Sub Form28_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim ds As New DataSet
+        Using con As New SQLiteConnection("Data Source=" & Form1.PercorsoDatabase)
+            Using da As New SQLiteDataAdapter("SELECT ID, Cognome, Nome, Qualifica, CodRilVir, IFNULL(Matricola, '') AS Matricola, Assunzione, Dimissione, Nota2 AS Canale, IndicatoreTrasferte, MaggTrasferte, MinTrasferte, IndicatorePernottamento, MaggPernottamento, MinPernottamento FROM Dipendenti WHERE Azienda = @azienda ORDER BY Cognome, Nome", con)
+                da.SelectCommand.Parameters.AddWithValue("@azienda", If(Form1.pivaSel, ""))
+                da.Fill(ds)
+            End Using
+        End Using
+        DataGridView1.DataSource = ds.Tables(0)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the file for the selected rows with the routine of the customer option: GIS Paghe
+    ''' for gardario, the skill layout for skill and melsator (rilpre.txt), and the standard
+    ''' TeamSystem layout for every other target (TeamSystem, TRRIPA.D, CentroPaghe and the other
+    ''' files EsportaZucchetti names), which have no routine of their own.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Form1.Opzione = "gardario" Then
+            opzioneGisPaghe()
+        ElseIf Form1.Opzione = "skill" Or Form1.Opzione = "melsator" Then
+            opzioneskill()
+        Else
+            opzioneteamsystemstandard()
+        End If
+    End Sub
 
     ''' <summary>
     ''' Writes one record per selected grid row to the path in TextBox1: a header from grid columns
@@ -569,7 +603,7 @@ Partial Public Class Form28
 
                     If myAuxStr2 = "FS" Then
                         myAuxStr2 = ""
-                        myAuxStr3 = ""
+                        myAuxStr3 = "0"
                     End If
 
                     Dim myHoursVariation As String = ""
