@@ -162,9 +162,11 @@ Public Class Form70
                         End If
                     Next
                 End If
+            Next
+            If dsCartellino.Tables(0).Rows.Count > 0 Then
                 ' Upper bound sede.Length + 2 gives the four fixed columns plus one per site. A
-                ' row is added for each timecard and totSede is cleared after it, so each row
-                ' shows that timecard's hours.
+                ' row is added for each employee with timecard days in the month, after all of
+                ' them, and totSede is cleared after it, so each row shows the month's hours.
                 Dim row(3 + sede.Length - 1) As String
                 row(0) = dsDip.Tables(0).Rows(i).Item(0).ToString
                 row(1) = dsDip.Tables(0).Rows(i).Item(1).ToString + " " + dsDip.Tables(0).Rows(i).Item(2).ToString
@@ -182,7 +184,7 @@ Public Class Form70
                 For x = 0 To totSede.Length - 1
                     totSede(x) = Nothing
                 Next
-            Next
+            End If
         Next
         DataGridView1.DataSource = dt.Tables(0)
         DataGridView1.AutoResizeColumns()

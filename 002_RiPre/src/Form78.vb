@@ -27,7 +27,8 @@ Public Class Form78
                     ' their terms has no trailing " or ", so the WHERE clause does not end on an
                     ' open or.
                     If i = mese1 And j = giorno1 Then
-                        For q = 1 To CInt(array1(0))
+                        ' When the period starts in this same month, it starts on the start day.
+                        For q = If(i = CInt(mese) And j = CInt(giorno), CInt(array(0)), 1) To CInt(array1(0))
                             If q = array1(0) Then
                                 data = data & "(giorno = '" & q & "' and mese = '" & i & "' and anno = '" & j & "') "
                                 Exit For
@@ -64,7 +65,8 @@ Public Class Form78
                 Dim azienda As String = ComboBox10.Text.Replace("'", "''")
                 For i = mese To 13
                     If i = mese1 And j = giorno1 Then
-                        For q = 1 To CInt(array1(0))
+                        ' When the period starts in this same month, it starts on the start day.
+                        For q = If(i = CInt(mese) And j = CInt(giorno), CInt(array(0)), 1) To CInt(array1(0))
                             If q = array1(0) Then
                                 ' A record matches when any of the three sites equals the chosen
                                 ' company.
@@ -90,12 +92,10 @@ Public Class Form78
                         If i = mese1 And j = giorno1 Then
                             Exit For
                         End If
-                        ' Here month 1 is written in this step, and Next carries on from month 2.
-                        i = 1
+                        ' As in the branch above, Next raises i to 1, so month 1 of the next year
+                        ' also meets the end test.
+                        i = 0
                         j = j + 1
-                        For q = 1 To 31
-                            data = data & "(giorno = '" & q & "' and mese = '" & i & "' and anno = '" & j & "' and (loc1 = '" & azienda & "' or loc2 = '" & azienda & "' or loc3 = '" & azienda & "')) or "
-                        Next
                     End If
 
                 Next
