@@ -19,11 +19,18 @@ Public Class SampleForm
     End Sub
 
     ''' <summary>
-    ''' "Stampa": the preview first; its print button sends the pages to the printer.
+    ''' "Stampa": the preview first, then the print when the user confirms it (Mono's preview
+    ''' window has no working print button).
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         PrintDocument1.DefaultPageSettings.Landscape = orrizontale
+        ' Mono's preview leaves its own controller on the document; the printer's goes back.
+        Dim stampante As PrintController = PrintDocument1.PrintController
         PrintPreviewDialog1.ShowDialog()
+        PrintDocument1.PrintController = stampante
+        If MsgBox("Stampare la tabella?", vbYesNo) = MsgBoxResult.Yes Then
+            PrintDocument1.Print()
+        End If
     End Sub
 
     ''' <summary>
@@ -45,14 +52,23 @@ Public Class SampleForm
     ''' when together they are wider than the page, widths and font shrink by the same factor.
     ''' </summary>
     Friend Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        Dim area As Rectangle = e.MarginBounds
         Dim g As Graphics = e.Graphics
+        ' Page bounds come in hundredths of an inch, and a column's screen pixels count as
+        ' hundredths of an inch too. Mono's printer Graphics places text in points whatever the
+        ' page unit, so on paper everything is drawn in points (0.72 per hundredth of an inch);
+        ' the preview keeps the default unit, in which text and lines already agree.
+        Dim k As Single = 1
+        If Not PrintDocument1.PrintController.IsPreview Then
+            g.PageUnit = GraphicsUnit.Point
+            k = 0.72F
+        End If
+        Dim area As New RectangleF(e.MarginBounds.X * k, e.MarginBounds.Y * k, e.MarginBounds.Width * k, e.MarginBounds.Height * k)
         Dim colonne As New List(Of DataGridViewColumn)
-        Dim larghezza As Integer = 0
+        Dim larghezza As Single = 0
         For Each colonna As DataGridViewColumn In dataGridView.Columns
             If colonna.Visible Then
                 colonne.Add(colonna)
-                larghezza += colonna.Width
+                larghezza += colonna.Width * k
             End If
         Next
         colonne.Sort(Function(a, b) a.DisplayIndex.CompareTo(b.DisplayIndex))
@@ -61,9 +77,6 @@ Public Class SampleForm
             scala = area.Width / larghezza
         End If
 
-        Dim formato As New StringFormat(StringFormatFlags.NoWrap)
-        formato.LineAlignment = StringAlignment.Center
-        formato.Trimming = StringTrimming.EllipsisCharacter
         Dim carattere As New Font(dataGridView.Font.FontFamily, Math.Max(dataGridView.Font.Size * scala, 4))
         Dim grassetto As New Font(carattere, FontStyle.Bold)
         Dim altezza As Single = carattere.GetHeight(g) + 4
@@ -71,18 +84,17 @@ Public Class SampleForm
 
         If rigaStampa = 0 And TextBox2.Text <> "" Then
             Dim titolo As New Font(dataGridView.Font.FontFamily, 12, FontStyle.Bold)
-            Dim dimensione As SizeF = g.MeasureString(TextBox2.Text, titolo, area.Width)
-            g.DrawString(TextBox2.Text, titolo, Brushes.Black, New RectangleF(area.Left, y, area.Width, dimensione.Height))
-            y += dimensione.Height + 10
+            g.DrawString(TextBox2.Text, titolo, Brushes.Black, area.Left, y)
+            y += g.MeasureString(TextBox2.Text, titolo).Height + 10
             titolo.Dispose()
         End If
 
         Dim x As Single = area.Left
         For Each colonna As DataGridViewColumn In colonne
-            Dim cella As New RectangleF(x, y, colonna.Width * scala, altezza)
+            Dim cella As New RectangleF(x, y, colonna.Width * k * scala, altezza)
             g.FillRectangle(Brushes.LightGray, cella)
             g.DrawRectangle(Pens.Black, cella.X, cella.Y, cella.Width, cella.Height)
-            g.DrawString(colonna.HeaderText, grassetto, Brushes.Black, cella, formato)
+            scriviCella(g, colonna.HeaderText, grassetto, Brushes.Black, cella)
             x += cella.Width
         Next
         y += altezza
@@ -96,7 +108,7 @@ Public Class SampleForm
             Dim riga As DataGridViewRow = dataGridView.Rows(rigaStampa)
             x = area.Left
             For Each colonna As DataGridViewColumn In colonne
-                Dim cella As New RectangleF(x, y, colonna.Width * scala, altezza)
+                Dim cella As New RectangleF(x, y, colonna.Width * k * scala, altezza)
                 g.DrawRectangle(Pens.Black, cella.X, cella.Y, cella.Width, cella.Height)
                 ' Form82 colours some cells' text; the others print black.
                 Dim colore As Color = riga.Cells(colonna.Index).Style.ForeColor
@@ -104,7 +116,7 @@ Public Class SampleForm
                     colore = Color.Black
                 End If
                 Using pennello As New SolidBrush(colore)
-                    g.DrawString(Convert.ToString(riga.Cells(colonna.Index).FormattedValue), carattere, pennello, cella, formato)
+                    scriviCella(g, Convert.ToString(riga.Cells(colonna.Index).FormattedValue), carattere, pennello, cella)
                 End Using
                 x += cella.Width
             Next
@@ -114,7 +126,18 @@ Public Class SampleForm
 
         carattere.Dispose()
         grassetto.Dispose()
-        formato.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the text in the cell, cut to the cell's width. It is drawn from a point, not in a
+    ''' layout rectangle: on Mono's printer Graphics a layout rectangle clips in the wrong units
+    ''' and the text is lost.
+    ''' </summary>
+    Private Sub scriviCella(ByVal g As Graphics, ByVal testo As String, ByVal carattere As Font, ByVal pennello As Brush, ByVal cella As RectangleF)
+        Do While testo <> "" AndAlso g.MeasureString(testo, carattere).Width > cella.Width
+            testo = testo.Substring(0, testo.Length - 1)
+        Loop
+        g.DrawString(testo, carattere, pennello, cella.X, cella.Y + 2)
     End Sub
 
 End Class

@@ -49,6 +49,7 @@ Public Class StampaEsportaTest
             ' Wider than the page: columns and font shrink to the margins.
             sf.dataGridView.Columns(0).Width = 300
             sf.dataGridView.Columns(1).Width = 300
+            sf.PrintDocument1.PrintController = New PreviewPrintController()
             Dim pagine As New List(Of Bitmap)
             Dim altra As Boolean = True
             Do While altra And pagine.Count < 20
