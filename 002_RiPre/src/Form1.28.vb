@@ -529,7 +529,7 @@ fine:
 
     End Sub
 
-    Private Function SelezionaParametri(ByVal sql As String, ByVal ParamArray parametri() As Object) As DataSet
+    Friend Function SelezionaParametri(ByVal sql As String, ByVal ParamArray parametri() As Object) As DataSet
         Dim ds As New DataSet
         ' A new connection is made for each call. Fill opens and closes it by itself.
         Using con As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
@@ -545,7 +545,7 @@ fine:
         Return ds
     End Function
 
-    Private Sub AggiornaParametri(ByVal sql As String, ByVal ParamArray parametri() As Object)
+    Friend Sub AggiornaParametri(ByVal sql As String, ByVal ParamArray parametri() As Object)
         Using con As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
             ' This opens explicitly because ExecuteNonQuery needs an open connection.
             con.Open()
