@@ -25,6 +25,16 @@ Public Class Ambiente
         RiPre.My.MyProject.Forms.Form1.PercorsoDatabase = Database
     End Sub
 
+    ''' <summary>
+    ''' The main window, shown: its Load runs the start-up upgrade on the test database.
+    ''' </summary>
+    Public Function Principale() As RiPre.Form1
+        Dim finestra = RiPre.My.MyProject.Forms.Form1
+        finestra.Show()
+        Application.DoEvents()
+        Return finestra
+    End Function
+
     Public Function Righe(ByVal sql As String) As DataRowCollection
         Return RiPre.GestioneDB.Seleziona(sql, Database).Tables(0).Rows
     End Function
