@@ -240,4 +240,37 @@ Public Class CartellinoTest
         End Using
     End Sub
 
+    <Fact>
+    Public Sub IlLavoratoreSceltoNellElencoRiempieECaricaIlCartellino()
+        Using amb As New Ambiente()
+            Try
+                Dim principale = amb.Principale()
+                Anagrafica(amb)
+                principale.pivaSel = "01234567890"
+                Dim cartellino = RiPre.My.MyProject.Forms.Form10
+                cartellino.Show()
+                cartellino.ComboBox4.Text = "03"
+                cartellino.ComboBox5.Text = "2024"
+                cartellino.Button1.PerformClick()
+                Dim elenco = RiPre.My.MyProject.Forms.Form8
+                Assert.Equal("1", elenco.TextBox6.Text)
+                Dim riga = elenco.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(1).Value.ToString = "Verdi")
+                elenco.DataGridView1.ClearSelection()
+                riga.Selected = True
+                ' The double-click as the mouse gives it: the grid's own OnDoubleClick, which under
+                ' Mono still reads the grid after the window's handler has run.
+                elenco.DataGridView1.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing) _
+                    .Invoke(elenco.DataGridView1, {EventArgs.Empty})
+                Application.DoEvents()
+                Assert.False(elenco.Visible)
+                Assert.Equal({"2", "Verdi", "Luca", "1"}, {cartellino.TextBox17.Text, cartellino.TextBox13.Text, cartellino.TextBox12.Text, cartellino.TextBox18.Text})
+                Assert.Equal(31, cartellino.DataGridView1.Rows.Count)
+                Assert.Equal(31, amb.Righe("SELECT * FROM Cartellino WHERE CodDip = 2 AND Anno = 2024 AND Mese = 3").Count)
+            Finally
+                RiPre.My.MyProject.Forms.Form8 = Nothing
+                Chiudi()
+            End Try
+        End Using
+    End Sub
+
 End Class
