@@ -104,7 +104,7 @@ Partial Class Form21
         Me.Label5.Location = New System.Drawing.Point(12, 127)
         Me.Label5.Name = "Label5"
         Me.Label5.TabIndex = 8
-        Me.Label5.Text = "Lavoratori (Ctrl+clic per sceglierne più d'uno)"
+        Me.Label5.Text = "Lavoratori (selezionarne uno o più)"
         '
         'Button1
         '
