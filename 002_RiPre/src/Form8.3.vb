@@ -61,9 +61,9 @@ Partial Public Class Form8
 
             End Try
 
-            ' The window is closed once the double-click is over: Mono's grid still reads itself
-            ' after this handler.
-            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            ' The window is closed before Form10 gets focus, so focus goes back to the calling
+            ' form.
+            Me.Close()
             Form10.Focus()
         ElseIf TextBox6.Text = "2" Then
             Form14.TextBox4.Text = DataGridView1.SelectedRows.Item(0).Cells(0).Value.ToString()
@@ -71,8 +71,7 @@ Partial Public Class Form8
             Form14.TextBox5.Text = DataGridView1.SelectedRows.Item(0).Cells(8).Value.ToString()
 
             Form14.TextBox7.Text = DataGridView1.SelectedRows.Item(0).Cells(1).Value.ToString() & " " & DataGridView1.SelectedRows.Item(0).Cells(2).Value.ToString()
-            ' Closed once the double-click is over: Mono's grid still reads itself after this handler.
-            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            Me.Close()
             Form14.Focus()
 
 

@@ -255,12 +255,7 @@ Public Class CartellinoTest
                 Dim elenco = RiPre.My.MyProject.Forms.Form8
                 Assert.Equal("1", elenco.TextBox6.Text)
                 Dim riga = elenco.DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(1).Value.ToString = "Verdi")
-                elenco.DataGridView1.ClearSelection()
-                riga.Selected = True
-                ' The double-click as the mouse gives it: the grid's own OnDoubleClick, which under
-                ' Mono still reads the grid after the window's handler has run.
-                elenco.DataGridView1.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing) _
-                    .Invoke(elenco.DataGridView1, {EventArgs.Empty})
+                DoppioClic(elenco.DataGridView1, riga.Index)
                 Application.DoEvents()
                 Assert.False(elenco.Visible)
                 Assert.Equal({"2", "Verdi", "Luca", "1"}, {cartellino.TextBox17.Text, cartellino.TextBox13.Text, cartellino.TextBox12.Text, cartellino.TextBox18.Text})
