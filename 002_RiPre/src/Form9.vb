@@ -1,12 +1,15 @@
 Public Class Form9
 
+    ' The table this window keeps: Festivi, or FestiviCalnorix in Form87.
+    Protected Tabella As String = "Festivi"
+
     Private Sub Form9_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         caricafestivi()
     End Sub
 
     Sub caricafestivi()
         Try
-            Dim ds As DataSet = GestioneDB.Seleziona("SELECT ID, Giorno, Mese FROM Festivi ORDER BY Mese, Giorno", Form1.PercorsoDatabase, "")
+            Dim ds As DataSet = GestioneDB.Seleziona("SELECT ID, Giorno, Mese FROM " & Tabella & " ORDER BY Mese, Giorno", Form1.PercorsoDatabase, "")
             DataGridView1.DataSource = ds.Tables(0)
             DataGridView1.AutoResizeColumns()
         Catch ex As Exception
@@ -31,7 +34,7 @@ Public Class Form9
         End If
         If MsgBox("Confermi la cancellazione?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
-                Form1.AggiornaParametri("DELETE FROM Festivi WHERE ID = @id", "@id", TextBox1.Text)
+                Form1.AggiornaParametri("DELETE FROM " & Tabella & " WHERE ID = @id", "@id", TextBox1.Text)
                 pulisci()
                 caricafestivi()
             Catch ex As Exception
@@ -49,9 +52,9 @@ Public Class Form9
         End If
         Try
             If TextBox1.Text = "" Then
-                Form1.AggiornaParametri("INSERT INTO Festivi (Giorno, Mese) VALUES (@giorno, @mese)", "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text))
+                Form1.AggiornaParametri("INSERT INTO " & Tabella & " (Giorno, Mese) VALUES (@giorno, @mese)", "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text))
             Else
-                Form1.AggiornaParametri("UPDATE Festivi SET Giorno = @giorno, Mese = @mese WHERE ID = @id", "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text), "@id", TextBox1.Text)
+                Form1.AggiornaParametri("UPDATE " & Tabella & " SET Giorno = @giorno, Mese = @mese WHERE ID = @id", "@giorno", CInt(TextBox2.Text), "@mese", CInt(TextBox3.Text), "@id", TextBox1.Text)
             End If
             pulisci()
             caricafestivi()
