@@ -1,6 +1,4 @@
 Imports System.Diagnostics
-Imports System.Net
-Imports System.Net.Sockets
 
 Public Class EmailTest
 
@@ -64,33 +62,6 @@ Public Class EmailTest
                 RiPre.My.MyProject.Forms.Form10 = Nothing
             End Try
         End Using
-    End Sub
-
-    ''' <summary>
-    ''' A free port that fits Form41's Short port.
-    ''' </summary>
-    Private Shared Function PortaLibera() As Integer
-        For porta = 20000 + New Random().Next(5000) To 32000
-            Try
-                Dim l As New TcpListener(IPAddress.Loopback, porta)
-                l.Start()
-                l.Stop()
-                Return porta
-            Catch ex As SocketException
-            End Try
-        Next
-    End Function
-
-    Private Shared Sub AttendiPorta(ByVal porta As Integer)
-        For i = 1 To 100
-            Try
-                Using c As New TcpClient("127.0.0.1", porta)
-                    Return
-                End Using
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
     End Sub
 
 End Class

@@ -1,6 +1,4 @@
 Imports System.Diagnostics
-Imports System.Net
-Imports System.Net.Sockets
 
 Public Class PresenzePITest
 
@@ -37,26 +35,6 @@ Public Class PresenzePITest
                 File.Delete(Path.Combine(Application.StartupPath, "portaa.txt"))
             End Try
         End Using
-    End Sub
-
-    Private Shared Function PortaLibera() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim porta = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return porta
-    End Function
-
-    Private Shared Sub AttendiPorta(ByVal porta As Integer)
-        For i = 1 To 100
-            Try
-                Using c As New TcpClient("127.0.0.1", porta)
-                    Return
-                End Using
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
     End Sub
 
 End Class

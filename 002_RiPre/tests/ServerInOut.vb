@@ -44,14 +44,6 @@ Public Class ServerInOut
             String.Format("http://127.0.0.1:{0}/it/RepRipre.aspx", portaWeb)})
     End Sub
 
-    Private Shared Function PortaLibera() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim porta = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return porta
-    End Function
-
     Public Sub Esegui(ByVal sql As String)
         RiPre.GestioneDB.Aggiorna(sql, Database)
     End Sub
