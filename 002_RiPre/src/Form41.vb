@@ -186,6 +186,8 @@ Public Class Form41
 
             smtp = Nothing
 
+            ' Mono's MailMessage.Dispose leaves the attachment's file open: it is released here.
+            myMail.Attachments.Dispose()
             myMail.Dispose()
             myMail = Nothing
             ' The window closes only on success; on failure the button comes back for another try.

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class CartellinoTest
 
-    Private Shared Sub Anagrafica(ByVal amb As Ambiente)
+    Friend Shared Sub Anagrafica(ByVal amb As Ambiente)
         amb.Esegui("INSERT INTO Aziende (PartitaIva, Denominazione) VALUES ('01234567890', 'Rossi Srl')")
         amb.Esegui("INSERT INTO OrariLavoro (ID, inizio1, fine1, inizio2, fine2, Lu, Ma, Me, Gi, Ve, Sa, Do) VALUES " _
                    & "(1, '30/12/1899 08:00:00', '30/12/1899 12:00:00', '30/12/1899 13:00:00', '30/12/1899 17:00:00', 'x', 'x', 'x', 'x', 'x', '', '')")
@@ -16,7 +16,7 @@ Public Class CartellinoTest
     End Sub
 
     ''' <summary>The main window's start and company, then the timecard filled as its openers fill it.</summary>
-    Private Shared Function Apri(ByVal amb As Ambiente) As RiPre.Form10
+    Friend Shared Function Apri(ByVal amb As Ambiente) As RiPre.Form10
         Dim principale = amb.Principale()
         Anagrafica(amb)
         principale.pivaSel = "01234567890"
@@ -33,7 +33,7 @@ Public Class CartellinoTest
         Return cartellino
     End Function
 
-    Private Shared Sub Chiudi()
+    Friend Shared Sub Chiudi()
         RiPre.My.MyProject.Forms.Form17 = Nothing
         RiPre.My.MyProject.Forms.Form21 = Nothing
         RiPre.My.MyProject.Forms.Form10 = Nothing

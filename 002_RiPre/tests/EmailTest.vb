@@ -5,9 +5,9 @@ Public Class EmailTest
     Private ReadOnly impostazioni As String = Path.Combine(Application.StartupPath, "Impostazioniemail.txt")
 
     ''' <summary>
-    ''' Saves the e-mail settings in Form40, reads them back there, then sends an employee's
-    ''' timecard through Form41 to a local SMTP server, which receives it with its attachment, and
-    ''' the sent list records it.
+    ''' Saves the e-mail settings in Form40, reads them back there, then sends two employees'
+    ''' timecards in a row from the timecard window through Form41 to a local SMTP server, which
+    ''' receives both with their attachment, and the sent list records them.
     ''' </summary>
     <Fact>
     Public Sub SalvaImpostazioniEInviaIlCartellino()
@@ -31,35 +31,39 @@ Public Class EmailTest
                     Assert.False(riletta.CheckBox2.Checked)
                 End Using
 
-                Dim cartellino = RiPre.My.MyProject.Forms.Form10
-                cartellino.ComboBox4.Text = "03"
-                cartellino.ComboBox5.Text = "2024"
-                cartellino.TextBox13.Text = "Bianchi"
-                cartellino.TextBox12.Text = "Anna"
-                cartellino.TextBox28.Text = "anna@bianchi.example"
-                Dim allegato = Path.Combine(amb.Cartella, "Cartellino.html")
-                File.WriteAllText(allegato, "<p>marzo</p>")
-                Dim invio = RiPre.My.MyProject.Forms.Form41
-                invio.TextBox4.Text = allegato
-                invio.Show()
+                ' Two employees' timecards of one month, sent in a row from the timecard window: the
+                ' second send writes the same HTML file again.
+                Dim cartellino = CartellinoTest.Apri(amb)
                 AttendiPorta(porta)
-                invio.Button1.PerformClick()
-                Dim limite = Date.Now.AddSeconds(20)
-                While invio.Visible AndAlso Date.Now < limite
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(20)
-                End While
-                Assert.Contains("email inviata correttamente", amb.Messaggi)
+                For Each dipendente In {"1;Bianchi;Anna", "2;Verdi;Luca"}
+                    Dim campi = dipendente.Split(";"c)
+                    cartellino.TextBox17.Text = campi(0)
+                    cartellino.TextBox13.Text = campi(1)
+                    cartellino.TextBox12.Text = campi(2)
+                    cartellino.TextBox28.Text = campi(2).ToLower & "@rossi.example"
+                    cartellino.Button2.PerformClick()
+                    cartellino.Button6.PerformClick()
+                    Dim invio = RiPre.My.MyProject.Forms.Form41
+                    invio.Button1.PerformClick()
+                    Dim limite = Date.Now.AddSeconds(20)
+                    While invio.Visible AndAlso Date.Now < limite
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(20)
+                    End While
+                Next
+                Assert.Equal(2, amb.Messaggi.Where(Function(m) m = "email inviata correttamente").Count)
                 Dim inviate = amb.Righe("SELECT Nominativo, email, Mese, Anno FROM MailInviate")
-                Assert.Equal({"Bianchi Anna", "anna@bianchi.example", "3", "2024"}, inviate(0).ItemArray.Select(Function(v) v.ToString).ToArray)
+                Assert.Equal({"Bianchi Anna", "anna@rossi.example", "3", "2024"}, inviate(0).ItemArray.Select(Function(v) v.ToString).ToArray)
+                Assert.Equal("Verdi Luca", inviate(1)(0).ToString)
                 smtp.Kill()
                 Dim ricevuto = smtp.StandardOutput.ReadToEnd()
-                Assert.Contains("Subject: Cartellino 03-2024", ricevuto)
-                Assert.Contains("filename=Cartellino.html", ricevuto)
+                Assert.Equal(2, System.Text.RegularExpressions.Regex.Matches(ricevuto, "Subject: Cartellino 03-2024").Count)
+                Assert.Equal(2, System.Text.RegularExpressions.Regex.Matches(ricevuto, "filename=""Cartellino 03-2024.html""").Count)
             Finally
                 If Not smtp.HasExited Then smtp.Kill()
                 File.Delete(impostazioni)
-                RiPre.My.MyProject.Forms.Form10 = Nothing
+                File.Delete(Path.Combine(Application.StartupPath, "Cartellino 03-2024.html"))
+                CartellinoTest.Chiudi()
             End Try
         End Using
     End Sub
