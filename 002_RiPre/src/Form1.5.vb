@@ -159,10 +159,10 @@ Partial Public Class Form1
 
                     Dim prov As Date = My.Computer.FileSystem.GetDirectoryInfo(installDir).CreationTime
                     Dim caaa As Object = prov.ToString
-                    Registr.Show()
                     Registr.TextBox1.Text = timeDiff.TotalDays.ToString
                     caaa = My.Computer.FileSystem.GetDirectoryInfo("C:\").CreationTime.ToString
                     Registr.TextBox2.Text = Module1.creaCodice(CStr(caaa))
+                    Registr.ShowDialog()
                 End If
             End If
         End If

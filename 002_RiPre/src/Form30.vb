@@ -26,4 +26,11 @@ Public Class Form30
         End If
     End Sub
 
+    ''' <summary>
+    ''' Closing the window without the password ends the program, as a wrong password does.
+    ''' </summary>
+    Private Sub Form30_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If TextBox1.Text <> PasswordApertura() Then End
+    End Sub
+
 End Class

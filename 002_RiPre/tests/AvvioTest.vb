@@ -20,4 +20,21 @@ Public Class AvvioTest
         End Using
     End Sub
 
+    ''' <summary>
+    ''' With a password set, closing its window without it ends the program; so does closing the
+    ''' registration window once the trial (ten days from the folder's date) is over.
+    ''' </summary>
+    <Fact>
+    Public Sub ChiudereLaPasswordORegistrAFineProvaTerminaIlProgramma()
+        Dim cartella = CopiaProgramma()
+        Try
+            File.WriteAllText(Path.Combine(cartella, "Password.txt"), "segreto")
+            Assert.True(ChiusaFinisce(cartella, "+0d", "Password"))
+            File.Delete(Path.Combine(cartella, "Password.txt"))
+            Assert.True(ChiusaFinisce(cartella, "+20d", "Registrazione"))
+        Finally
+            Directory.Delete(cartella, True)
+        End Try
+    End Sub
+
 End Class

@@ -1,0 +1,56 @@
+Imports System.Diagnostics
+
+''' <summary>
+''' The program started as its own process, in a copy of its folder, on the tests' display; its
+''' windows are found by title (xdotool) and closed as a window manager's close box closes them.
+''' </summary>
+Module Finestre
+
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal nome As IntPtr) As IntPtr
+    Private Declare Function XInternAtom Lib "libX11.so.6" (ByVal schermo As IntPtr, ByVal nome As String, ByVal soloEsistente As Boolean) As Long
+    Private Declare Function XSendEvent Lib "libX11.so.6" (ByVal schermo As IntPtr, ByVal finestra As Long, ByVal propaga As Boolean, ByVal maschera As Long, ByVal evento() As Long) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal schermo As IntPtr) As Integer
+
+    ''' <summary>
+    ''' A new folder holding the program as it is built, with the files it ships (no database).
+    ''' </summary>
+    Function CopiaProgramma() As String
+        Dim cartella = Path.Combine(Path.GetTempPath(), "ripre-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(cartella)
+        For Each f In Directory.GetFiles(Application.StartupPath)
+            If {".dll", ".exe", ".config", ".sql"}.Contains(Path.GetExtension(f)) OrElse {"Impostazioni.txt", "sb.txt"}.Contains(Path.GetFileName(f)) Then
+                File.Copy(f, Path.Combine(cartella, Path.GetFileName(f)))
+            End If
+        Next
+        Return cartella
+    End Function
+
+    ''' <summary>
+    ''' Starts RiPre.exe in the folder with the clock moved by the given offset (faketime, e.g.
+    ''' "+20d"; file times stay real), closes the first window with the given title and tells
+    ''' whether the program then ended (twenty seconds at most).
+    ''' </summary>
+    Function ChiusaFinisce(ByVal cartella As String, ByVal orologio As String, ByVal titolo As String) As Boolean
+        Dim avvio As New ProcessStartInfo("faketime", "-f " & orologio & " mono RiPre.exe") With {.WorkingDirectory = cartella, .UseShellExecute = False}
+        avvio.EnvironmentVariables("NO_FAKE_STAT") = "1"
+        avvio.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using programma = Process.Start(avvio)
+            Dim cerca = Process.Start(New ProcessStartInfo("xdotool", "search --sync --name ^" & titolo & "$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim finestra = CLng(cerca.StandardOutput.ReadLine())
+            ' The client message WM_PROTOCOLS / WM_DELETE_WINDOW, as an XClientMessageEvent of 32-bit format.
+            Dim schermo = XOpenDisplay(IntPtr.Zero)
+            Dim evento(23) As Long
+            evento(0) = 33
+            evento(4) = finestra
+            evento(5) = XInternAtom(schermo, "WM_PROTOCOLS", False)
+            evento(6) = 32
+            evento(7) = XInternAtom(schermo, "WM_DELETE_WINDOW", False)
+            XSendEvent(schermo, finestra, False, 0, evento)
+            XCloseDisplay(schermo)
+            If programma.WaitForExit(20000) Then Return True
+            programma.Kill()
+            Return False
+        End Using
+    End Function
+
+End Module
