@@ -14,12 +14,14 @@ Public Class Form38
     End Sub
 
     ''' <summary>
-    ''' The month to fetch goes to the main window's year and month, which AggiornaElencoInOut
-    ''' sends to InOut; the report it writes (Report.csv) is then imported.
+    ''' The month to fetch goes to the main window's year and month; its InOut shifts are brought
+    ''' in (controllamensili), AggiornaElencoInOut sends it to InOut, and the report it writes
+    ''' (Report.csv) is then imported.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Form1.ComboBox2.Text = ComboBox1.Text
         Form1.ComboBox3.Text = ComboBox2.Text
+        Form1.controllamensili()
         If Form1.AggiornaElencoInOut() Then
             Me.Close()
             Form1.ReportInOutScaricatoToolStripMenuItem.PerformClick()
