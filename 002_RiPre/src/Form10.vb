@@ -267,7 +267,8 @@ Public Class Form10
     ''' Nothing else in the program writes Presenze and Riepiloghi, which the main window lists
     ''' (Form1.21.vb aggiorna). The month's rows of the employee are written again: one per kind
     ''' of hours, "ordinarie", "straordinarie" and each absence by name; in Presenze day i is in
-    ''' column [i] (column i + 5) and Tot is the month's total, in Riepiloghi Ore is the total.
+    ''' column [i] (column i + 5) and Tot is the month's total, in Riepiloghi Ore is the total and
+    ''' Maturato 0: nothing accrues hours month by month (Form86 sums both columns).
     ''' </summary>
     Private Sub scriviPresenze(ByVal tabella As DataTable, ByVal coddip As Integer, ByVal anno As Integer, ByVal mese As Integer)
         Dim dipendente As DataRow = Form1.SelezionaParametri("SELECT Azienda, Qualifica, PosInail FROM Dipendenti WHERE ID = @id", "@id", coddip).Tables(0).Rows(0)
@@ -314,8 +315,8 @@ Public Class Form10
             Next
             Form1.AggiornaParametri("INSERT INTO Presenze (CodDip, CognomeNome, Anno, Mese, RigaOre" & colonne & ", Tot, Azienda, Qualifica, PosInail) " _
                                     & "VALUES (@coddip, @nome, @anno, @mese, @tipo" & valori & ", @tot, @azienda, @qualifica, @posinail)", parametri.ToArray())
-            Form1.AggiornaParametri("INSERT INTO Riepiloghi (CognomeNome, Anno, Mese, TipoTotale, Ore, Azienda, Qualifica, PosInail) " _
-                                    & "VALUES (@nome, @anno, @mese, @tipo, @ore, @azienda, @qualifica, @posinail)", _
+            Form1.AggiornaParametri("INSERT INTO Riepiloghi (CognomeNome, Anno, Mese, TipoTotale, Ore, Azienda, Qualifica, PosInail, Maturato) " _
+                                    & "VALUES (@nome, @anno, @mese, @tipo, @ore, @azienda, @qualifica, @posinail, 0)", _
                                     "@nome", nominativo, "@anno", anno, "@mese", mese, "@tipo", tipo, "@ore", totale, _
                                     "@azienda", dipendente(0).ToString, "@qualifica", dipendente(1).ToString, "@posinail", dipendente(2).ToString)
         Next

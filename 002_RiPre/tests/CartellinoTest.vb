@@ -268,4 +268,32 @@ Public Class CartellinoTest
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ModificaTotaliAttualiSalvaIlNuovoTotaleDiUnMeseConCartellini()
+        Using amb As New Ambiente()
+            Try
+                Dim cartellino = Apri(amb)
+                amb.Esegui("UPDATE Assenze SET TotMese = 'si'")
+                cartellino.DataGridView1.Rows(5).Cells("Assenza1").Value = "Ferie"
+                cartellino.DataGridView1.Rows(5).Cells("OreAss1").Value = 8
+                cartellino.Button3.PerformClick()
+                RiPre.My.MyProject.Forms.Form1.ComboBox2.Text = "2024"
+                Dim totali = RiPre.My.MyProject.Forms.Form86
+                totali.Show()
+                totali.ComboBox1.Text = "Bianchi Anna-1"
+                totali.ComboBox2.Text = "3"
+                totali.ComboBox3.Text = "Ferie"
+                totali.TextBox1.Text = "40"
+                totali.Button1.PerformClick()
+                Assert.Contains("Dato modificato", amb.Messaggi)
+                ' 40 left now plus the 8 hours the month used: 48 available from the year's start.
+                Assert.Equal("48", amb.Righe("SELECT TotDisponibile FROM TotDisponibili WHERE CodDip = '1' AND Descrizione = 'Ferie' AND Anno = '2024'")(0)(0).ToString)
+            Finally
+                amb.Risposta = DialogResult.No
+                RiPre.My.MyProject.Forms.Form86 = Nothing
+                Chiudi()
+            End Try
+        End Using
+    End Sub
+
 End Class
