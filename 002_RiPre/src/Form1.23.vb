@@ -108,6 +108,9 @@ Partial Public Class Form1
     Private Sub QualificheToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QualificheToolStripMenuItem.Click
         Form5.Show()
     End Sub
+    Private Sub LivelliToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LivelliToolStripMenuItem.Click
+        Form96.Show()
+    End Sub
     Private Sub OrariDiLavoroToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OrariDiLavoroToolStripMenuItem1.Click
         Form6.Show()
     End Sub

@@ -265,4 +265,23 @@ Public Class LavoratoriTest
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ILivelliSalvatiNelMenuLivelliSonoOffertiDalLavoratore()
+        Using amb As New Ambiente()
+            amb.Principale().LivelliToolStripMenuItem.PerformClick()
+            Dim livelli = RiPre.My.MyProject.Forms.Form96
+            livelli.Button3.PerformClick()
+            Assert.Equal({"Compilare tutti i campi"}, amb.Messaggi)
+            For Each livello In {"3A", "B1"}
+                livelli.TextBox2.Text = livello
+                livelli.Button3.PerformClick()
+            Next
+            Clic(livelli.DataGridView1, 1)
+            livelli.Button2.PerformClick()
+            Assert.Equal("3A", amb.Righe("SELECT Descrizione FROM LivelliAlfanumerici")(0)(0))
+            RiPre.My.MyProject.Forms.Form96 = Nothing
+            Assert.Equal({"3A"}, Apri(amb).ComboBox2.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
+        End Using
+    End Sub
+
 End Class
