@@ -111,6 +111,9 @@ Partial Public Class Form1
     Private Sub LivelliToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LivelliToolStripMenuItem.Click
         Form96.Show()
     End Sub
+    Private Sub DatiSkebbyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatiSkebbyToolStripMenuItem.Click
+        Form97.Show()
+    End Sub
     Private Sub OrariDiLavoroToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OrariDiLavoroToolStripMenuItem1.Click
         Form6.Show()
     End Sub

@@ -491,23 +491,31 @@ primoExit:
             Folder1.ShowDialog()
 
             If Not Folder1.SelectedPath = "" Then
-                Dim day As String = Today.Day
-                Dim month As String = Today.Month
-                ' Zero-padding turns day 5 into "05", giving folders named BackupRiPreyyyy-mm-dd.
-                ' A second backup on the same day fails on File.Copy because the target exists,
-                ' and ends in the empty Catch with no message.
-                If day.Length = 1 Then day = "0" & day
-                If month.Length = 1 Then month = "0" & month
-                Dim destinazione As String = Folder1.SelectedPath & "\BackupRiPre" & Today.Year & "-" & month & "-" & day
-                IO.Directory.CreateDirectory(destinazione)
-                File.Copy(PercorsoDatabase, destinazione & "\Presenze.s3db")
-                File.Copy(Application.StartupPath & "\Impostazioni.txt", destinazione & "\Impostazioni.txt")
+                backupdatabase(Folder1.SelectedPath)
                 MsgBox("Backup eseguito correttamente")
 
             End If
         Catch ex As Exception
 
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Copies the database and Impostazioni.txt into cartella\BackupRiPreyyyy-mm-dd: from the
+    ''' Backup menu, and at start into the folder of autobackup.txt (Form84).
+    ''' </summary>
+    Sub backupdatabase(ByVal cartella As String)
+        Dim day As String = Today.Day
+        Dim month As String = Today.Month
+        ' Zero-padding turns day 5 into "05", giving folders named BackupRiPreyyyy-mm-dd.
+        ' A second backup on the same day fails on File.Copy because the target exists; the
+        ' menu ends in its empty Catch with no message.
+        If day.Length = 1 Then day = "0" & day
+        If month.Length = 1 Then month = "0" & month
+        Dim destinazione As String = cartella & "\BackupRiPre" & Today.Year & "-" & month & "-" & day
+        IO.Directory.CreateDirectory(destinazione)
+        File.Copy(PercorsoDatabase, destinazione & "\Presenze.s3db")
+        File.Copy(Application.StartupPath & "\Impostazioni.txt", destinazione & "\Impostazioni.txt")
     End Sub
 
     Private Sub ArchiviaDatiMesiPassatiToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ArchiviaDatiMesiPassatiToolStripMenuItem.Click

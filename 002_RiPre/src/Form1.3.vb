@@ -62,6 +62,16 @@ Partial Public Class Form1
             Catch ex As Exception
 
             End Try
+            Try
+                ' autobackup.txt (Form84) names a folder: when it exists, the database is backed up
+                ' there as Configurazione > Backup does, once a day (a second copy fails).
+                Dim objReader As New System.IO.StreamReader(Application.StartupPath & "\autobackup.txt")
+                Dim cartellabackup As String = objReader.ReadLine()
+                objReader.Close()
+                If System.IO.Directory.Exists(cartellabackup) Then backupdatabase(cartellabackup)
+            Catch ex As Exception
+
+            End Try
             ' The Italian culture must be set before the CDate, CInt and CDbl conversions below,
             ' which parse day/month and decimal-comma text.
             Dim culter As New CultureInfo("it-IT")

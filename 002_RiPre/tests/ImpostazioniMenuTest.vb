@@ -223,4 +223,47 @@ Public Class ImpostazioniMenuTest
         End Using
     End Sub
 
+    <Fact>
+    Public Sub IDatiSkebbySalvatiSonoLettiAlProssimoAvvio()
+        Using amb As New Ambiente()
+            Dim skebby = Path.Combine(Application.StartupPath, "skebby.txt")
+            Try
+                Dim principale = Avvia(amb)
+                principale.DatiSkebbyToolStripMenuItem.PerformClick()
+                Dim finestra = RiPre.My.MyProject.Forms.Form97
+                finestra.TextBox1.Text = "utente"
+                finestra.TextBox2.Text = "segreta"
+                finestra.TextBox3.Text = "18:30"
+                finestra.Button1.PerformClick()
+                Assert.Equal({"utente", "segreta", "18:30"}, File.ReadAllLines(skebby))
+                Assert.Equal("segreta", principale.passwordskebby)
+                Avvia(amb).DatiSkebbyToolStripMenuItem.PerformClick()
+                Assert.Equal("18:30", RiPre.My.MyProject.Forms.Form97.TextBox3.Text)
+                RiPre.My.MyProject.Forms.Form97 = Nothing
+            Finally
+                File.Delete(skebby)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IlBackupAutomaticoSiFaAllAvvioNellaCartellaScelta()
+        Using amb As New Ambiente()
+            Dim autobackup = Path.Combine(Application.StartupPath, "autobackup.txt")
+            Try
+                Avvia(amb).AutoBackuoDBToolStripMenuItem.PerformClick()
+                amb.Scegli(amb.Cartella)
+                RiPre.My.MyProject.Forms.Form84.Button1.PerformClick()
+                Dim copia = Path.Combine(amb.Cartella, "BackupRiPre" & Today.ToString("yyyy-MM-dd"))
+                Assert.False(Directory.Exists(copia))
+                Avvia(amb)
+                Assert.True(File.Exists(Path.Combine(copia, "Presenze.s3db")))
+                Assert.True(File.Exists(Path.Combine(copia, "Impostazioni.txt")))
+                RiPre.My.MyProject.Forms.Form84 = Nothing
+            Finally
+                File.Delete(autobackup)
+            End Try
+        End Using
+    End Sub
+
 End Class
