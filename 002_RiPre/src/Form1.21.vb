@@ -497,7 +497,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
+    Friend Sub ComboBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
 
         ' The tab switch is skipped for these options. The summary and inconsistency grids are
         ' reloaded after aggiorna.

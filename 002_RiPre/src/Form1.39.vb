@@ -47,6 +47,17 @@ Partial Public Class Form1
         SampleForm.Focus()
     End Sub
 
+    ' "Esporta commesse": the month's Commesse rows (Form50) of the company chosen, handed as Button5 hands its grid.
+    Private Sub EsportaCommesseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EsportaCommesseToolStripMenuItem.Click
+        SampleForm.TextBox2.Text = "Commesse " & ComboBox3.Text & "/" & ComboBox2.Text
+        SampleForm.Show()
+        SampleForm.dataGridView.DataSource = SelezionaParametri("SELECT ID, CodDip, CognomeNome, Anno, Mese, Giorno, Descrizione, inizio, fine, TotaleOre FROM [Commesse] " _
+            & "WHERE Anno = @anno AND Mese = @mese AND CodDip IN (SELECT ID FROM [Dipendenti] WHERE Azienda = @azienda) ORDER BY CognomeNome, Giorno, inizio", _
+            "@anno", ComboBox2.Text, "@mese", ComboBox3.Text, "@azienda", pivaSel).Tables(0)
+        SampleForm.dataGridView.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
+        SampleForm.Focus()
+    End Sub
+
     ' "Riepilogo assenze" (welleromessina): the July-June absence summary.
     Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click
         Form74.Show()

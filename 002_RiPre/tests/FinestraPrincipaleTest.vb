@@ -70,4 +70,43 @@ Public Class FinestraPrincipaleTest
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EsportaCommessePassaLeCommesseDelMeseEDellAziendaAllaFinestraDiStampa()
+        Using amb As New Ambiente()
+            Dim principale = ImportazioniTest.Apri(amb)
+            amb.Esegui("INSERT INTO Commesse (CodDip, CognomeNome, Anno, Mese, Giorno, Descrizione, inizio, fine, TotaleOre) VALUES " _
+                       & "(1, 'Rossi Mario', 2024, 3, 4, 'Cantiere A', '08:00', '12:00', 4), (1, 'Rossi Mario', 2024, 4, 2, 'Cantiere B', '08:00', '12:00', 4), " _
+                       & "(9, 'Altra Ditta', 2024, 3, 4, 'Cantiere C', '08:00', '12:00', 4)")
+            principale.EsportaCommesseToolStripMenuItem.PerformClick()
+            Dim stampa = RiPre.My.MyProject.Forms.SampleForm
+            Assert.Equal("Commesse 03/2024", stampa.TextBox2.Text)
+            Assert.Equal({"Cantiere A"}, CType(stampa.dataGridView.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("Descrizione").ToString).ToArray)
+            stampa.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancellazioneDatiCancellaIlMeseDopoLaConfermaERicaricaLeGriglie()
+        Using amb As New Ambiente()
+            Dim principale = ImportazioniTest.Apri(amb)
+            amb.Esegui("INSERT INTO Riepiloghi (CognomeNome, Anno, Mese, TipoTotale, Ore, Azienda) VALUES " _
+                       & "('Rossi Mario', 2024, 3, 'ordinarie', 8, '01234567890'), ('Rossi Mario', 2024, 4, 'ordinarie', 8, '01234567890')")
+            principale.ComboBox3.Text = "04"
+            principale.ComboBox3.Text = "03"
+            Assert.Equal(1, principale.DataGridView3.Rows.Count)
+            principale.CancellazioneDatiToolStripMenuItem.PerformClick()
+            Dim finestra = RiPre.My.MyProject.Forms.Form52
+            Assert.Contains("03/2024", finestra.Label1.Text)
+            amb.Risposta = DialogResult.No
+            finestra.Button1.PerformClick()
+            Assert.Equal(2, amb.Righe("SELECT * FROM Riepiloghi").Count)
+            amb.Risposta = DialogResult.Yes
+            finestra.Button1.PerformClick()
+            Assert.Equal("4", amb.Righe("SELECT Mese FROM Riepiloghi")(0)(0).ToString)
+            Assert.Equal(1, amb.Righe("SELECT * FROM Riepiloghi").Count)
+            Assert.Equal(0, principale.DataGridView3.Rows.Count)
+            finestra.Close()
+        End Using
+    End Sub
+
 End Class
