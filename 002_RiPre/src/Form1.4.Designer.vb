@@ -1318,7 +1318,7 @@ Partial Public Class Form1
         Me.Button19.Name = "Button19"
         Me.Button19.Size = New System.Drawing.Size(130, 25)
         Me.Button19.TabIndex = 8
-        Me.Button19.Text = "Stampa giorno"
+        Me.Button19.Text = "Button19"
         Me.Button19.UseVisualStyleBackColor = True
         '
         'DataGridView7
@@ -1769,7 +1769,7 @@ Partial Public Class Form1
         Me.Button21.Name = "Button21"
         Me.Button21.Size = New System.Drawing.Size(135, 26)
         Me.Button21.TabIndex = 43
-        Me.Button21.Text = "Salva giornata"
+        Me.Button21.Text = "Button21"
         Me.Button21.UseVisualStyleBackColor = True
         '
         'Button14
@@ -2015,7 +2015,7 @@ Partial Public Class Form1
         Me.Button30.Name = "Button30"
         Me.Button30.Size = New System.Drawing.Size(120, 24)
         Me.Button30.TabIndex = 0
-        Me.Button30.Text = "Carica mese"
+        Me.Button30.Text = "Button30"
         Me.Button30.UseVisualStyleBackColor = True
         '
         'Button31
@@ -2024,7 +2024,7 @@ Partial Public Class Form1
         Me.Button31.Name = "Button31"
         Me.Button31.Size = New System.Drawing.Size(120, 24)
         Me.Button31.TabIndex = 1
-        Me.Button31.Text = "Straordinari fissi"
+        Me.Button31.Text = "Button31"
         Me.Button31.UseVisualStyleBackColor = True
         '
         'Button32
@@ -2033,7 +2033,7 @@ Partial Public Class Form1
         Me.Button32.Name = "Button32"
         Me.Button32.Size = New System.Drawing.Size(120, 24)
         Me.Button32.TabIndex = 2
-        Me.Button32.Text = "Trasferte"
+        Me.Button32.Text = "Button32"
         Me.Button32.UseVisualStyleBackColor = True
         '
         'Button33
@@ -2042,7 +2042,7 @@ Partial Public Class Form1
         Me.Button33.Name = "Button33"
         Me.Button33.Size = New System.Drawing.Size(120, 24)
         Me.Button33.TabIndex = 3
-        Me.Button33.Text = "Pernottamenti"
+        Me.Button33.Text = "Button33"
         Me.Button33.UseVisualStyleBackColor = True
         '
         'Button34
@@ -2051,7 +2051,7 @@ Partial Public Class Form1
         Me.Button34.Name = "Button34"
         Me.Button34.Size = New System.Drawing.Size(120, 24)
         Me.Button34.TabIndex = 4
-        Me.Button34.Text = "Esporta"
+        Me.Button34.Text = "Button34"
         Me.Button34.UseVisualStyleBackColor = True
         '
         'Button35
@@ -2060,7 +2060,7 @@ Partial Public Class Form1
         Me.Button35.Name = "Button35"
         Me.Button35.Size = New System.Drawing.Size(120, 24)
         Me.Button35.TabIndex = 5
-        Me.Button35.Text = "Aggiorna"
+        Me.Button35.Text = "Button35"
         Me.Button35.UseVisualStyleBackColor = True
         '
         'DataGridView13
