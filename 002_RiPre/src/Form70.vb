@@ -170,8 +170,8 @@ Public Class Form70
                 Dim row(3 + sede.Length - 1) As String
                 row(0) = dsDip.Tables(0).Rows(i).Item(0).ToString
                 row(1) = dsDip.Tables(0).Rows(i).Item(1).ToString + " " + dsDip.Tables(0).Rows(i).Item(2).ToString
-                row(2) = ComboBox1.Text
-                row(3) = ComboBox2.Text
+                row(2) = ComboBox2.Text
+                row(3) = ComboBox1.Text
                 ' Stops at sede.Length - 2 to skip the trailing empty entry. Decimal Math.Round
                 ' rounds halves to even, so 1.125 shows as 1.12.
                 For x = 0 To sede.Length - 2

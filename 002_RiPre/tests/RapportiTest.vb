@@ -71,7 +71,7 @@ Public Class RapportiTest
             Dim f = RiPre.My.MyProject.Forms.Form70
             f.Show()
             f.Button1.PerformClick()
-            Assert.Equal({"1|Rossi Mario|01|2026|11|6"}, Righe(f.DataGridView1))
+            Assert.Equal({"1|Rossi Mario|2026|01|11|6"}, Righe(f.DataGridView1))
             Assert.Equal("SEDEA", f.DataGridView1.Columns(4).HeaderText)
             f.Button2.PerformClick()
             AlloStampaCome(f.DataGridView1)
