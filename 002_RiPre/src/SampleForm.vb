@@ -53,10 +53,11 @@ Public Class SampleForm
     ''' </summary>
     Friend Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim g As Graphics = e.Graphics
-        ' Page bounds come in hundredths of an inch, and a column's screen pixels count as
-        ' hundredths of an inch too. Mono's printer Graphics places text in points whatever the
-        ' page unit, so on paper everything is drawn in points (0.72 per hundredth of an inch);
-        ' the preview keeps the default unit, in which text and lines already agree.
+        ' Page bounds come in hundredths of an inch. Mono's printer Graphics places and sizes
+        ' text in points whatever the page unit, a point for each pixel it has on screen: on
+        ' paper everything is drawn in points (0.72 per hundredth of an inch) and a column keeps
+        ' a point for each pixel of its screen width, so its values fit as on screen; the
+        ' preview keeps the default unit, in which text and lines already agree.
         Dim k As Single = 1
         If Not PrintDocument1.PrintController.IsPreview Then
             g.PageUnit = GraphicsUnit.Point
@@ -68,7 +69,7 @@ Public Class SampleForm
         For Each colonna As DataGridViewColumn In dataGridView.Columns
             If colonna.Visible Then
                 colonne.Add(colonna)
-                larghezza += colonna.Width * k
+                larghezza += colonna.Width
             End If
         Next
         colonne.Sort(Function(a, b) a.DisplayIndex.CompareTo(b.DisplayIndex))
@@ -91,7 +92,7 @@ Public Class SampleForm
 
         Dim x As Single = area.Left
         For Each colonna As DataGridViewColumn In colonne
-            Dim cella As New RectangleF(x, y, colonna.Width * k * scala, altezza)
+            Dim cella As New RectangleF(x, y, colonna.Width * scala, altezza)
             g.FillRectangle(Brushes.LightGray, cella)
             g.DrawRectangle(Pens.Black, cella.X, cella.Y, cella.Width, cella.Height)
             scriviCella(g, colonna.HeaderText, grassetto, Brushes.Black, cella)
@@ -108,7 +109,7 @@ Public Class SampleForm
             Dim riga As DataGridViewRow = dataGridView.Rows(rigaStampa)
             x = area.Left
             For Each colonna As DataGridViewColumn In colonne
-                Dim cella As New RectangleF(x, y, colonna.Width * k * scala, altezza)
+                Dim cella As New RectangleF(x, y, colonna.Width * scala, altezza)
                 g.DrawRectangle(Pens.Black, cella.X, cella.Y, cella.Width, cella.Height)
                 ' Form82 colours some cells' text; the others print black.
                 Dim colore As Color = riga.Cells(colonna.Index).Style.ForeColor

@@ -42,6 +42,29 @@ Public Class StampaEsportaTest
         Return False
     End Function
 
+    ''' <summary>
+    ''' One page drawn on a 400 x 500 bitmap within margins of 20. At 72 dpi, as on the printer,
+    ''' a point is a pixel and so is a unit of the text.
+    ''' </summary>
+    Private Shared Function Pagina(ByVal sf As RiPre.SampleForm, ByRef altra As Boolean) As Bitmap
+        Dim foglio As New Bitmap(400, 500)
+        foglio.SetResolution(72, 72)
+        Using g = Graphics.FromImage(foglio)
+            g.Clear(Color.White)
+            Dim e As New PrintPageEventArgs(g, New Rectangle(20, 20, 360, 460), New Rectangle(0, 0, 400, 500), Nothing)
+            sf.PrintDocument1_PrintPage(sf.PrintDocument1, e)
+            altra = e.HasMorePages
+        End Using
+        Return foglio
+    End Function
+
+    ''' <summary>Width of what is drawn in the colour (or lighter shades of it).</summary>
+    Private Shared Function Inchiostro(ByVal foglio As Bitmap, ByVal colore As Color) As Integer
+        Dim xs = (From x In Enumerable.Range(0, foglio.Width) From y In Enumerable.Range(0, foglio.Height)
+                  Let c = foglio.GetPixel(x, y) Where c.GetSaturation() > 0 And c.GetHue() = colore.GetHue() Select x).ToList()
+        Return If(xs.Count = 0, 0, xs.Max() - xs.Min() + 1)
+    End Function
+
     <Fact>
     Public Sub LaStampaMetteTitoloIntestazioniERigheSuPiuPagineEntroIMargini()
         Using amb As New Ambiente()
@@ -53,20 +76,43 @@ Public Class StampaEsportaTest
             Dim pagine As New List(Of Bitmap)
             Dim altra As Boolean = True
             Do While altra And pagine.Count < 20
-                Dim pagina As New Bitmap(400, 500)
-                Using g = Graphics.FromImage(pagina)
-                    g.Clear(Color.White)
-                    Dim e As New PrintPageEventArgs(g, New Rectangle(20, 20, 360, 460), New Rectangle(0, 0, 400, 500), Nothing)
-                    sf.PrintDocument1_PrintPage(sf.PrintDocument1, e)
-                    altra = e.HasMorePages
-                End Using
-                pagine.Add(pagina)
+                pagine.Add(Pagina(sf, altra))
             Loop
             Assert.InRange(pagine.Count, 2, 10)
             ' The title opens the first page only; nothing is drawn outside the margins.
             Assert.True(Disegnato(pagine(0), New Rectangle(20, 20, 360, 10)))
             Assert.False(Disegnato(pagine(0), New Rectangle(382, 0, 18, 500)))
             Assert.False(Disegnato(pagine(0), New Rectangle(0, 482, 400, 18)))
+            RiPre.My.MyProject.Forms.SampleForm = Nothing
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SullaCartaOgniValoreSiStampaIntero()
+        Using amb As New Ambiente()
+            Dim sf = Anteprima("", 2)
+            sf.dataGridView.Columns.Add("Anno", "Anno")
+            sf.dataGridView.Rows(0).SetValues("Sede Nord", "150,5", "2026")
+            ' Columns as wide as the grid makes them, as the reports do; a colour for each value.
+            sf.dataGridView.AutoResizeColumns()
+            Dim colori = {Color.Red, Color.Blue, Color.Lime}
+            For i = 0 To 2
+                sf.dataGridView.Rows(0).Cells(i).Style.ForeColor = colori(i)
+            Next
+            sf.PrintDocument1.PrintController = New StandardPrintController()
+            Dim foglio = Pagina(sf, False)
+            Dim carattere As New Font(sf.dataGridView.Font.FontFamily, sf.dataGridView.Font.Size)
+            For i = 0 To 2
+                ' As wide as the value drawn whole on its own.
+                Dim solo As New Bitmap(200, 50)
+                Using g = Graphics.FromImage(solo)
+                    g.Clear(Color.White)
+                    Using pennello As New SolidBrush(colori(i))
+                        g.DrawString(sf.dataGridView.Rows(0).Cells(i).Value, carattere, pennello, 0, 0)
+                    End Using
+                End Using
+                Assert.InRange(Inchiostro(foglio, colori(i)), Inchiostro(solo, colori(i)) - 1, 200)
+            Next
             RiPre.My.MyProject.Forms.SampleForm = Nothing
         End Using
     End Sub
