@@ -27,7 +27,7 @@ Module Finestre
 
     ''' <summary>
     ''' Starts RiPre.exe in the folder with the clock moved by the given offset (faketime, e.g.
-    ''' "+20d"; file times stay real), closes the first window with the given title and tells
+    ''' "+20d"; file times stay real), closes the visible window with the given title and tells
     ''' whether the program then ended (twenty seconds at most).
     ''' </summary>
     Function ChiusaFinisce(ByVal cartella As String, ByVal orologio As String, ByVal titolo As String) As Boolean
@@ -35,19 +35,25 @@ Module Finestre
         avvio.EnvironmentVariables("NO_FAKE_STAT") = "1"
         avvio.EnvironmentVariables("MONO_IOMAP") = "all"
         Using programma = Process.Start(avvio)
-            Dim cerca = Process.Start(New ProcessStartInfo("xdotool", "search --sync --name ^" & titolo & "$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim finestra = CLng(cerca.StandardOutput.ReadLine())
-            ' The client message WM_PROTOCOLS / WM_DELETE_WINDOW, as an XClientMessageEvent of 32-bit format.
-            Dim schermo = XOpenDisplay(IntPtr.Zero)
-            Dim evento(23) As Long
-            evento(0) = 33
-            evento(4) = finestra
-            evento(5) = XInternAtom(schermo, "WM_PROTOCOLS", False)
-            evento(6) = 32
-            evento(7) = XInternAtom(schermo, "WM_DELETE_WINDOW", False)
-            XSendEvent(schermo, finestra, False, 0, evento)
-            XCloseDisplay(schermo)
-            If programma.WaitForExit(20000) Then Return True
+            Dim cerca = Process.Start(New ProcessStartInfo("xdotool", "search --sync --onlyvisible --name ^" & titolo & "$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            ' The form and its controls of that title (a label may share it): each is sent the message.
+            Dim finestre = cerca.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(riga) CLng(riga)).ToList()
+            ' The client message WM_PROTOCOLS / WM_DELETE_WINDOW, as an XClientMessageEvent of 32-bit
+            ' format; sent again each second, as a user clicks again on a window not yet ready.
+            For volta = 1 To 20
+                Dim schermo = XOpenDisplay(IntPtr.Zero)
+                For Each finestra In finestre
+                    Dim evento(23) As Long
+                    evento(0) = 33
+                    evento(4) = finestra
+                    evento(5) = XInternAtom(schermo, "WM_PROTOCOLS", False)
+                    evento(6) = 32
+                    evento(7) = XInternAtom(schermo, "WM_DELETE_WINDOW", False)
+                    XSendEvent(schermo, finestra, False, 0, evento)
+                Next
+                XCloseDisplay(schermo)
+                If programma.WaitForExit(1000) Then Return True
+            Next
             programma.Kill()
             Return False
         End Using
