@@ -7,7 +7,8 @@ Partial Public Class Form8
     Private Sub aggiorna()
         If Form1.pivaSel = "" Then
             MsgBox("Nessuna azienda selezionata nella finestra principale")
-            Me.Close()
+            ' From Load the window has no handle yet: closing it there would dispose it under Show, so it closes once shown.
+            If IsHandleCreated Then Me.Close() Else AddHandler Me.Shown, Sub() Me.Close()
         Else
 
         End If

@@ -51,6 +51,21 @@ Public Class LavoratoriTest
         f.Button3.PerformClick()
     End Sub
 
+    ' With no company chosen the menu's window says so and closes, and the program goes on.
+    <Fact>
+    Public Sub SenzaAziendaLaFinestraAvvisaESiChiude()
+        Using amb As New Ambiente()
+            Dim principale = amb.Principale()
+            principale.InserimentoModificaDatiToolStripMenuItem.PerformClick()
+            For i = 1 To 10
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Next
+            Assert.Contains("Nessuna azienda selezionata nella finestra principale", amb.Messaggi)
+            Assert.False(Application.OpenForms.OfType(Of RiPre.Form8).Any(Function(f) f.Visible))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub NuovoESalvaInserisceIlLavoratore()
         Using amb As New Ambiente()
