@@ -101,18 +101,22 @@ Public Class StampaEsportaTest
             Next
             sf.PrintDocument1.PrintController = New StandardPrintController()
             Dim foglio = Pagina(sf, False)
-            Dim carattere As New Font(sf.dataGridView.Font.FontFamily, sf.dataGridView.Font.Size)
-            For i = 0 To 2
-                ' As wide as the value drawn whole on its own.
-                Dim solo As New Bitmap(200, 50)
-                Using g = Graphics.FromImage(solo)
-                    g.Clear(Color.White)
-                    Using pennello As New SolidBrush(colori(i))
-                        g.DrawString(sf.dataGridView.Rows(0).Cells(i).Value, carattere, pennello, 0, 0)
+            ' Fonts and bitmaps are disposed here: left to the finalizer at exit, libgdiplus can crash the runner.
+            Using carattere As New Font(sf.dataGridView.Font.FontFamily, sf.dataGridView.Font.Size)
+                For i = 0 To 2
+                    ' As wide as the value drawn whole on its own.
+                    Using solo As New Bitmap(200, 50)
+                        Using g = Graphics.FromImage(solo)
+                            g.Clear(Color.White)
+                            Using pennello As New SolidBrush(colori(i))
+                                g.DrawString(sf.dataGridView.Rows(0).Cells(i).Value, carattere, pennello, 0, 0)
+                            End Using
+                        End Using
+                        Assert.InRange(Inchiostro(foglio, colori(i)), Inchiostro(solo, colori(i)) - 1, 200)
                     End Using
-                End Using
-                Assert.InRange(Inchiostro(foglio, colori(i)), Inchiostro(solo, colori(i)) - 1, 200)
-            Next
+                Next
+            End Using
+            foglio.Dispose()
             RiPre.My.MyProject.Forms.SampleForm = Nothing
         End Using
     End Sub
