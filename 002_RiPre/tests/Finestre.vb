@@ -9,6 +9,7 @@ Module Finestre
     Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal nome As IntPtr) As IntPtr
     Private Declare Function XInternAtom Lib "libX11.so.6" (ByVal schermo As IntPtr, ByVal nome As String, ByVal soloEsistente As Boolean) As Long
     Private Declare Function XSendEvent Lib "libX11.so.6" (ByVal schermo As IntPtr, ByVal finestra As Long, ByVal propaga As Boolean, ByVal maschera As Long, ByVal evento() As Long) As Integer
+    Private Declare Function XFlush Lib "libX11.so.6" (ByVal schermo As IntPtr) As Integer
     Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal schermo As IntPtr) As Integer
 
     ''' <summary>
@@ -40,20 +41,24 @@ Module Finestre
             Dim finestre = cerca.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(riga) CLng(riga)).ToList()
             ' The client message WM_PROTOCOLS / WM_DELETE_WINDOW, as an XClientMessageEvent of 32-bit
             ' format; sent again each second, as a user clicks again on a window not yet ready.
-            For volta = 1 To 20
-                Dim schermo = XOpenDisplay(IntPtr.Zero)
-                For Each finestra In finestre
-                    Dim evento(23) As Long
-                    evento(0) = 33
-                    evento(4) = finestra
-                    evento(5) = XInternAtom(schermo, "WM_PROTOCOLS", False)
-                    evento(6) = 32
-                    evento(7) = XInternAtom(schermo, "WM_DELETE_WINDOW", False)
-                    XSendEvent(schermo, finestra, False, 0, evento)
+            Dim schermo = XOpenDisplay(IntPtr.Zero)
+            Dim evento(23) As Long
+            evento(0) = 33
+            evento(5) = XInternAtom(schermo, "WM_PROTOCOLS", False)
+            evento(6) = 32
+            evento(7) = XInternAtom(schermo, "WM_DELETE_WINDOW", False)
+            Try
+                For volta = 1 To 20
+                    For Each finestra In finestre
+                        evento(4) = finestra
+                        XSendEvent(schermo, finestra, False, 0, evento)
+                    Next
+                    XFlush(schermo)
+                    If programma.WaitForExit(1000) Then Return True
                 Next
+            Finally
                 XCloseDisplay(schermo)
-                If programma.WaitForExit(1000) Then Return True
-            Next
+            End Try
             programma.Kill()
             Return False
         End Using

@@ -101,21 +101,19 @@ Public Class StampaEsportaTest
             Next
             sf.PrintDocument1.PrintController = New StandardPrintController()
             Dim foglio = Pagina(sf, False)
-            ' Fonts and bitmaps are disposed here: left to the finalizer at exit, libgdiplus can crash the runner.
-            Using carattere As New Font(sf.dataGridView.Font.FontFamily, sf.dataGridView.Font.Size)
-                For i = 0 To 2
-                    ' As wide as the value drawn whole on its own.
-                    Using solo As New Bitmap(200, 50)
-                        Using g = Graphics.FromImage(solo)
-                            g.Clear(Color.White)
-                            Using pennello As New SolidBrush(colori(i))
-                                g.DrawString(sf.dataGridView.Rows(0).Cells(i).Value, carattere, pennello, 0, 0)
-                            End Using
+            ' Bitmaps are disposed here: left to the finalizer at exit, libgdiplus can crash the runner.
+            For i = 0 To 2
+                ' As wide as the value drawn whole on its own, in the grid's font.
+                Using solo As New Bitmap(200, 50)
+                    Using g = Graphics.FromImage(solo)
+                        g.Clear(Color.White)
+                        Using pennello As New SolidBrush(colori(i))
+                            g.DrawString(sf.dataGridView.Rows(0).Cells(i).Value, sf.dataGridView.Font, pennello, 0, 0)
                         End Using
-                        Assert.InRange(Inchiostro(foglio, colori(i)), Inchiostro(solo, colori(i)) - 1, 200)
                     End Using
-                Next
-            End Using
+                    Assert.InRange(Inchiostro(foglio, colori(i)), Inchiostro(solo, colori(i)) - 1, 200)
+                End Using
+            Next
             foglio.Dispose()
             RiPre.My.MyProject.Forms.SampleForm = Nothing
         End Using
