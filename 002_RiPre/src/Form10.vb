@@ -359,6 +359,8 @@ Public Class Form10
         Dim file As String = IO.Path.Combine(Application.StartupPath, "Cartellino " & meseCaricato & "-" & annoCaricato & ".html")
         Dim esporta As New EvvaTo.Windows.Forms.Export.Html.DGVEHtmlExporter()
         esporta.Export(DataGridView1, file)
+        ' An e-mail window left open by a failed send is closed, so that its Load fills it anew.
+        Form41.Close()
         Form41.TextBox4.Text = file
         Form41.Show()
     End Sub

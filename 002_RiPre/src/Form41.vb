@@ -143,8 +143,8 @@ Public Class Form41
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Stop first so each click sends only once; the button stays hidden until this tick ends.
         Timer1.Stop()
+        Dim myMail As New MailMessage
         Try
-            Dim myMail As New MailMessage
             Dim myAddress As New MailAddress("info@mittente.example")
             If denomin <> "" Then
                 myAddress = New MailAddress(mail, denomin)
@@ -186,7 +186,8 @@ Public Class Form41
 
             smtp = Nothing
 
-            ' Mono's MailMessage.Dispose leaves the attachment's file open: it is released here.
+            ' Mono's MailMessage.Dispose leaves the attachment's file open: it is released here and
+            ' after a failed send.
             myMail.Attachments.Dispose()
             myMail.Dispose()
             myMail = Nothing
@@ -194,6 +195,7 @@ Public Class Form41
             Me.Close()
         Catch ex As Exception
             MsgBox("Invio mail non riuscito:" & ex.Message)
+            myMail.Attachments.Dispose()
         End Try
         Label4.Visible = False
         Button1.Visible = True

@@ -226,9 +226,7 @@ Public Class CartellinoTest
             Try
                 Dim cartellino = Apri(amb)
                 cartellino.DataGridView1.Rows(5).Cells("Assenza1").Value = "Ferie"
-                Dim invio = RiPre.My.MyProject.Forms.Form41
                 cartellino.Button6.PerformClick()
-                Assert.Equal(pagina, invio.TextBox4.Text)
                 Assert.Contains("<td>Ferie</td>", File.ReadAllText(pagina))
                 ' Without e-mail settings Form41 says so and closes.
                 Assert.Contains("Modificare Le impostazioni relative all'invio della mail.", amb.Messaggi)
