@@ -11,11 +11,16 @@ Public Class SampleForm
     Private rigaStampa As Integer
 
     ''' <summary>
-    ''' Prints the grid at once on the default printer, with no preview.
+    ''' Prints the grid at once on the default printer, with no preview; a failure, such as no
+    ''' printer set up, is shown.
     ''' </summary>
     Public Sub stampiamo()
         PrintDocument1.DefaultPageSettings.Landscape = orrizontale
-        PrintDocument1.Print()
+        Try
+            PrintDocument1.Print()
+        Catch ex As Exception
+            MsgBox("Stampa non riuscita:" & ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
@@ -29,7 +34,7 @@ Public Class SampleForm
         PrintPreviewDialog1.ShowDialog()
         PrintDocument1.PrintController = stampante
         If MsgBox("Stampare la tabella?", vbYesNo) = MsgBoxResult.Yes Then
-            PrintDocument1.Print()
+            stampiamo()
         End If
     End Sub
 
@@ -78,7 +83,7 @@ Public Class SampleForm
             scala = area.Width / larghezza
         End If
 
-        Dim carattere As New Font(dataGridView.Font.FontFamily, Math.Max(dataGridView.Font.Size * scala, 4))
+        Dim carattere As New Font(dataGridView.Font.FontFamily, dataGridView.Font.Size * scala)
         Dim grassetto As New Font(carattere, FontStyle.Bold)
         Dim altezza As Single = carattere.GetHeight(g) + 4
         Dim y As Single = area.Top

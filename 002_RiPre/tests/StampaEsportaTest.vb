@@ -87,6 +87,36 @@ Public Class StampaEsportaTest
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Where the text ends, in pixels at 6 a point from the left edge of a cell given in points:
+    ''' inside the lines around the cell, in the pixel rows after as many lines across it as given.
+    ''' </summary>
+    Private Shared Function FineTesto(ByVal foglio As Bitmap, ByVal sinistra As Single, ByVal destra As Single, ByVal linee As Integer) As Integer
+        Dim fine = 0, contate = 0, sullaLinea = False
+        Dim da = CInt((sinistra + 0.6) * 6), a = CInt((destra - 0.6) * 6)
+        For y = 0 To foglio.Height - 1
+            Dim inchiostro = Enumerable.Range(da, a - da).Where(Function(x) foglio.GetPixel(x, y).R < 128).ToList
+            Dim linea = inchiostro.Count = a - da
+            If linea And Not sullaLinea Then contate += 1
+            sullaLinea = linea
+            If Not linea And contate = linee And inchiostro.Count > 0 Then fine = Math.Max(fine, inchiostro.Max - CInt(sinistra * 6))
+        Next
+        Return fine
+    End Function
+
+    ''' <summary>Where the text ends drawn whole on its own, at 6 pixels a point.</summary>
+    Private Shared Function FineIntero(ByVal testo As String, ByVal carattere As Font, ByVal sfondo As Color) As Integer
+        Using solo As New Bitmap(600, 120)
+            solo.SetResolution(72, 72)
+            Using g = Graphics.FromImage(solo)
+                g.ScaleTransform(6, 6)
+                g.Clear(sfondo)
+                g.DrawString(testo, carattere, Brushes.Black, 0, 2)
+            End Using
+            Return FineTesto(solo, 0, 100, 0)
+        End Using
+    End Function
+
     <Fact>
     Public Sub SullaCartaOgniValoreSiStampaIntero()
         Using amb As New Ambiente()
@@ -115,6 +145,40 @@ Public Class StampaEsportaTest
                 End Using
             Next
             foglio.Dispose()
+
+            ' A grid as wide as the Presenze tab's on A4 portrait: columns and font shrink by one factor
+            ' to the page, and each header (bold, on grey) and value ends where it ends drawn whole.
+            sf = Anteprima("", 0)
+            sf.dataGridView.Columns.Clear()
+            Dim intestazioni = {"ID", "CodDip", "CognomeNome", "Anno", "Mese", "RigaOre"}.Concat(Enumerable.Range(1, 31).Select(Function(g) g.ToString)).Concat({"Tot", "Azienda", "Qualifica", "PosInail"}).ToArray
+            Dim valori = {"1", "1", "Bianchi Annamaria", "2026", "12", "ordinarie"}.Concat(Enumerable.Repeat("8", 31)).Concat({"248", "01234567890", "Impiegato", "Sede"}).ToArray
+            For Each intestazione In intestazioni
+                sf.dataGridView.Columns.Add(intestazione, intestazione)
+            Next
+            sf.dataGridView.Rows.Add(valori)
+            sf.dataGridView.AutoResizeColumns()
+            Dim scala = 627 * 0.72F / sf.dataGridView.Columns.Cast(Of DataGridViewColumn).Sum(Function(c) c.Width)
+            Using largo As New Bitmap(3600, 600)
+                ' A point is a pixel at 72 dpi, as in Pagina, then magnified 6 times: Mono scales text
+                ' with the transform, not with the resolution.
+                largo.SetResolution(72, 72)
+                Using g = Graphics.FromImage(largo)
+                    g.ScaleTransform(6, 6)
+                    g.Clear(Color.White)
+                    sf.PrintDocument1_PrintPage(sf.PrintDocument1, New PrintPageEventArgs(g, New Rectangle(100, 100, 627, 969), New Rectangle(0, 0, 827, 1169), Nothing))
+                End Using
+                Using carattere As New Font(sf.dataGridView.Font.FontFamily, sf.dataGridView.Font.Size * scala), grassetto As New Font(carattere, FontStyle.Bold)
+                    Dim x = 100 * 0.72F
+                    For i = 0 To intestazioni.Length - 1
+                        Dim destra = x + sf.dataGridView.Columns(i).Width * scala
+                        Dim intera = FineIntero(intestazioni(i), grassetto, Color.LightGray)
+                        Assert.InRange(FineTesto(largo, x, destra, 1), intera - 2, intera + 2)
+                        intera = FineIntero(valori(i), carattere, Color.White)
+                        Assert.InRange(FineTesto(largo, x, destra, 2), intera - 2, intera + 2)
+                        x = destra
+                    Next
+                End Using
+            End Using
             RiPre.My.MyProject.Forms.SampleForm = Nothing
         End Using
     End Sub
