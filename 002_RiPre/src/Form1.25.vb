@@ -407,7 +407,17 @@ Partial Public Class Form1
                 End Try
 
 
+                ' The weekly schedule set above: each day starts from it, and a day's own
+                ' OrariMensili row below varies that day only.
+                Dim settimanaFest() As Boolean = orariFest.Clone
+                Dim settimanaStraord() As Boolean = orariStraord.Clone
+                Dim settimanaOre() As Double = hFest.Clone
+                Dim settimanaLavoro As Double = worktimeLavoro
                 For ciclo1 As Integer = 1 To UltimoGiorno(Mese, Anno)
+                    orariFest = settimanaFest.Clone
+                    orariStraord = settimanaStraord.Clone
+                    hFest = settimanaOre.Clone
+                    worktimeLavoro = settimanaLavoro
                     giorni(0) = "0"
                     giorni(1) = "0"
                     Dim GiorniSettimana As Short = GiornoSettimana2(ciclo1, Mese, Anno)    'giorni della settimana da 0 a 6

@@ -25,7 +25,8 @@ Public Class Form38Test
     Public Sub LoScaricoDelMeseSceltoRiempieICartellini()
         Using amb As New Ambiente(), inout As New ServerInOut()
             inout.Esegui("INSERT INTO Timbrature (Cookie, Code_id, Nominativo, Anno, Mese, Giorno, Entrata1, Uscita1, Entrata2, Uscita2, Entrata3, Uscita3) VALUES " &
-                         "('AZ1', '000001', 'Rossi Mario', 2024, 2, 6, '08:00', '12:00', '14:00', '18:00', '', '')")
+                         "('AZ1', '000001', 'Rossi Mario', 2024, 2, 6, '08:00', '12:00', '14:00', '18:00', '', ''), " &
+                         "('AZ1', '000001', 'Rossi Mario', 2024, 2, 7, '08:00', '12:00', '14:00', '18:00', '', '')")
             ' The shift set in InOut for that day: seven hours.
             inout.Esegui("INSERT INTO Turni VALUES ('AZ1', 'Turno A', 2024, 2, 6, 'Ma', '08:00', '12:00', '14:00', '17:00')")
             inout.Esegui("INSERT INTO AssegnazioneTurni VALUES ('AZ1', '000001', 'Rossi Mario', 'Turno A')")
@@ -48,8 +49,10 @@ Public Class Form38Test
                 Assert.Equal("Turno A", amb.Righe("SELECT OrarioMensile FROM Dipendenti WHERE ID = 1")(0)(0).ToString)
                 Assert.Equal(8.0, amb.Righe("SELECT Ordinarie FROM Cartellino WHERE Anno = 2024 AND Mese = 2 AND Giorno = 6")(0)(0))
                 ' Eight hours worked against the shift's seven: the day does not match its schedule
-                ' (days 1, 2 and 5 have no punches).
-                Assert.StartsWith("1, 2, 5, 6, ", amb.Righe("SELECT GiorniNonCongrui FROM Incongruenze WHERE Anno = 2024 AND Mese = 2")(0)(0))
+                ' (days 1, 2 and 5 have no punches). The next days are on the weekly schedule again:
+                ' day 7 matches its eight hours, days 8 and 9 are working days with no punches.
+                Assert.StartsWith("1, 2, 5, 6, 8, 9, ", amb.Righe("SELECT GiorniNonCongrui FROM Incongruenze WHERE Anno = 2024 AND Mese = 2")(0)(0))
+                Assert.Equal({8.0, 0.0}, amb.Righe("SELECT Ordinarie, Straordinarie FROM Cartellino WHERE Anno = 2024 AND Mese = 2 AND Giorno = 7")(0).ItemArray.Select(Function(v) CDbl(v)))
             Finally
                 File.Delete(report)
             End Try
