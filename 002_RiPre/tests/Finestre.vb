@@ -36,9 +36,9 @@ Module Finestre
         avvio.EnvironmentVariables("NO_FAKE_STAT") = "1"
         avvio.EnvironmentVariables("MONO_IOMAP") = "all"
         Using programma = Process.Start(avvio)
-            Dim cerca = Process.Start(New ProcessStartInfo("xdotool", "search --sync --onlyvisible --name ^" & titolo & "$") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             ' The form and its controls of that title (a label may share it): each is sent the message.
-            Dim finestre = cerca.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(riga) CLng(riga)).ToList()
+            Dim cerca = Function() Process.Start(New ProcessStartInfo("xdotool", "search --sync --onlyvisible --name ^" & titolo & "$") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(riga) CLng(riga)).ToList()
+            Dim finestre = cerca()
             ' The client message WM_PROTOCOLS / WM_DELETE_WINDOW, as an XClientMessageEvent of 32-bit
             ' format; sent again each second, as a user clicks again on a window not yet ready.
             Dim schermo = XOpenDisplay(IntPtr.Zero)
@@ -49,6 +49,9 @@ Module Finestre
             evento(7) = XInternAtom(schermo, "WM_DELETE_WINDOW", False)
             Try
                 For volta = 1 To 20
+                    ' A window that vanishes while xdotool lists them ends it with an X error and no
+                    ' result: the search is then repeated.
+                    If finestre.Count = 0 Then finestre = cerca()
                     For Each finestra In finestre
                         evento(4) = finestra
                         XSendEvent(schermo, finestra, False, 0, evento)
