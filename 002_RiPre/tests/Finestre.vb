@@ -11,6 +11,8 @@ Module Finestre
     Private Declare Function XSendEvent Lib "libX11.so.6" (ByVal schermo As IntPtr, ByVal finestra As Long, ByVal propaga As Boolean, ByVal maschera As Long, ByVal evento() As Long) As Integer
     Private Declare Function XFlush Lib "libX11.so.6" (ByVal schermo As IntPtr) As Integer
     Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal schermo As IntPtr) As Integer
+    Private Declare Function XSetErrorHandler Lib "libX11.so.6" (ByVal gestore As IntPtr) As IntPtr
+    Private Delegate Function GestoreErrori(ByVal schermo As IntPtr, ByVal errore As IntPtr) As Integer
 
     ''' <summary>
     ''' A new folder holding the program as it is built, with the files it ships (no database).
@@ -37,8 +39,7 @@ Module Finestre
         avvio.EnvironmentVariables("MONO_IOMAP") = "all"
         Using programma = Process.Start(avvio)
             ' The form and its controls of that title (a label may share it): each is sent the message.
-            Dim cerca = Function() Process.Start(New ProcessStartInfo("xdotool", "search --sync --onlyvisible --name ^" & titolo & "$") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(riga) CLng(riga)).ToList()
-            Dim finestre = cerca()
+            Dim cerca = Function() Process.Start(New ProcessStartInfo("xdotool", "search --onlyvisible --name ^" & titolo & "$") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(riga) CLng(riga)).ToList()
             ' The client message WM_PROTOCOLS / WM_DELETE_WINDOW, as an XClientMessageEvent of 32-bit
             ' format; sent again each second, as a user clicks again on a window not yet ready.
             Dim schermo = XOpenDisplay(IntPtr.Zero)
@@ -47,12 +48,14 @@ Module Finestre
             evento(5) = XInternAtom(schermo, "WM_PROTOCOLS", False)
             evento(6) = 32
             evento(7) = XInternAtom(schermo, "WM_DELETE_WINDOW", False)
+            ' Windows come and go while Mono opens the program: the search is made again each second
+            ' (one that vanishes meanwhile ends xdotool with an X error and no result), and the X error
+            ' of sending to one already gone is ignored instead of ending the tests.
+            Dim ignora As GestoreErrori = Function(s, e) 0
+            Dim gestore = XSetErrorHandler(Runtime.InteropServices.Marshal.GetFunctionPointerForDelegate(ignora))
             Try
                 For volta = 1 To 20
-                    ' A window that vanishes while xdotool lists them ends it with an X error and no
-                    ' result: the search is then repeated.
-                    If finestre.Count = 0 Then finestre = cerca()
-                    For Each finestra In finestre
+                    For Each finestra In cerca()
                         evento(4) = finestra
                         XSendEvent(schermo, finestra, False, 0, evento)
                     Next
@@ -61,6 +64,8 @@ Module Finestre
                 Next
             Finally
                 XCloseDisplay(schermo)
+                XSetErrorHandler(gestore)
+                GC.KeepAlive(ignora)
             End Try
             programma.Kill()
             Return False
