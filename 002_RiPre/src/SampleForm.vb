@@ -135,15 +135,16 @@ Public Class SampleForm
     End Sub
 
     ''' <summary>
-    ''' Writes the text in the cell, cut to the cell's width. It is drawn from a point, not in a
-    ''' layout rectangle: on Mono's printer Graphics a layout rectangle clips in the wrong units
-    ''' and the text is lost.
+    ''' Writes the text in the cell, cut to the cell's width, 2 below its top line and 1 inside its
+    ''' left one, or as far inside as the width the text leaves allows. It is drawn from a point,
+    ''' not in a layout rectangle: on Mono's printer Graphics a layout rectangle clips in the wrong
+    ''' units and the text is lost.
     ''' </summary>
     Private Sub scriviCella(ByVal g As Graphics, ByVal testo As String, ByVal carattere As Font, ByVal pennello As Brush, ByVal cella As RectangleF)
         Do While testo <> "" AndAlso g.MeasureString(testo, carattere).Width > cella.Width
             testo = testo.Substring(0, testo.Length - 1)
         Loop
-        g.DrawString(testo, carattere, pennello, cella.X, cella.Y + 2)
+        g.DrawString(testo, carattere, pennello, cella.X + Math.Min(1, cella.Width - g.MeasureString(testo, carattere).Width), cella.Y + 2)
     End Sub
 
 End Class

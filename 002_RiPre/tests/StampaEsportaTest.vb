@@ -88,30 +88,35 @@ Public Class StampaEsportaTest
     End Sub
 
     ''' <summary>
-    ''' Where the text ends, in pixels at 6 a point from the left edge of a cell given in points:
-    ''' inside the lines around the cell, in the pixel rows after as many lines across it as given.
+    ''' Where the text ends (and starts), in pixels at 6 a point from the left edge of a cell given
+    ''' in points: inside the lines around the cell, in the pixel rows after as many lines across it
+    ''' as given.
     ''' </summary>
-    Private Shared Function FineTesto(ByVal foglio As Bitmap, ByVal sinistra As Single, ByVal destra As Single, ByVal linee As Integer) As Integer
+    Private Shared Function FineTesto(ByVal foglio As Bitmap, ByVal sinistra As Single, ByVal destra As Single, ByVal linee As Integer, Optional ByRef inizio As Integer = 0) As Integer
         Dim fine = 0, contate = 0, sullaLinea = False
+        inizio = Integer.MaxValue
         Dim da = CInt((sinistra + 0.6) * 6), a = CInt((destra - 0.6) * 6)
         For y = 0 To foglio.Height - 1
             Dim inchiostro = Enumerable.Range(da, a - da).Where(Function(x) foglio.GetPixel(x, y).R < 128).ToList
             Dim linea = inchiostro.Count = a - da
             If linea And Not sullaLinea Then contate += 1
             sullaLinea = linea
-            If Not linea And contate = linee And inchiostro.Count > 0 Then fine = Math.Max(fine, inchiostro.Max - CInt(sinistra * 6))
+            If Not linea And contate = linee And inchiostro.Count > 0 Then
+                fine = Math.Max(fine, inchiostro.Max - CInt(sinistra * 6))
+                inizio = Math.Min(inizio, inchiostro.Min - CInt(sinistra * 6))
+            End If
         Next
         Return fine
     End Function
 
-    ''' <summary>Where the text ends drawn whole on its own, at 6 pixels a point.</summary>
+    ''' <summary>Where the text ends drawn whole on its own, a point in as in a cell, at 6 pixels a point.</summary>
     Private Shared Function FineIntero(ByVal testo As String, ByVal carattere As Font, ByVal sfondo As Color) As Integer
         Using solo As New Bitmap(600, 120)
             solo.SetResolution(72, 72)
             Using g = Graphics.FromImage(solo)
                 g.ScaleTransform(6, 6)
                 g.Clear(sfondo)
-                g.DrawString(testo, carattere, Brushes.Black, 0, 2)
+                g.DrawString(testo, carattere, Brushes.Black, 1, 2)
             End Using
             Return FineTesto(solo, 0, 100, 0)
         End Using
@@ -147,7 +152,8 @@ Public Class StampaEsportaTest
             foglio.Dispose()
 
             ' A grid as wide as the Presenze tab's on A4 portrait: columns and font shrink by one factor
-            ' to the page, and each header (bold, on grey) and value ends where it ends drawn whole.
+            ' to the page, and each header (bold, on grey) and value ends where it ends drawn whole and
+            ' starts clear of the cell's left line (half a point wide inside the cell).
             sf = Anteprima("", 0)
             sf.dataGridView.Columns.Clear()
             Dim intestazioni = {"ID", "CodDip", "CognomeNome", "Anno", "Mese", "RigaOre"}.Concat(Enumerable.Range(1, 31).Select(Function(g) g.ToString)).Concat({"Tot", "Azienda", "Qualifica", "PosInail"}).ToArray
@@ -171,10 +177,12 @@ Public Class StampaEsportaTest
                     Dim x = 100 * 0.72F
                     For i = 0 To intestazioni.Length - 1
                         Dim destra = x + sf.dataGridView.Columns(i).Width * scala
-                        Dim intera = FineIntero(intestazioni(i), grassetto, Color.LightGray)
-                        Assert.InRange(FineTesto(largo, x, destra, 1), intera - 2, intera + 2)
+                        Dim intera = FineIntero(intestazioni(i), grassetto, Color.LightGray), inizio = 0
+                        Assert.InRange(FineTesto(largo, x, destra, 1, inizio), intera - 2, intera + 2)
+                        Assert.InRange(inizio, 5, intera)
                         intera = FineIntero(valori(i), carattere, Color.White)
-                        Assert.InRange(FineTesto(largo, x, destra, 2), intera - 2, intera + 2)
+                        Assert.InRange(FineTesto(largo, x, destra, 2, inizio), intera - 2, intera + 2)
+                        Assert.InRange(inizio, 5, intera)
                         x = destra
                     Next
                 End Using
