@@ -141,10 +141,12 @@ Public Class SampleForm
     ''' units and the text is lost.
     ''' </summary>
     Private Sub scriviCella(ByVal g As Graphics, ByVal testo As String, ByVal carattere As Font, ByVal pennello As Brush, ByVal cella As RectangleF)
-        Do While testo <> "" AndAlso g.MeasureString(testo, carattere).Width > cella.Width
+        Dim larghezza As Single = g.MeasureString(testo, carattere).Width
+        Do While testo <> "" AndAlso larghezza > cella.Width
             testo = testo.Substring(0, testo.Length - 1)
+            larghezza = g.MeasureString(testo, carattere).Width
         Loop
-        g.DrawString(testo, carattere, pennello, cella.X + Math.Min(1, cella.Width - g.MeasureString(testo, carattere).Width), cella.Y + 2)
+        g.DrawString(testo, carattere, pennello, cella.X + Math.Min(1, cella.Width - larghezza), cella.Y + 2)
     End Sub
 
 End Class
