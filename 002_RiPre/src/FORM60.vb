@@ -12,6 +12,7 @@ Public Class Form60
             DataGridView1.DataSource = ds.Tables(0)
             DataGridView1.AutoResizeColumns()
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         End Try
 
