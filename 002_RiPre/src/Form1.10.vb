@@ -368,6 +368,7 @@ Partial Public Class Form1
                     notturno = Ore2Double(orari(5))
                 End If
                 If Ore2Double(orari(3)) < Ore2Double(orari(2)) Then
+                    If notturno = "" Then notturno = "0"
                     notturno = notturno + Ore2Double(orari(3))
                     notturno = notturno + (Ore2Double(orari(5)) - Ore2Double(orari(4)))
                 End If
