@@ -64,8 +64,11 @@ Partial Public Class Form1
         Dim objDataAdapter As New SQLite.SQLiteDataAdapter(strSQL, scn)
         Dim felGrid As New DataSet()
         scn.Open()
-        objDataAdapter.Fill(felGrid, "Cartellino")
-        scn.Close()
+        Try
+            objDataAdapter.Fill(felGrid, "Cartellino")
+        Finally
+            scn.Close()
+        End Try
         ' poi prendiamo gli straordinari ORDINARIE
         Dim strSQL1 As String
         ' Bands come highest surcharge first, so ordinary hours are used up by the highest band
@@ -75,8 +78,11 @@ Partial Public Class Form1
         objDataAdapter = New SQLite.SQLiteDataAdapter(strSQL1, scn)
         objDataAdapter.SelectCommand.Parameters.AddWithValue("@qual", qual)
         scn.Open()
-        objDataAdapter.Fill(dshs, "Straordinari")
-        scn.Close()
+        Try
+            objDataAdapter.Fill(dshs, "Straordinari")
+        Finally
+            scn.Close()
+        End Try
         'prendiamo le STRAORD.
         Dim strSQL2 As String
         strSQL2 = "SELECT * FROM Straordinari WHERE Qualifica = @qual AND TipoOre = 'straordinarie' ORDER BY Maggiorazione DESC"
@@ -84,8 +90,11 @@ Partial Public Class Form1
         objDataAdapter = New SQLite.SQLiteDataAdapter(strSQL2, scn)
         objDataAdapter.SelectCommand.Parameters.AddWithValue("@qual", qual)
         scn.Open()
-        objDataAdapter.Fill(ds, "Straordinari")
-        scn.Close()
+        Try
+            objDataAdapter.Fill(ds, "Straordinari")
+        Finally
+            scn.Close()
+        End Try
         Dim cmd As New SQLite.SQLiteCommand(strSQL2, scn)
         Dim righecancellate As Integer
         Dim orelavoratetaglio As Double
@@ -269,6 +278,7 @@ Partial Public Class Form1
         ' QUA FINALMENTE INSERIAMOLA SU DB
         scn.Open()
         Dim dbTrans = scn.BeginTransaction()
+        Try
         ' The day's old detail rows are deleted before the inserts, so running this again replaces
         ' the split instead of adding to it.
         strSQL2 = "DELETE FROM DettaglioStraordinari2 WHERE Anno = " & anno & " AND Mese = " & mese & " AND Giorno = " & giornata & " AND CodDip = " & Coddip
@@ -312,7 +322,13 @@ Partial Public Class Form1
             End If
         Next
         dbTrans.Commit()
-        scn.Close()
+        Catch
+            dbTrans.Rollback()
+            Throw
+        Finally
+            scn.Close()
+            scn.Dispose()
+        End Try
     End Sub
 
 
