@@ -287,6 +287,7 @@ ultimofilm:
         temp = False
         sqlConnessioneLettura.Open()
         sqltrans = sqlConnessioneLettura.BeginTransaction
+        Try
 
         ' Deleting the day's rows first makes a recalculation replace the earlier detail rather
         ' than add to it.
@@ -326,7 +327,13 @@ ultimofilm:
             End If
         Next
         sqltrans.Commit()
-        sqlConnessioneLettura.Close()
+        Catch
+            sqltrans.Rollback()
+            Throw
+        Finally
+            sqltrans.Dispose()
+            sqlConnessioneLettura.Close()
+        End Try
 
     End Sub
 
