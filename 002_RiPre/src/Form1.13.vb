@@ -203,9 +203,9 @@ Avant2:
                                     oretot(index, 3) = check
                                     Exit While
                                 End If
-                                ' An existing slot is reused only when its description equals the
-                                ' band name.
-                                If oretot(index, 0) = riga1.Item(1) Then
+                                ' An existing slot is reused only when its description equals
+                                ' tipostrfenrilia.
+                                If oretot(index, 0) = tipostrfenrilia.ToString Then
                                     oretot(index, 2) = oretot(index, 2) + nore
                                     Exit While
                                 End If
