@@ -99,6 +99,7 @@ Partial Public Class Form1
                     End If
                     ' A band with no overlap adds no slot.
                     If Ore = 0 Then Continue For
+                    If Ore > TotStraord Then Ore = TotStraord
                     x = 0
                     Do
                         If arSalva(x, 0) = Nothing Then
@@ -116,9 +117,9 @@ Partial Public Class Form1
                         x = x + 1
                     Loop Until x > 31
                     ' The remaining overtime shrinks so later, lower bands see less. The loop ends
-                    ' as soon as it is exactly zero.
-                    TotStraord = TotStraord - Ore
-                    If TotStraord = 0 Then Exit For
+                    ' as soon as none is left.
+                    TotStraord = arrotonda(TotStraord - Ore)
+                    If TotStraord <= 0 Then Exit For
                 Next
             End If
             If TotRiposCompens <> 0 Then
@@ -408,7 +409,10 @@ Partial Public Class Form1
             Else
                 oreLavor(1, 0) = Ore2Double(CDate(row1.Item(8)))
                 oreLavor(1, 1) = Ore2Double(CDate(row1.Item(9)))
-                If oreLavor(1, 1) < oreLavor(1, 0) Then perNotturno = 24
+                If oreLavor(1, 1) < oreLavor(1, 0) Then
+                    oreLavor(1, 1) += 24
+                    perNotturno = 24
+                End If
             End If
             If row1.Item(10) = "" Then
                 oreLavor(2, 0) = 0
@@ -416,7 +420,10 @@ Partial Public Class Form1
             Else
                 oreLavor(2, 0) = Ore2Double(CDate(row1.Item(10)))
                 oreLavor(2, 1) = Ore2Double(CDate(row1.Item(11)))
-                If oreLavor(2, 1) < oreLavor(2, 0) Then perNotturno = 24
+                If oreLavor(2, 1) < oreLavor(2, 0) Then
+                    oreLavor(2, 1) += 24
+                    perNotturno = 24
+                End If
             End If
 
             'elimino dalle ore ordinarie lavorative quelle pomeridiane
@@ -427,9 +434,9 @@ Partial Public Class Form1
                     ' start, the whole period is dropped.
                     oreLavor(2, 1) = oreLavor(2, 1) - extr
                     If oreLavor(2, 1) <= oreLavor(2, 0) Then
+                        extr = oreLavor(2, 0) - oreLavor(2, 1)
                         oreLavor(2, 0) = 0
                         oreLavor(2, 1) = 0
-                        extr = extr - (oreLavor(2, 1) - oreLavor(2, 0))
                     Else
                         extr = 0
                     End If
