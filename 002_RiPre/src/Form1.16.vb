@@ -80,9 +80,9 @@ Partial Public Class Form1
                 If bhit(2, 0) <> 0 Then
                     bhit(2, 1) = bhit(2, 1) - extr
                     If bhit(2, 1) <= bhit(2, 0) Then
+                        extr = bhit(2, 0) - bhit(2, 1)
                         bhit(2, 0) = 0
                         bhit(2, 1) = 0
-                        extr = extr - (bhit(2, 1) - bhit(2, 0))
                     Else
                         extr = 0
                     End If
@@ -648,9 +648,9 @@ Partial Public Class Form1
                 If bhit(2, 0) <> 0 Then
                     bhit(2, 1) = bhit(2, 1) - extr
                     If bhit(2, 1) <= bhit(2, 0) Then
+                        extr = bhit(2, 0) - bhit(2, 1)
                         bhit(2, 0) = 0
                         bhit(2, 1) = 0
-                        extr = extr - (bhit(2, 1) - bhit(2, 0))
                     Else
                         extr = 0
                     End If
