@@ -239,6 +239,7 @@ Partial Public Class Form1
             Else
                 entr = arrotondaEcc(Ore2Double(CDate(ora1)), 1)
                 ente1 = arrotondaDif(Ore2Double(CDate(ora2)), "1:00")
+                If ora2 = "00:00" Then ente1 = 24
                 If entr <= 12 And ente1 >= 13 Then
                     If saltapausa = False Then
                         relz = (ente1 - entr) - 1
@@ -390,10 +391,10 @@ salto00:
         Dim dent1, ente1, dent2, ente2 As Double
 
         Ris = 0
-        If ora4 = "23:59" Then
+        If ora4 = "23:59" Or ora4 = "24:00" Then
             ora4 = "00:00"
         End If
-        If ora2 = "23:59" Then
+        If ora2 = "23:59" Or ora2 = "24:00" Then
             ora2 = "00:00"
         End If
 
@@ -515,6 +516,7 @@ salto00:
             dent1 = arrotondaEcc(Ore2Double(CDate(ora1)))
 
             ente1 = arrotondaDif(Ore2Double(CDate(ora2)), "0:30")
+            If ora2 = "00:00" Then ente1 = 24
 
             If dent1 <= 12 And ente1 >= 13 Then
                 relz = (ente1 - dent1) - 1
