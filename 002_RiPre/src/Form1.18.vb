@@ -91,7 +91,6 @@ Partial Public Class Form1
                     orar1 = arrotondaEcc(orar1)
                     ora4 = arrotondaDif(Ore2Double(ora4))
                     somma = ora4 - orar1
-                    Continue Do
                 Else
                     If (arrotonda(orar1) = arrotonda(Ore2Double(ora3))) Then
                         orar1 = (Ore2Double(ora3))
