@@ -97,7 +97,7 @@ Partial Public Class Form1
                 Dim sql = "Select Qualifica from dipendenti where id = '" & Replace(coddip.ToString, "'", "''") & "'"
                 Dim ds As New DataSet
                 ds = GestioneDB.Seleziona(sql, PercorsoDatabase, "")
-                If ds.Tables(0).Rows(0).Item(0).ToString.ToLower = "autista" Or ds.Tables(0).Rows(0).Item(0).ToString.ToLower = "autista" Then
+                If ds.Tables(0).Rows(0).Item(0).ToString.ToLower = "autista" Or ds.Tables(0).Rows(0).Item(0).ToString.ToLower = "autisti" Then
                     ' A driver is credited the full daily hours only when there is an entry and no
                     ' first exit.
                     If IsDate(ora1) And Not IsDate(ora2) Then
@@ -368,8 +368,11 @@ Partial Public Class Form1
             pausa = Ore2Double(CDate("00:" & pausetta & ":00"))
         End If
 
-        ' MinutiDaTogliere and pausetta are minutes converted to hours, so 30 removes 0.5.
-        Tempo = Tempo - (MinutiDaTogliere / 60) - pausa
+        ' MinutiDaTogliere and pausetta are minutes converted to hours, so 30 removes 0.5. A day
+        ' with no worked time is left at zero.
+        If Tempo <> 0 Then
+            Tempo = Tempo - (MinutiDaTogliere / 60) - pausa
+        End If
         ' This nudges values such as 7.9999999 left by floating-point subtraction before the
         ' comparisons below. It fires whenever "99" appears anywhere in the text.
         If Tempo.ToString.IndexOf("99") <> -1 Then
