@@ -182,8 +182,8 @@ Partial Public Class Form1
 
 
 
-            ' Row i goes to slot i+1, so slot 0 is never filled. The slot is the row's position in
-            ' the result, not its Giorno value.
+            ' Each row goes to the slot given by its Giorno value, so slot 0 is never filled and
+            ' a day with no row stays empty.
             For i = 0 To dsorari.Tables(0).Rows.Count() - 1
 
                 entr1 = ""
@@ -268,12 +268,13 @@ Partial Public Class Form1
 
                 ' Slots per day: 0 entry, 1 break out, 2 break in, 3 exit, 4 hours, 5 the column
                 ' 10 value.
-                Mensile(i + 1, 0) = entr1
-                Mensile(i + 1, 1) = uscpausa1
-                Mensile(i + 1, 2) = entrpausa1
-                Mensile(i + 1, 3) = uscita1
-                Mensile(i + 1, 4) = oretotstr
-                Mensile(i + 1, 5) = vuoto
+                Dim giornoSlot As Integer = CInt(dsorari.Tables(0).Rows(i)("Giorno"))
+                Mensile(giornoSlot, 0) = entr1
+                Mensile(giornoSlot, 1) = uscpausa1
+                Mensile(giornoSlot, 2) = entrpausa1
+                Mensile(giornoSlot, 3) = uscita1
+                Mensile(giornoSlot, 4) = oretotstr
+                Mensile(giornoSlot, 5) = vuoto
             Next
 
 
