@@ -52,7 +52,7 @@ Partial Public Class Form1
         If FrazioneOraria <> 1 Then
             Tot = arrotondaDif(Tot)
         End If
-        Tot = Tot - (MinutiDaTogliere / 60)
+        If Tot <> 0 Then Tot = Tot - (MinutiDaTogliere / 60)
         ' The tiny nudge keeps a total like 7.9999999 from the double arithmetic above the 8.0
         ' boundary in later rounding.
         Tot = Tot + 0.000001
@@ -191,18 +191,18 @@ Partial Public Class Form1
                 Dim dsDipendente As DataSet
                 Dim u As Integer
                 ' Builds an OR list of the employee codes either in this company or in all other
-                ' companies. The first code appears twice, which doesn't change the match.
+                ' companies. The list starts from a false term, so no employees means no rows.
                 If pivaSel = "123456789" Then
                     sql = "SELECT * FROM Dipendenti WHERE Azienda = '123456789'"
                     dsDipendente = GestioneDB.Seleziona(sql, PercorsoDatabase, "")
-                    stringa = " CodDip = " & dsDipendente.Tables(0).Rows(0)(0)
+                    stringa = " 0 = 1"
                     For u = 0 To dsDipendente.Tables(0).Rows.Count - 1
                         stringa = stringa + " OR CodDip = " & dsDipendente.Tables(0).Rows(u)(0)
                     Next
                 Else
                     sql = "SELECT * FROM Dipendenti WHERE Azienda <> '123456789'"
                     dsDipendente = GestioneDB.Seleziona(sql, PercorsoDatabase, "")
-                    stringa = "CodDip = " & dsDipendente.Tables(0).Rows(0)(0)
+                    stringa = "0 = 1"
                     For u = 0 To dsDipendente.Tables(0).Rows.Count - 1
                         stringa = stringa + " OR CodDip = " & dsDipendente.Tables(0).Rows(u)(0)
                     Next
@@ -241,11 +241,12 @@ Partial Public Class Form1
         Dim i As Short
         Dim n As String
         Dim ds2 As DataSet
+        Dim conSqLite As SQLiteConnection = Nothing
         Try
             n = "SELECT * FROM Riepiloghi WHERE  Anno = " & ComboBox2.Text & " AND Mese = " & CInt(ComboBox3.Text) & " AND Azienda = '" & Replace(pivaSel, "'", "''") & "' ORDER By CognomeNome, TipoTotale"
             ds2 = GestioneDB.Seleziona(n, PercorsoDatabase, "")
             Dim nAffRig As Short
-            Dim conSqLite As SQLiteConnection = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
+            conSqLite = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
             Dim SqLiteAdapter As SQLiteDataAdapter = New SQLiteDataAdapter(n, conSqLite)
             Dim SqLiteCommand As SQLiteCommand = New SQLiteCommand(n, conSqLite)
             Dim SqLiteTransaction As SQLiteTransaction
@@ -265,7 +266,7 @@ Partial Public Class Form1
             SqLiteTransaction.Commit()
             conSqLite.Close()
         Catch exp As Exception
-
+            If conSqLite IsNot Nothing Then conSqLite.Close()
         End Try
     End Sub
     Private Sub aggiorna()
@@ -488,12 +489,11 @@ Partial Public Class Form1
     End Function
 
     Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox4.SelectedIndexChanged
-        ' A refresh needs both year and month. ComboBox5 is cleared only after the refresh has
-        ' run.
+        ' A refresh needs both year and month. ComboBox5 is cleared before the refresh runs.
         If Not ComboBox2.SelectedIndex = -1 And Not ComboBox3.SelectedIndex = -1 Then
+            ComboBox5.Text = ""
             aggiorna()
             TabControl1.SelectedIndex = 1
-            ComboBox5.Text = ""
         End If
     End Sub
 
