@@ -11,7 +11,7 @@ Partial Public Class Form1
             ' does nothing.
             If TabControl1.SelectedIndex = 0 Then
                 If MsgBox("Sei sicuro di voler eliminare le righe selezionate?", vbYesNo) = vbYes Then
-                    Dim cnn As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
+                    Using cnn As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
                     Dim i As Integer
 
                     cnn.Open()
@@ -30,12 +30,13 @@ Partial Public Class Form1
 
                     cnn.Close()
                     MsgBox("Archivio aggiornato")
+                    End Using
 
                     aggiornaIncongrui()
                 End If
             ElseIf TabControl1.SelectedIndex = 1 Then
                 If MsgBox("Sei sicuro di voler eliminare le righe selezionate?", vbYesNo) = vbYes Then
-                    Dim cnn As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
+                    Using cnn As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
                     Dim i As Integer
 
                     cnn.Open()
@@ -53,13 +54,14 @@ Partial Public Class Form1
                     Next
 
                     cnn.Close()
+                    End Using
                     MsgBox("Archivio aggiornato")
 
                     aggiorna()
                 End If
             ElseIf TabControl1.SelectedIndex = 2 Then
                 If MsgBox("Sei sicuro di voler eliminare le righe selezionate?", vbYesNo) = vbYes Then
-                    Dim cnn As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
+                    Using cnn As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercorsoDatabase)
                     Dim i As Integer
 
                     cnn.Open()
@@ -70,6 +72,7 @@ Partial Public Class Form1
                     Next
 
                     cnn.Close()
+                    End Using
                     MsgBox("Archivio aggiornato")
 
                     aggiorna()
