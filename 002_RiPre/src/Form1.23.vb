@@ -16,8 +16,8 @@ Partial Public Class Form1
     ''' With no employees the file is left empty.
     ''' </summary>
     Private Sub CreaFileElencocsvToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreaFileElencocsvToolStripMenuItem.Click
-        Folder1.ShowDialog()
         Folder1.Description = "Seleziona una cartella di destinazione"
+        If Folder1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         Me.Refresh()
         If Folder1.SelectedPath.ToString() = "" Then Exit Sub
         Dim Percorso As String = Folder1.SelectedPath.ToString() & "\Elenco.csv"
@@ -27,6 +27,7 @@ Partial Public Class Form1
             Exit Sub
         End If
         StreamWriter1 = New StreamWriter(Percorso)
+        Try
         StreamWriter1.Write("")
         ' Employees are read by pivaSel. ComboBox1 is only checked for having a selection.
         Dim sql As String = "SELECT * FROM Dipendenti WHERE Azienda = @Azienda"
@@ -52,7 +53,9 @@ Partial Public Class Form1
             End If
         Next
         If VuotoCodRil = True Then MsgBox("Attenzione per alcuni lavoratori non è stato indicato il codice Rilevatore Virtuale", MsgBoxStyle.Exclamation)
-        StreamWriter1.Close()
+        Finally
+            StreamWriter1.Close()
+        End Try
         MsgBox("Creazione File 'Elenco.csv' eseguita correttamente'")
     End Sub
     Private Sub RToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RToolStripMenuItem.Click
@@ -133,6 +136,10 @@ Partial Public Class Form1
         ' "01" means totals run over the calendar year; any other month uses the twelve-month
         ' period starting then. aggtotdisp runs afterwards so that configured amounts with no
         ' usage still get a row.
+        If MeseIniziale <> "01" And ComboBox3.Text = "" Then
+            MsgBox("Selezionare il mese")
+            Exit Sub
+        End If
         If MeseIniziale = "01" Then 'Se non è presente un'inizio diverso da gennaio
             aggtot(ComboBox2.Text) 'Normale
         Else
@@ -336,8 +343,11 @@ Partial Public Class Form1
                     dbcmd3.Parameters.AddWithValue("@TotDisponibile", CStr(Disponibile))
                     dbcmd3.Parameters.AddWithValue("@TotResiduo", CStr(Residuo))
                     conn.Open()
-                    result2 = dbcmd3.ExecuteNonQuery
-                    conn.Close()
+                    Try
+                        result2 = dbcmd3.ExecuteNonQuery
+                    Finally
+                        conn.Close()
+                    End Try
                 Next
                 ' The Alvitro option adds a Notturno row with the year's sum of column 7 of
                 ' DettaglioStraordinari. Its available and residual values are empty. This query
