@@ -19,6 +19,7 @@ Partial Public Class Form1
     Private Sub Button9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button9.Click
         ' Stays True only while the batch loop below runs.
         tuttincongrui = True
+        Try
         Dim sTblName As String = "[Dipendenti]"
         Dim ds3 As DataSet = Seleziona("SELECT * FROM " & sTblName, PercorsoDatabase, "")
         Form10.Show()
@@ -44,14 +45,20 @@ Partial Public Class Form1
             ' Otherwise this employee's fields are filled but nothing is processed.
             If Form10.ComboBox4.Text <> "" And Form10.ComboBox5.Text <> "" Then Form10.Button2.PerformClick()
         Next
+        Finally
         Form10.Close()
         tuttincongrui = False
+        End Try
 
     End Sub
 
     Private Sub Button10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button10.Click
         Dim numdip As String
         ' Needs a selected row; column 1 holds the employee code.
+        If DataGridView2.SelectedRows.Count = 0 Then
+            MsgBox("Selezionare un dipendente.")
+            Exit Sub
+        End If
         numdip = DataGridView2.SelectedRows.Item(0).Cells(1).Value.ToString
         If MsgBox("Confermi la cancellazione del cartellino?", MsgBoxStyle.YesNo) = vbYes Then
 
