@@ -224,11 +224,10 @@ Partial Public Class Form1
             If Opzione = "valtato" Or Opzione = "skill" Then
 
                 Try
-                    ' The first day of the selected month. The last day is one month later minus
-                    ' one day, so February gives 28 or 29 depending on the year.
+                    ' The first day of the selected month. Location.Data is dd/MM/yyyy text, so the
+                    ' month is matched on its "/MM/yyyy" end.
                     Dim inizio1 As Date = CDate(ComboBox2.Text & "/" & ComboBox3.Text & "/" & "01")
-                    Dim fine1 As Date = inizio1.AddMonths(1).AddDays(-1)
-                    Dim sql As String = "Select distinct descrizione from location where data between '" & inizio1 & "' and '" & fine1 & "' order by descrizione asc"
+                    Dim sql As String = "Select distinct descrizione from location where data like '%/" & inizio1.ToString("MM/yyyy", CultureInfo.InvariantCulture) & "' order by descrizione asc"
                     Dim DS As New DataSet
                     DS = GestioneDB.Seleziona(sql, PercorsoDatabase)
                     ' The blank first item is the only empty entry, because blank descriptions are
@@ -615,7 +614,7 @@ Partial Public Class Form1
                 End Try
                 ' This holds minutes, so values from 60 up are reset. For example, "75" becomes
                 ' "00".
-                If CInt(minimostraordinari) >= 60 Then
+                If minimostraordinari <> "" AndAlso CInt(minimostraordinari) >= 60 Then
                     minimostraordinari = "00"
                 End If
 
