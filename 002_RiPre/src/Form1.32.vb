@@ -298,6 +298,7 @@ Partial Public Class Form1
             PathDB = PercorsoDatabase
             ' One connection serves both write blocks, and each block opens and closes it.
             Dim cn As New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PathDB)
+            Dim queryCancella As String = ""
             Try
 
                 If ModificatiCalnorix <> "" Then
@@ -312,21 +313,23 @@ Partial Public Class Form1
 
                     Next
                     ' Only the listed employees' monthly Ordinarie rows are deleted, matched by
-                    ' name. The delete goes through GestioneDB before the transaction opens, so
-                    ' the transaction cannot restore these rows if an insert fails.
-                    GestioneDB.Aggiorna("Delete from SediMensili where anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and Descrizione = 'Ordinarie' " & " AND (" & ripete12 & ")", PercorsoDatabase, "")
+                    ' name. The delete runs in the same transaction as the inserts, so a failed
+                    ' insert leaves these rows in place.
+                    queryCancella = "Delete from SediMensili where anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and Descrizione = 'Ordinarie' " & " AND (" & ripete12 & ")"
                 Else
                     ' With no employee list, every Ordinarie row of the month is deleted before
                     ' reinserting.
-                    GestioneDB.Aggiorna("Delete from SediMensili where anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and Descrizione = 'Ordinarie' ", PercorsoDatabase, "")
+                    queryCancella = "Delete from SediMensili where anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and Descrizione = 'Ordinarie' "
                 End If
 
 
                 cn.Open()
 
-                ' Inserts commit together. An exception skips Commit and goes to this block's
+                ' The delete and inserts commit together. An exception skips Commit and goes to this block's
                 ' Catch.
                 Dim Transazione As SQLiteTransaction = cn.BeginTransaction()
+                Dim cmdCancella As New SQLiteCommand(queryCancella, cn)
+                cmdCancella.ExecuteNonQuery()
 
                 ' Reuses i from the site loop as the row index.
                 For i = 0 To mydataset8.Tables(0).Rows.Count - 1
@@ -349,6 +352,7 @@ Partial Public Class Form1
                 cn.Close()
 
             Catch ex As Exception
+                If cn.State = ConnectionState.Open Then cn.Close()
                 MsgBox("Errore nel controllo delle sedi, riprovare o contattare l'amministratore del programma.")
                 MsgBox(ex.ToString)
             End Try
@@ -542,7 +546,7 @@ saforse:
                     dvBA.Table = dtFil8
                     ' Matches sites containing the chosen text. Empty or "Tutti" leaves the grid
                     ' unfiltered.
-                    Dim rowfilter As String = "Sede Like '%" & ComboBox10.Text & "%'"
+                    Dim rowfilter As String = "Sede Like '%" & ComboBox10.Text.Replace("'", "''") & "%'"
                     dvBA.RowFilter = rowfilter
                     DataGridView11.DataSource = dvBA
                     DataGridView11.AutoResizeRows()
