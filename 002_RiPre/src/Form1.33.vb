@@ -131,6 +131,7 @@ Partial Public Class Form1
             Dim sql2 As String
             Dim ds2 As DataSet
             For i = 0 To ds.Tables(0).Rows.Count - 1
+                Try
                 'controllo cartellino
                 sql2 = "Select * from cartellino where coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "'"
                 ds2 = New DataSet
@@ -257,17 +258,16 @@ Partial Public Class Form1
 
                 If trentacinque = True Then
                     trentacinque = False
+                    Dim stringaq As String
+                    stringaq = "Delete from DettaglioStraordinari where Coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and descrizione = 'Maggiorazione 28%'"
+                    GestioneDB.Aggiorna(stringaq, PercorsoDatabase, "")
+                    Dim stringa As String
+                    stringa = "Delete from DettaglioStraordinari2 where Coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and descrizione = 'Maggiorazione 28%'"
+                    GestioneDB.Aggiorna(stringa, PercorsoDatabase, "")
                     If tot < 0 Then 'quindi avrà l'eccedenza 
                         'qui faro le ore + delle 28 per cento
                         Dim hoelaq As Double
                         hoelaq = tot * -1
-
-                        Dim stringaq As String
-                        stringaq = "Delete from DettaglioStraordinari where Coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and descrizione = 'Maggiorazione 28%'"
-                        GestioneDB.Aggiorna(stringaq, PercorsoDatabase, "")
-                        Dim stringa As String
-                        stringa = "Delete from DettaglioStraordinari2 where Coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and descrizione = 'Maggiorazione 28%'"
-                        GestioneDB.Aggiorna(stringa, PercorsoDatabase, "")
 
                         Dim sql3 As String
                         sql3 = "Insert into DettaglioStraordinari (Coddip, CognomeNome, Anno, Mese, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','Maggiorazione 28%','28','" & hoelaq.ToString.Replace(",", ".") & "')"
@@ -286,17 +286,16 @@ Partial Public Class Form1
                     End If
 
                 Else
+                    Dim stringa As String
+                    stringa = "Delete from DettaglioStraordinari where Coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and descrizione = 'Straordinari 25%'"
+                    GestioneDB.Aggiorna(stringa, PercorsoDatabase, "")
+                    Dim stringa2 As String
+                    stringa2 = "Delete from DettaglioStraordinari2 where Coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and descrizione = 'Straordinari 25%'"
+                    GestioneDB.Aggiorna(stringa2, PercorsoDatabase, "")
                     If tot < 0 Then 'quindi avrà l'eccedenza 
                         'qui faro le ore + delle 25 per cento
                         Dim hoela As Double
                         hoela = tot * -1
-
-                        Dim stringa As String
-                        stringa = "Delete from DettaglioStraordinari where Coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and descrizione = 'Straordinari 25%'"
-                        GestioneDB.Aggiorna(stringa, PercorsoDatabase, "")
-                        Dim stringa2 As String
-                        stringa2 = "Delete from DettaglioStraordinari2 where Coddip = '" & ds.Tables(0).Rows(i).Item(0).ToString & "' and anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and descrizione = 'Straordinari 25%'"
-                        GestioneDB.Aggiorna(stringa2, PercorsoDatabase, "")
 
                         Dim sql3 As String
                         sql3 = "Insert into DettaglioStraordinari (Coddip, CognomeNome, Anno, Mese, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','Straordinari 25%','25%','" & hoela.ToString.Replace(",", ".") & "')"
@@ -333,6 +332,9 @@ Partial Public Class Form1
                         Next
                     End If
                 End If
+                Catch ex As Exception
+
+                End Try
             Next
             aggiorna()
         Catch ex As Exception
