@@ -42,7 +42,7 @@ Partial Public Class Form1
                 ds2 = GestioneDB.Seleziona(sql2, PercorsoDatabase, "")
 
                 For i2 = 0 To ds2.Tables(0).Rows.Count - 1
-                    dsOut9.Tables(0).Rows.Add({ds2.Tables(0).Rows(i2)(11).ToString, ds2.Tables(0).Rows(i2)(1).ToString + " " + ds2.Tables(0).Rows(i2)(2).ToString, ds2.Tables(0).Rows(i2)(1).ToString, "Fine Contratto", ds2.Tables(0).Rows(i2)(7).ToString.Substring(0, 10)})
+                    dsOut9.Tables(0).Rows.Add({ds2.Tables(0).Rows(i2)(11).ToString, ds2.Tables(0).Rows(i2)(1).ToString + " " + ds2.Tables(0).Rows(i2)(2).ToString, ds2.Tables(0).Rows(i2)("Qualifica").ToString, "Fine Contratto", ds2.Tables(0).Rows(i2)(7).ToString.Substring(0, 10)})
 
                 Next
             End If
@@ -57,7 +57,7 @@ Partial Public Class Form1
                 TabControl1.SelectedIndex = 7
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -93,7 +93,7 @@ Partial Public Class Form1
             d2 = d2.AddDays(-1)
 
 
-            sqlAss = "Select distinct descrizione from location where data between '" + d1 + "' and '" + d2 + "' order by descrizione asc"
+            sqlAss = "Select distinct descrizione from location where data like '%/" + d1.ToString("MM/yyyy", Globalization.CultureInfo.InvariantCulture) + "' order by descrizione asc"
 
             dsAss = GestioneDB.Seleziona(sqlAss, PercorsoDatabase, "")
             Dim ii As Integer
@@ -208,7 +208,7 @@ Partial Public Class Form1
                 MsgBox("Selezionato un file errato. Selezionare un file csv.")
             Else
 
-                Dim sr As New StreamReader(nomefile)
+                Using sr As New StreamReader(nomefile)
                 Dim vuoto As String = ""
                 Do
                     If sr.EndOfStream Then
@@ -224,6 +224,7 @@ Partial Public Class Form1
                     End If
 
                 Loop Until vuoto = ""
+                End Using
                 Dim arrx() As String = output.ToString.Split("*")
                 Dim i As Integer
 
@@ -274,17 +275,20 @@ Partial Public Class Form1
                             vet(b) = dsOrario.Tables(0).Rows(0)(b + 5).ToString
                         Next
 
-                        If arrdPart(0) <> arrdFine(0) Then
-                            For a As Integer = arrdPart(0) To arrdFine(0)
-                                Dim datax As Date = CStr(a) + "/" + arrdPart(1) + "/" + arrdPart(2)
+                        If arry(4) <> arry(5) Then
+                            Dim dInizio As New Date(CInt(arrdPart(2)), CInt(arrdPart(1)), CInt(arrdPart(0)))
+                            Dim dFine As New Date(CInt(arrdFine(2)), CInt(arrdFine(1)), CInt(arrdFine(0)))
+                            For off As Integer = 0 To (dFine - dInizio).Days
+                                Dim datax As Date = dInizio.AddDays(off)
+                                Dim a As Integer = datax.Day
 
-                                Dim giorno As String = GiornoSettimana2(CInt(a), CInt(arrdPart(1)), CInt(arrdPart(2)))
+                                Dim giorno As String = GiornoSettimana2(CInt(a), datax.Month, datax.Year)
 
 
                                 If vet(CInt(giorno)) = "x" Then
 
 
-                                    Dim sqlUp As String = "UPDATE Cartellino SET Assenza1 = '" + causa.Replace("'", "''") + "', OreAss1 = " + total.ToString.Replace(",", ".") + "  WHERE CodDip = '" + Coddip + "' AND Anno = " + CInt(arrdPart(2)).ToString + " AND Mese = " + CInt(arrdPart(1)).ToString + " AND Giorno = " + CInt(a).ToString
+                                    Dim sqlUp As String = "UPDATE Cartellino SET Assenza1 = '" + causa.Replace("'", "''") + "', OreAss1 = " + total.ToString.Replace(",", ".") + "  WHERE CodDip = '" + Coddip + "' AND Anno = " + datax.Year.ToString + " AND Mese = " + datax.Month.ToString + " AND Giorno = " + CInt(a).ToString
                                     GestioneDB.Aggiorna(sqlUp, PercorsoDatabase, "")
 
 
@@ -295,16 +299,17 @@ Partial Public Class Form1
 
 
                                     Dim ore As Double = vet(CInt(giorno))
-                                    If total > ore Then
-                                        total = ore
+                                    Dim oreGiorno As Double = total
+                                    If oreGiorno > ore Then
+                                        oreGiorno = ore
                                     End If
-                                    If total = 0 Then
+                                    If oreGiorno = 0 Then
                                         Continue For
 
                                     End If
 
 
-                                    Dim sqlUp As String = "UPDATE Cartellino SET Assenza1 = '" + causa.Replace("'", "''") + "', OreAss1 = " + total.ToString.Replace(",", ".") + "  WHERE CodDip = '" + Coddip + "' AND Anno = " + CInt(arrdPart(2)).ToString + " AND Mese = " + CInt(arrdPart(1)).ToString + " AND Giorno = " + CInt(a).ToString
+                                    Dim sqlUp As String = "UPDATE Cartellino SET Assenza1 = '" + causa.Replace("'", "''") + "', OreAss1 = " + oreGiorno.ToString.Replace(",", ".") + "  WHERE CodDip = '" + Coddip + "' AND Anno = " + datax.Year.ToString + " AND Mese = " + datax.Month.ToString + " AND Giorno = " + CInt(a).ToString
                                     GestioneDB.Aggiorna(sqlUp, PercorsoDatabase, "")
 
 
@@ -362,8 +367,8 @@ Partial Public Class Form1
 
                 Next
 
+                MsgBox("Importazione Eseguita")
             End If
-            MsgBox("Importazione Eseguita")
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
