@@ -50,7 +50,7 @@ Partial Public Class Form1
                 For o = 0 To VisualizzaOreSedeGiorno.Tables(0).Rows.Count - 1
                     If o = VisualizzaOreSedeGiorno.Tables(0).Rows.Count - 1 Then
                         ' quando è l'ultima riga
-                        If VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(4).ToString = VisualizzaOreSedeGiorno.Tables(0).Rows(o - 1).Item(4).ToString Then
+                        If o > 0 AndAlso VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(4).ToString = VisualizzaOreSedeGiorno.Tables(0).Rows(o - 1).Item(4).ToString Then
                             If VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(6).ToString.ToLower = "ordinarie" Then
                                 TotGiorno += VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(7)
                                 TotOrdGiorno += VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(7)
@@ -85,7 +85,7 @@ Partial Public Class Form1
                                 insexcel.Tables(0).Rows.Add(VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(4).ToString, TotGiorno, TotStraOrdinarie, TotOrdGiorno)
                             End If
                         End If
-                    ElseIf o = 0 Then
+                    ElseIf o = 0 AndAlso VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(4).ToString = VisualizzaOreSedeGiorno.Tables(0).Rows(o + 1).Item(4).ToString Then
                         ' riga iniziale
                         If VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(6).ToString.ToLower = "ordinarie" Then
                             TotGiorno += VisualizzaOreSedeGiorno.Tables(0).Rows(o).Item(7)
@@ -156,7 +156,7 @@ Partial Public Class Form1
                 DataGridView10.Sort(DataGridView10.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
                 DataGridView10.AutoResizeColumns()
             Catch ex As Exception
-                DataGridView10.DataSource = ""
+                DataGridView10.DataSource = Nothing
             End Try
 
             coloriamosedi()
@@ -317,6 +317,7 @@ Partial Public Class Form1
 
     Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click
         SampleForm.Show()
+        SampleForm.dataGridView.Columns.Clear()
         Dim ColumnsIndex As Integer
         For ColumnsIndex = 0 To DataGridView10.ColumnCount - 1
             SampleForm.dataGridView.Columns.Add(DataGridView10.Columns(ColumnsIndex).Name, DataGridView10.Columns(ColumnsIndex).HeaderText)
@@ -395,6 +396,7 @@ Partial Public Class Form1
                 popolatabella(nomi)
                 MsgBox("Elenco Scaricato")
             Catch ex As Exception
+                response.Close()
                 MsgBox(ex.ToString)
             End Try
         Catch ex As Exception
@@ -484,7 +486,7 @@ Partial Public Class Form1
 
     Private Sub EsportazioneTRIPPADToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EsportazioneTRIPPADToolStripMenuItem.Click
         Try
-            Folder1.ShowDialog()
+            If Folder1.ShowDialog() <> DialogResult.OK Then Exit Sub
             Dim SelectedPath As String = Folder1.SelectedPath
 
             If SelectedPath = "" Then
@@ -512,7 +514,7 @@ Partial Public Class Form1
 
     Private Sub EsportazioneTeamSystemToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EsportazioneTeamSystemToolStripMenuItem.Click
         Try
-            Folder1.ShowDialog()
+            If Folder1.ShowDialog() <> DialogResult.OK Then Exit Sub
             Dim SelectedPath As String = Folder1.SelectedPath
 
             If SelectedPath = "" Then
