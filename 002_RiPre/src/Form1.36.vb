@@ -47,7 +47,7 @@ Partial Public Class Form1
             If dutd.Tables(0).Rows(0)(54) = 0 And dutd.Tables(0).Rows(0)(55) = 0 Then
 
             Else
-                Dim conn As New SQLite.SQLiteConnection("Providername=System.Data.SQLite;Data Source=" + PercorsoDatabase)
+                Using conn As New SQLite.SQLiteConnection("Providername=System.Data.SQLite;Data Source=" + PercorsoDatabase)
 
                 For rr As Integer = 0 To dutd.Tables(0).Rows.Count - 1
 
@@ -128,6 +128,7 @@ Partial Public Class Form1
                     tr5.Commit()
                     conn.Close()
                 Next
+                End Using
             End If
 
 
