@@ -76,6 +76,9 @@ Partial Public Class Form1
                             selezionautenti5 = selezionautenti5 & "coddip = " & dtSelAziende.Tables(0).Rows(aa).Item(0).ToString & " or "
                         End If
                     Next
+                    If dtSelAziende.Tables(0).Rows.Count = 0 Then
+                        selezionautenti5 = selezionautenti5 & "0"
+                    End If
                     selezionautenti5 = selezionautenti5 & ")"
                     stringasql5 = "SELECT * FROM Totali WHERE CodiceAzienda = @CodiceAzienda AND Anno = @Anno" & selezionautenti5 & " ORDER By CognomeNome"
                 End If
@@ -114,26 +117,33 @@ Partial Public Class Form1
             End If
         Catch ex As Exception
             ' Any failure while loading is treated as a missing schema. The statements run in
-            ' order on one connection. If one throws, for example because a table already exists,
-            ' the exception leaves this handler and the later statements do not run.
-            Dim stringasql As String = "CREATE TABLE [Totali] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, CodiceAzienda TEXT NULL, CodDip TEXT  NULL, CognomeNome TEXT NULL, Anno TEXT  NULL, Descrizione TEXT NULL, Totale TEXT NULL, TotDisponibile TEXT  NULL, TotResiduo TEXT  NULL)"
+            ' order on one connection. Tables that already exist are skipped, and a failed column
+            ' addition does not stop the later statements.
+            Dim stringasql As String = "CREATE TABLE IF NOT EXISTS [Totali] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, CodiceAzienda TEXT NULL, CodDip TEXT  NULL, CognomeNome TEXT NULL, Anno TEXT  NULL, Descrizione TEXT NULL, Totale TEXT NULL, TotDisponibile TEXT  NULL, TotResiduo TEXT  NULL)"
             Dim dbPercorso As String
             Dim myConn As SQLiteConnection
             Dim dbCommand As SQLiteCommand
             Dim iNoOfRowsAffected As Integer
             dbPercorso = PercorsoDatabase
             myConn = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & dbPercorso)
-            myConn.Open()
-            dbCommand = New SQLiteCommand(stringasql, myConn)
-            iNoOfRowsAffected = dbCommand.ExecuteNonQuery()
-            stringasql = "ALTER TABLE [Assenze] ADD COLUMN [TotDisponibile] TEXT NULL"
-            dbCommand = New SQLiteCommand(stringasql, myConn)
-            iNoOfRowsAffected = dbCommand.ExecuteNonQuery()
-            stringasql = "CREATE TABLE [TotDisponibili] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, CodiceAzienda TEXT NULL, CodDip TEXT  NULL, Anno TEXT  NULL, Descrizione TEXT NULL, TotDisponibile TEXT  NULL)"
-            dbCommand = New SQLiteCommand(stringasql, myConn)
-            iNoOfRowsAffected = dbCommand.ExecuteNonQuery()
-            ' The grid is not reloaded here, so the new tables show up on the next call.
-            myConn.Close()
+            Try
+                myConn.Open()
+                dbCommand = New SQLiteCommand(stringasql, myConn)
+                iNoOfRowsAffected = dbCommand.ExecuteNonQuery()
+                stringasql = "ALTER TABLE [Assenze] ADD COLUMN [TotDisponibile] TEXT NULL"
+                dbCommand = New SQLiteCommand(stringasql, myConn)
+                Try
+                    iNoOfRowsAffected = dbCommand.ExecuteNonQuery()
+                Catch ex2 As Exception
+                End Try
+                stringasql = "CREATE TABLE IF NOT EXISTS [TotDisponibili] ([ID] INTEGER PRIMARY KEY AUTOINCREMENT NOT NULL, CodiceAzienda TEXT NULL, CodDip TEXT  NULL, Anno TEXT  NULL, Descrizione TEXT NULL, TotDisponibile TEXT  NULL)"
+                dbCommand = New SQLiteCommand(stringasql, myConn)
+                iNoOfRowsAffected = dbCommand.ExecuteNonQuery()
+                ' The grid is not reloaded here, so the new tables show up on the next call.
+            Finally
+                myConn.Close()
+                myConn.Dispose()
+            End Try
         End Try
     End Sub
     Sub controllaPassword2()
