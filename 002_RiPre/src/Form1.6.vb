@@ -90,9 +90,9 @@ Partial Public Class Form1
         Numero = NumRec
 
         For NumRec = 1 To Numero
-            ' An entry with an empty description ends all remaining inserts.
+            ' An entry with an empty description is skipped.
             If dip(NumRec, 0) = Nothing Then
-                Exit Sub
+                Continue For
 
             Else
 
