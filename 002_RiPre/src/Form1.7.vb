@@ -108,6 +108,11 @@ Partial Public Class Form1
                                     Next
 
 
+                                    entrata1 = ""
+                                    uscita1 = ""
+                                    entrata2 = ""
+                                    uscita2 = ""
+                                    CalcolaOre = 0
                                     For Each row As DataRow In ds1.Tables(0).Rows
                                         ' Column 8 of the employee row selects the schedule by its
                                         ' column 0; the first match wins.
