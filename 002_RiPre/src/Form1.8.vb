@@ -42,8 +42,10 @@ Partial Public Class Form1
             End If
             ' The selected folder must end in "YYYY-MM". Year and month are cut from the last
             ' seven characters.
-            meseString = Folder1.SelectedPath.ToString.Substring(Folder1.SelectedPath.Length - 2)
-            annoString = Folder1.SelectedPath.ToString.Substring(Folder1.SelectedPath.Length - 7, 4)
+            If Folder1.SelectedPath.Length >= 7 Then
+                meseString = Folder1.SelectedPath.ToString.Substring(Folder1.SelectedPath.Length - 2)
+                annoString = Folder1.SelectedPath.ToString.Substring(Folder1.SelectedPath.Length - 7, 4)
+            End If
             cartella = Folder1.SelectedPath.ToString
         End If
 
@@ -74,8 +76,8 @@ Partial Public Class Form1
         dbdataadapterMenu.Fill(datasetMenu, "Dipendenti")
 
 
-        ' Dimensions are 31 days × (employees + 1) lines × 7 fields. A day file with more lines
-        ' than employees + 1 overflows the array.
+        ' Dimensions are 31 days × (employees + 1) lines × 7 fields. Only the company's lines
+        ' are kept, so the last slot stays empty.
         Dim totTim(30, datasetMenu.Tables(0).Rows.Count, 6) As String
         Dim i As Integer
         For g = 1 To 31
@@ -84,12 +86,15 @@ Partial Public Class Form1
 
             If File.Exists(cartella & "\" & percorso) Then
                 Dim s As New StreamReader(cartella & "\" & percorso)
+                Try
                 RIGA = s.ReadLine
                 Dim gg() As String = RIGA.Split(";")
                 Dim c As Integer = 0
                 Do
                     ' Only the first seven fields are kept. Field 0 is matched against employee
-                    ' column 11, and fields 1–6 are three entry/exit pairs.
+                    ' column 11, and fields 1–6 are three entry/exit pairs. Lines of other badges
+                    ' are skipped, so slot Rows.Count stays empty.
+                    If c < datasetMenu.Tables(0).Rows.Count AndAlso datasetMenu.Tables(0).Select().Any(Function(d) d(11).ToString = gg(0)) Then
                     For i = 0 To gg.Length - 1
 
 
@@ -99,6 +104,7 @@ Partial Public Class Form1
                     Next
 
                     c = c + 1
+                    End If
                     If s.EndOfStream Then
                         RIGA = ""
                     Else
@@ -110,7 +116,9 @@ Partial Public Class Form1
                         gg = RIGA.Split(";")
                     End If
                 Loop Until RIGA = ""
+                Finally
                 s.Close()
+                End Try
             Else
 
             End If
@@ -192,7 +200,7 @@ Partial Public Class Form1
 
 
                     ' Deletes this employee's timesheet and inconsistencies for the month before
-                    ' they are rebuilt. Errors are swallowed.
+                    ' they are rebuilt. A failed timesheet delete skips the employee.
                     stringa2 = "DELETE FROM Cartellino WHERE Anno = " & annoString & " AND Mese = " & meseString & " AND CodDip = " & datasetMenu.Tables(0).Rows(h)(0)
                     cmd = New SQLiteCommand(stringa2, conAg)
                     conAg.Open()
@@ -201,6 +209,8 @@ Partial Public Class Form1
                     conAg.Close()
 
                 Catch ex As Exception
+                    MsgBox(ex.Message)
+                    Continue For
                 Finally
                     conAg.Close()
                 End Try
@@ -218,6 +228,7 @@ Partial Public Class Form1
             End If
 
             stringaincong = ""
+            aggiorInCong = False
             If h = 0 Then
                 Form13.PB1.Value = 1
             Else
@@ -225,6 +236,12 @@ Partial Public Class Form1
                 ' with 5 employees, h = 2 gives 50.
                 Form13.PB1.Value = (CInt(h * 100 / (datasetMenu.Tables(0).Rows.Count - 1)))
             End If
+            For k = 0 To 6
+                giCongrui(k) = False
+                comp(k) = False
+                complFest(k) = 0
+            Next
+            ss = 0
             For Each row1 As DataRow In datasetmen.Tables(0).Rows
                 ' The schedule row is the one whose column 0 equals employee column 8.
                 If row1(0) = datasetMenu.Tables(0).Rows(h)(8) Then
