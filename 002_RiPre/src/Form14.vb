@@ -101,7 +101,7 @@ Public Class Form14
                 If Resp = MsgBoxResult.Yes Then
                     Dim Stringa As String
                     Dim PercDatabase As String = Form1.PercorsoDatabase
-                    Dim Connect As SQLiteConnection = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercDatabase)
+                    Using Connect As SQLiteConnection = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & PercDatabase)
                     Connect.Open()
                     Dim i As Short = 0
                     For i = 0 To DataGridView1.SelectedRows.Count - 1
@@ -111,6 +111,7 @@ Public Class Form14
                     Next
                     ' aggiorno la datagrid
                     Connect.Close()
+                    End Using
                     aggiorna()
                     nuovo()
                 End If
@@ -287,7 +288,7 @@ Modifica:
                         If TDataSet2scr.Tables(0).Rows.Count = 1 Then
                             giorasscode = TDataSet2scr.Tables(0).Rows(0).Item(0)
                             immessoGIOR = TDataSet2scr.Tables(0).Rows(0).Item(6) 'ore di assenza della prima assenza nel giorno selezionato
-                            If CInt(TextBox2.Text) = presenzeGIOR Then
+                            If CDbl(TextBox2.Text) = presenzeGIOR Then
                                 immessoGIOR = 0
                                 EsisteAssenza = True
                                 GoTo NextATTRIBUTE
@@ -317,7 +318,7 @@ Modifica:
 NextATTRIBUTE:
                         Dim Stringa2 As String
 
-                        Dim Connect2 As SQLiteConnection = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & Form1.PercorsoDatabase)
+                        Using Connect2 As SQLiteConnection = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & Form1.PercorsoDatabase)
                         Connect2.Open()
                         If EsisteAssenza = True Then
                             Stringa2 = "UPDATE AssenzeGiorni SET Causale = @Causale, Ore = " & CDbl(TextBox2.Text).ToString.Replace(",", ".") & "  WHERE ID = " & giorasscode
@@ -344,6 +345,7 @@ NextATTRIBUTE:
                         Dim s3 As Integer = Com3.ExecuteNonQuery()
 
                         Connect2.Close()
+                        End Using
 
 Modifica1:
 
