@@ -24,6 +24,9 @@ Public Class Form17
             Conn.Open()
             Adattatore.Fill(dsopzioni, "DettaglioStraordinari2")
         Catch ex As Exception
+            MsgBox("errore " & ex.Message)
+            DataGridView1.DataSource = Nothing
+            Exit Sub
         Finally
             Conn.Close()
         End Try
@@ -88,7 +91,7 @@ Public Class Form17
             GestioneDB.Aggiorna(stringaCancella, database, "")
             aggiorna()
         Catch ex As Exception
-
+            MsgBox("errore " & ex.Message)
         End Try
     End Sub
 
@@ -177,6 +180,7 @@ Public Class Form17
             Form10.aggiorna()
 
         Catch ex As Exception
+            MsgBox("errore " & ex.Message)
         End Try
 9:      aggiorna()
         nuovo()
@@ -267,11 +271,11 @@ Public Class Form17
                 If DataGridView1.Rows(row).Cells(1).Value.ToString = "" And DataGridView1.Rows(row).Cells(2).Value.ToString = "" Then
 
                 Else
-                    SampleForm.dataGridView.Rows.Add(1)
+                    Dim nuovaRiga As Integer = SampleForm.dataGridView.Rows.Add(1)
                     For i = 0 To DataGridView1.Rows(row).Cells.Count - 2
-                        SampleForm.dataGridView.Rows(row).Cells(i).Value = DataGridView1.Rows(row).Cells(i).Value
+                        SampleForm.dataGridView.Rows(nuovaRiga).Cells(i).Value = DataGridView1.Rows(row).Cells(i).Value
                     Next
-                    SampleForm.dataGridView.Rows(row).Cells(i).Value = Form1.convertiInMinuti(DataGridView1.Rows(row).Cells(i).Value)
+                    SampleForm.dataGridView.Rows(nuovaRiga).Cells(i).Value = Form1.convertiInMinuti(DataGridView1.Rows(row).Cells(i).Value)
                 End If
 
             Next
@@ -282,12 +286,12 @@ Public Class Form17
                 If DataGridView1.Rows(row).Cells(1).Value.ToString = "" And DataGridView1.Rows(row).Cells(2).Value.ToString = "" Then
 
                 Else
-                    SampleForm.dataGridView.Rows.Add(1)
+                    Dim nuovaRiga As Integer = SampleForm.dataGridView.Rows.Add(1)
                     For i = 0 To DataGridView1.Rows(row).Cells.Count - 1
                         If IsNumeric(DataGridView1.Rows(row).Cells(i).Value) Then
-                            SampleForm.dataGridView.Rows(row).Cells(i).Value = (DataGridView1.Rows(row).Cells(i).Value)
+                            SampleForm.dataGridView.Rows(nuovaRiga).Cells(i).Value = (DataGridView1.Rows(row).Cells(i).Value)
                         Else
-                            SampleForm.dataGridView.Rows(row).Cells(i).Value = (DataGridView1.Rows(row).Cells(i).Value)
+                            SampleForm.dataGridView.Rows(nuovaRiga).Cells(i).Value = (DataGridView1.Rows(row).Cells(i).Value)
                         End If
                     Next
                 End If
@@ -364,6 +368,8 @@ usciprocedura4:
                 Adattatore2.Fill(Datadip2, "Dipendenti")
 
             Catch ex As Exception
+                MsgBox("errore " & ex.Message)
+                Exit Sub
             Finally
                 Conn2.Close()
             End Try
