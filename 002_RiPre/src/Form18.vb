@@ -36,6 +36,8 @@ Public Class Form18
             connection.Open()
             accessoTabella.Fill(ds, "CompFest")
         Catch ex As Exception
+            MsgBox("errore " & ex.Message)
+            Exit Sub
         Finally
             connection.Close()
         End Try
@@ -110,13 +112,16 @@ Public Class Form18
                     Dim conn As SQLiteConnection = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & Form1.PercorsoDatabase)
                     Dim st As String
                     conn.Open()
+                    Try
                     st = "Delete FROM CompFest WHERE ID = " & CInt(TextBox1.Text)
                     Dim cmm As Object
 
                     cmm = New SQLiteCommand(st, conn)
 
                     Dim cancella As Integer = cmm.ExecuteNonQuery
-                    conn.Close()
+                    Finally
+                        conn.Close()
+                    End Try
                     aggiorna()
                 End If
             Catch ex As Exception
@@ -157,6 +162,7 @@ Public Class Form18
             Dim conn As SQLiteConnection = New SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & Form1.PercorsoDatabase)
             Dim st As String
             conn.Open()
+            Try
             If trovato = True Then
                 ' IsNumeric accepts a comma decimal, but inside SQL text a comma would split the
                 ' value. So "7,5" is written as 7.5.
@@ -172,7 +178,9 @@ Public Class Form18
                 cmmnd.Parameters.AddWithValue("@Qualifica", ComboBox1.Text)
                 Dim scrivi As Integer = cmmnd.ExecuteNonQuery
             End If
-            conn.Close()
+            Finally
+                conn.Close()
+            End Try
             MsgBox("Dati salvati")
             aggiorna()
             ' Proposes a fresh ID after saving, so the next Save inserts a new record instead of
