@@ -120,9 +120,9 @@ Public Class Form2
             contr = True
         End If
 
-        ' IsNumeric keeps CInt from throwing here. Non-numeric text is caught by the conversion
+        ' IsNumeric keeps CDbl from throwing here. Non-numeric text is caught by the conversion
         ' below. The allowed range is 1 to 60 minutes.
-        If IsNumeric(TB1.Text) AndAlso (CInt(TB1.Text) < 1 Or CInt(TB1.Text) > 60) Then
+        If IsNumeric(TB1.Text) AndAlso (Math.Round(CDbl(TB1.Text)) < 1 Or Math.Round(CDbl(TB1.Text)) > 60) Then
             contr = False
 
         End If
@@ -168,6 +168,10 @@ Public Class Form2
             ' The general error message below also appears, so an empty TB5 shows two boxes.
             MsgBox("Inserire il codice orario predefinito")
 
+        End If
+
+        If TextBox3.Text <> "" AndAlso IsNumeric(TextBox3.Text) = False Then
+            contr = False
         End If
 
         If contr = True Then
@@ -275,9 +279,8 @@ Public Class Form2
                 End If
 
                 ' Empty input becomes 0, and anything above 60 is stored as 59, while 60 itself is
-                ' kept. Non-numeric text throws here, after the text files are written, so the
-                ' database update and the Form1 flags below are skipped.
-                If CInt(minimostraordinari) > 60 Then
+                ' kept. Non-numeric text is refused before anything is saved.
+                If Math.Round(CDbl(minimostraordinari)) > 60 Then
                     minimostraordinari = "59"
                 End If
 
@@ -376,8 +379,9 @@ Public Class Form2
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
-        FBD1.ShowDialog()
-        TextBox2.Text = FBD1.SelectedPath
+        If FBD1.ShowDialog() = DialogResult.OK Then
+            TextBox2.Text = FBD1.SelectedPath
+        End If
     End Sub
 
     Private Sub CheckBox9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox9.CheckedChanged
