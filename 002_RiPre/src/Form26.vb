@@ -60,7 +60,7 @@ Public Class Form26
         End If
         If ComboBox1.Text <> "" Then
             ' Only the first three characters of the "code-name" site entry are matched.
-            filtro &= "Impianto like '%" & ComboBox1.Text.Substring(0, 3) & "%' AND "
+            filtro &= "Impianto like '%" & ComboBox1.Text.Substring(0, Math.Min(3, ComboBox1.Text.Length)) & "%' AND "
         End If
 
         If filtro <> "" Then
@@ -116,6 +116,9 @@ Public Class Form26
                             ore = CInt(ds.Tables(0).Rows(iriga).Item(9).ToString.Substring(0, ds.Tables(0).Rows(iriga).Item(9).ToString.IndexOf(":")))
                             min = CInt(ds.Tables(0).Rows(iriga).Item(9).ToString.Substring(ds.Tables(0).Rows(iriga).Item(9).ToString.IndexOf(":") + 1, 2))
 
+                            If impTOT(irigadestinazione, 2) = "0" Then
+                                impTOT(irigadestinazione, 2) = "00:00"
+                            End If
                             ore += CInt(impTOT(irigadestinazione, 2).Substring(0, impTOT(irigadestinazione, 2).IndexOf(":")))
                             min += CInt(impTOT(irigadestinazione, 2).Substring(impTOT(irigadestinazione, 2).IndexOf(":") + 1, 2))
                             ' Both minute parts are below 60, so their sum is at most 118 and one
@@ -158,6 +161,7 @@ Public Class Form26
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         aggtot()
+        aggiorna()
     End Sub
 
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
@@ -174,6 +178,8 @@ Public Class Form26
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         SampleForm.Show()
+        SampleForm.dataGridView.Rows.Clear()
+        SampleForm.dataGridView.Columns.Clear()
         Dim i, j As Integer
         For i = 0 To DataGridView1.ColumnCount - 1
             SampleForm.dataGridView.Columns.Add(DataGridView1.Columns(i).Name, DataGridView1.Columns(i).HeaderText)
