@@ -17,7 +17,8 @@ Public Class Form40
     Private Sub Form40_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim leggiinf As String
         If My.Computer.FileSystem.FileExists(Application.StartupPath + "\Impostazioniemail.txt") Then
-            Dim objreader As New System.IO.StreamReader(Application.StartupPath + "\Impostazioniemail.txt")
+            Try
+            Using objreader As New System.IO.StreamReader(Application.StartupPath + "\Impostazioniemail.txt")
             TextBox1.Text = decripta(objreader.ReadLine)
             TextBox2.Text = decripta(objreader.ReadLine)
             TextBox3.Text = decripta(objreader.ReadLine)
@@ -32,7 +33,10 @@ Public Class Form40
             If leggiinf = "True" Then
                 CheckBox2.Checked = True
             End If
-            objreader.Close()
+            End Using
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+            End Try
         End If
 
     End Sub
