@@ -10,8 +10,8 @@ Public Class Form76
             Dim codaz As String
             Dim Ds As New DataSet
             Ds = GestioneDB.Seleziona("Select * from Aziende where Denominazione = '" & Form1.ComboBox1.Text.Replace("'", "''") & "'", Form1.PercorsoDatabase, "")
-            ' If no company matches, Rows(0) throws and the outer Catch ends the rebuild with an
-            ' empty grid.
+            ' If no company matches, Rows(0) throws and the outer Catch shows the error; the
+            ' month's summary rows are already deleted.
             codaz = Ds.Tables(0).Rows(0).Item(0).ToString
             Dim strsql As String
             strsql = "Select * from Dipendenti where azienda = '" & Letterale(codaz) & "' order by cognome asc"
@@ -46,11 +46,11 @@ Public Class Form76
                         Dim strsql4 As String = "SELECT Giorno, [giornoSet], entrata1, uscita1, entrata2, uscita2, entrata3, uscita3, Ordinarie, TipoStraord, Straordinarie, Assenza1, OreAss1, Assenza2, OreAss2 FROM Cartellino WHERE Anno = " & ComboBox2.Text & " AND Mese = " & ComboBox1.Text & " AND CodDip = '" & Letterale(Ds1.Tables(0).Rows(k).Item(0).ToString) & "'"
                         Dim Ds3 As New DataSet
                         Ds3 = GestioneDB.Seleziona(strsql4, Form1.PercorsoDatabase, "")
-                        ' A null or non-numeric Ordinarie or Straordinarie throws and stops the
-                        ' sum. The rows already read stay in the totals.
+                        ' A null or non-numeric Ordinarie or Straordinarie counts as zero for
+                        ' that row; the other rows are still summed.
                         For Each dr As System.Data.DataRow In Ds3.Tables(0).Rows
-                            totastrordOrd = totastrordOrd + CDbl(dr.Item(8))
-                            totastrord = totastrord + CDbl(dr.Item(10))
+                            If IsNumeric(dr.Item(8)) Then totastrordOrd = totastrordOrd + CDbl(dr.Item(8))
+                            If IsNumeric(dr.Item(10)) Then totastrord = totastrord + CDbl(dr.Item(10))
                         Next
 
 
@@ -98,7 +98,7 @@ Public Class Form76
             Next
             colora()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
