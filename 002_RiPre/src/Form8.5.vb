@@ -54,7 +54,7 @@ Partial Public Class Form8
                 End Try
 
                 If ds3.Tables(0).Rows.Count = 0 Then
-                    stringa = "INSERT INTO dbo.alertinout (Cookie, Code_id, Nominativo, Alertemail, Email, Alertsms, numerosms, usernameskebby, passwordskebby, orariochiusura, UltimoInvio) VALUES ('" & Form1.InOutID & "', '" & TextBox7.Text.Replace("'", "''") & "','" & TextBox2.Text.Replace("'", "''") & " " & TextBox3.Text.Replace("'", "''") & "','" & vero & "','" & email & " ','" & vero1 & "','" & sms & "', '" & Form1.usernameskebby.Replace("'", "''") & "','" & Form1.passwordskebby.Replace("'", "''") & "', '" & chiusura.Replace("'", "''") & "', '2018-01-01 00:00:00.000')"
+                    stringa = "INSERT INTO dbo.alertinout (Cookie, Code_id, Nominativo, Alertemail, Email, Alertsms, numerosms, usernameskebby, passwordskebby, orariochiusura, UltimoInvio) VALUES ('" & Form1.InOutID & "', '" & TextBox7.Text.Replace("'", "''") & "','" & TextBox2.Text.Replace("'", "''") & " " & TextBox3.Text.Replace("'", "''") & "','" & vero & "','" & email & "','" & vero1 & "','" & sms & "', '" & Form1.usernameskebby.Replace("'", "''") & "','" & Form1.passwordskebby.Replace("'", "''") & "', '" & chiusura.Replace("'", "''") & "', '2018-01-01 00:00:00.000')"
                     Dim cmd3 As New SqlCommand(stringa, cn3)
                     cn3.Open()
                     Dim rows As Integer = cmd3.ExecuteNonQuery()
@@ -213,6 +213,7 @@ Partial Public Class Form8
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -238,8 +239,8 @@ Partial Public Class Form8
 
     Private Sub DataGridView2_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellContentClick
         Try
-            ' These fields feed Button8 and Button9. Button9 deletes by TextBox27, not by the
-            ' selected row.
+            ' These fields feed Button8 and Button9. Button9 deletes by the selected row, and by
+            ' TextBox27 only when no row is selected.
             TextBox27.Text = DataGridView2.SelectedRows(0).Cells(0).Value.ToString
             TextBox28.Text = DataGridView2.SelectedRows(0).Cells(1).Value.ToString
             TextBox29.Text = DataGridView2.SelectedRows(0).Cells(2).Value.ToString
@@ -248,21 +249,29 @@ Partial Public Class Form8
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
+        Dim percorsofile As String = ""
+        Dim nomefile As String = TextBox27.Text
         Try
-            ' When the file delete fails, for example because the file is already gone, the catch
-            ' still removes the database row. The record is dropped either way.
-            My.Computer.FileSystem.DeleteFile(DataGridView2.SelectedRows(0).Cells(2).Value.ToString)
-            Dim stringa As String = "Delete from Allegati where coddip = '" & TextBox7.Text.Replace("'", "''") & "' and nomefile = '" & TextBox27.Text.Replace("'", "''") & "'"
+            ' When the file delete fails because the file is already gone, the catch still
+            ' removes the database row.
+            percorsofile = DataGridView2.SelectedRows(0).Cells(2).Value.ToString
+            nomefile = DataGridView2.SelectedRows(0).Cells(0).Value.ToString
+            My.Computer.FileSystem.DeleteFile(percorsofile)
+            Dim stringa As String = "Delete from Allegati where coddip = '" & TextBox7.Text.Replace("'", "''") & "' and nomefile = '" & nomefile.Replace("'", "''") & "'"
 
             GestioneDB.Aggiorna(stringa, Form1.PercorsoDatabase, "")
             caricaallegati()
             pulisciallegati()
         Catch ex As Exception
-            Dim stringa As String = "Delete from Allegati where coddip = '" & TextBox7.Text.Replace("'", "''") & "' and nomefile = '" & TextBox27.Text.Replace("'", "''") & "'"
+            If System.IO.File.Exists(percorsofile) Then
+                MsgBox(ex.Message)
+            Else
+                Dim stringa As String = "Delete from Allegati where coddip = '" & TextBox7.Text.Replace("'", "''") & "' and nomefile = '" & nomefile.Replace("'", "''") & "'"
 
-            GestioneDB.Aggiorna(stringa, Form1.PercorsoDatabase, "")
-            caricaallegati()
-            pulisciallegati()
+                GestioneDB.Aggiorna(stringa, Form1.PercorsoDatabase, "")
+                caricaallegati()
+                pulisciallegati()
+            End If
         End Try
     End Sub
 
@@ -327,16 +336,18 @@ Partial Public Class Form8
                     Dim sCommand As New SqlCommand
                     ' The remote row has no shared ID, so it is matched on the pre-edit values
                     ' taken from columns 3, 4 and 5 of the local row. If that lookup finds no row,
-                    ' the exception is swallowed and the remote copy stays unchanged.
+                    ' the error is shown and the remote copy stays unchanged.
                     sQuery = "Update dbo.Scadenze set DescrizioneScadenza = '" & TextBox30.Text.ToString.Replace("'", "''") & "', DataScadenza = '" & convertidata(DateTimePicker3.Value) & "', CategoriaScadenza = '" & ComboBox18.Text.ToString.Replace("'", "''") & "', EmailAlert = '" & TextBox58.Text.ToString.Replace("'", "''") & "', Giornipreavviso = '" & TextBox57.Text.ToString.Replace("'", "''") & "' where cookie = '" & InOutID & "' and code_id = '" & TextBox7.Text.ToString.Replace("'", "''") & "' and DescrizioneScadenza = '" & dts.Tables(0).Rows(0).Item(3).ToString.Replace("'", "''") & "' and datascadenza = '" & convertidata(CDate(dts.Tables(0).Rows(0).Item(4).ToString)) & "' and categoriascadenza = '" & dts.Tables(0).Rows(0).Item(5).ToString.Replace("'", "''") & "'"
                     sCommand = New SqlCommand(sQuery, cn3)
                     Dim Tot As Integer = sCommand.ExecuteNonQuery()
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
                 cn3.Close()
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -359,11 +370,13 @@ Partial Public Class Form8
                     sCommand = New SqlCommand(sQuery, cn3)
                     Dim Tot As Integer = sCommand.ExecuteNonQuery()
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
                 cn3.Close()
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -159,7 +159,7 @@ Public Class InOutTest
                 lavoratori.Button3.PerformClick()
                 Dim avvisi = inout.Righe("SELECT Cookie, Code_id, Nominativo, Alertemail, Email, Alertsms, numerosms, usernameskebby, passwordskebby, orariochiusura FROM alertinout")
                 Assert.Equal(1, avvisi.Count)
-                Assert.Equal({"AZ1", "100001", "Rossi Mario", "si", "rossi@example.com ", "si", "3331234567", "", "", "17:30"}, avvisi(0).ItemArray.Select(Function(v) v.ToString()).ToArray())
+                Assert.Equal({"AZ1", "100001", "Rossi Mario", "si", "rossi@example.com", "si", "3331234567", "", "", "17:30"}, avvisi(0).ItemArray.Select(Function(v) v.ToString()).ToArray())
                 Assert.Equal({"si", "rossi@example.com", "si", "3331234567"}, amb.Righe("SELECT AlertMailSkebby, EmailSkebby, AlertSMSskebby, NumeroSkebby FROM Dipendenti WHERE ID = 1")(0).ItemArray.Select(Function(v) v.ToString()).ToArray())
                 ' Saved again with neither box ticked, the alert goes.
                 lavoratori = ApriDipendente()
