@@ -91,6 +91,7 @@ Partial Public Class Form8
     Sub aggiornaGlobali()
         Dim objReader As New System.IO.StreamReader(System.Windows.Forms.Application.StartupPath & "\Impostazioni.txt")
         Dim sLine As String
+        Try
         sLine = objReader.ReadLine()
 
         ' Only the first line holds the settings, as backslash-separated fields in a fixed order
@@ -107,7 +108,9 @@ Partial Public Class Form8
         PercorsoStampe = impostazioni(6)
 
         sLine = objReader.ReadLine()
+        Finally
         objReader.Close()
+        End Try
         ' This list is emptied before the query, so it stays empty if the query fails.
         ComboBox4.Items.Clear()
         Try
@@ -118,7 +121,7 @@ Partial Public Class Form8
             Dim vecchiobecco As String = ""
 
 
-            For i = 1 To (ott.Tables(0).Rows.Count() - 1)
+            For i = 0 To (ott.Tables(0).Rows.Count() - 1)
                 ' Duplicates are skipped by comparing each value with the previous one. This
                 ' depends on the query ordering by Descrizione, which keeps equal values next to
                 ' each other.
