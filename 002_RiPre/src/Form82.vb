@@ -1,6 +1,6 @@
 Public Class Form82
     Private Sub Form82_Load(sender As Object, e As EventArgs) Handles Me.Load
-        ' Any error while loading is swallowed, leaving the form as far as it got.
+        ' Any error while loading is shown in a message, leaving the form as far as it got.
         Try
             ' carica runs before the combos are filled, so the first list is unfiltered.
             carica()
@@ -40,7 +40,7 @@ Public Class Form82
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Sub carica()
@@ -53,10 +53,10 @@ Public Class Form82
         Dim query As String = "SELECT id, Cognome, Nome, matricola, codrilvir, CodiceOrario  FROM Dipendenti WHERE Azienda = '" & Replace(Form1.pivaSel, "'", "''") & "' AND Dimissione > date('" & convertidata(dt) & "') Order by Cognome"
         If Form1.Opzione = "dorlelia" Then
             If ComboBox1.Text <> "" Then
-                ' The second "-"-separated piece of the item is the CodiceOrario, matching how
+                ' The last "-"-separated piece of the item is the CodiceOrario, matching how
                 ' Form82_Load builds the items.
                 Dim ricavacod() As String = ComboBox1.Text.Split("-"c)
-                query = "SELECT id, Cognome, Nome, matricola, codrilvir, CodiceOrario, Nota1  FROM Dipendenti WHERE Azienda = '" & Replace(Form1.pivaSel, "'", "''") & "' AND Dimissione > date('" & convertidata(dt) & "') and codiceorario = '" & Replace(ricavacod(1), "'", "''") & "' Order by Cognome"
+                query = "SELECT id, Cognome, Nome, matricola, codrilvir, CodiceOrario, Nota1  FROM Dipendenti WHERE Azienda = '" & Replace(Form1.pivaSel, "'", "''") & "' AND Dimissione > date('" & convertidata(dt) & "') and codiceorario = '" & Replace(ricavacod(ricavacod.Length - 1), "'", "''") & "' Order by Cognome"
 
             End If
             ' The site filter replaces the schedule query, so with both set only the site applies.
@@ -87,15 +87,16 @@ Public Class Form82
     ''' <summary>
     ''' Writes Stampaselezione.html in the startup folder, overwriting the previous export, then
     ''' opens it with the default handler, and the page prints itself on load. An error anywhere
-    ''' ends the export silently.
+    ''' ends the export and is shown in a message.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If Form1.Opzione = "dorlelia" Then
             stampersonalizzatadorlelia()
             Exit Sub
         End If
+        Dim sw As IO.StreamWriter = Nothing
         Try
-            Dim sw As New IO.StreamWriter(Application.StartupPath & "\Stampaselezione.html")
+            sw = New IO.StreamWriter(Application.StartupPath & "\Stampaselezione.html")
             sw.WriteLine("<!DOCTYPE html>")
             sw.WriteLine("<html>")
             sw.WriteLine("<head>")
@@ -192,6 +193,7 @@ Public Class Form82
                     For k = 0 To rs4.Tables(0).Rows.Count - 1
                         If k = 0 Then
                             sw.WriteLine("<h5>" & rs4.Tables(0).Rows(k)(4).ToString & " " & rs4.Tables(0).Rows(k)(5).ToString & " " & rs4.Tables(0).Rows(k)(6).ToString & " ore ; ")
+                            If rs4.Tables(0).Rows.Count = 1 Then sw.WriteLine("</h5>")
                         Else
                             If k = rs4.Tables(0).Rows.Count - 1 Then
                                 sw.WriteLine(" " & rs4.Tables(0).Rows(k)(4).ToString & " " & rs4.Tables(0).Rows(k)(5).ToString & " " & rs4.Tables(0).Rows(k)(6).ToString & " ore </h5>")
@@ -233,6 +235,9 @@ Public Class Form82
             sw.Close()
             Process.Start(Application.StartupPath & "\Stampaselezione.html")
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
     End Sub
     ''' <summary>
