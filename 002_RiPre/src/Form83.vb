@@ -60,7 +60,7 @@ Public Class Form83
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -76,7 +76,7 @@ Public Class Form83
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
