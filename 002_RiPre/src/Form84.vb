@@ -15,11 +15,11 @@ Public Class Form84
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
       Try
-        Me.FolderBrowserDialog1.ShowDialog()
+        If Me.FolderBrowserDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
         TextBox1.Text = FolderBrowserDialog1.SelectedPath
 
-        ' Written on every click, also after Cancel, with whatever SelectedPath holds; Load reads
+        ' Written when the dialog returns OK, with whatever SelectedPath holds; Load reads
         ' back only this line.
         Dim f As New IO.StreamWriter(Application.StartupPath + "\autobackup.txt")
         f.WriteLine(TextBox1.Text)
