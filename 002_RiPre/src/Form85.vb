@@ -19,6 +19,7 @@ Public Class Form85
       ' Closes only after the write succeeds; on failure the form stays open.
       Me.Close()
     Catch ex As Exception
+      MessageBox.Show(ex.Message)
 
     End Try
   End Sub
