@@ -23,7 +23,7 @@ Public Class Form86
                 ComboBox3.Items.Add(ds2.Tables(0).Rows(i2).Item(1).ToString)
             Next
         Catch ex As Exception
-
+            MsgBox("Errore: " & vbCrLf & ex.ToString)
         End Try
     End Sub
 
