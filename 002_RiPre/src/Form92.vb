@@ -70,6 +70,8 @@ Public Class Form92
 
                         codDipArray = ds1.Tables(0).Rows(i).Item(0).ToString
                         banca_ore_tot = 0
+                        dipCognome = ""
+                        dipNome = ""
                         'Leggo il nome e cognome del dipendente
                         querystring = "Select Cognome, nome FROM Dipendenti WHERE id = " & codDipArray
                         Dim ds As DataSet
@@ -85,10 +87,10 @@ Public Class Form92
                         v = ds1.Tables(0).Rows(i).Item(1).ToString.Replace("Banca Ore:", "")
                         Dim b As Double
                         b = v
-                        ' Dots become commas before the implicit conversion, which follows the
-                        ' current culture. With a comma decimal separator, "Banca Ore: 1.5" adds
-                        ' 1.5.
-                        banca_ore_tot += ds1.Tables(0).Rows(i).Item(1).ToString.Replace("Banca Ore:", "").Replace(".", ",")
+                        ' Commas become dots and the value is read with the invariant culture,
+                        ' so "Banca Ore: 1.5" and "Banca Ore: 1,5" both add 1.5 under any
+                        ' current culture.
+                        banca_ore_tot += Double.Parse(ds1.Tables(0).Rows(i).Item(1).ToString.Replace("Banca Ore:", "").Replace(",", "."), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
                     End If
 
                 Catch ex As Exception
@@ -99,7 +101,9 @@ Public Class Form92
 
             ' An employee is only written when the next one starts, so the last one is added here
             ' after the loop.
-            ds2.Tables(0).Rows.Add(dipCognome, dipNome, ComboBox1.Text, ComboBox2.Text, banca_ore_tot)
+            If codDipArray <> "" Then
+                ds2.Tables(0).Rows.Add(dipCognome, dipNome, ComboBox1.Text, ComboBox2.Text, banca_ore_tot)
+            End If
 
             DataGridView1.DataSource = ds2.Tables(0)
             DataGridView1.AutoResizeColumns()
