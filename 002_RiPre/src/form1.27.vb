@@ -381,8 +381,8 @@ Partial Public Class Form1
             Else
 
                 For h = 0 To num
-                    ' Every employee's schedule id must exist in OrariLavoro. With no match, j
-                    ' ends one past the last row.
+                    ' An employee whose schedule id has no row in OrariLavoro is skipped. With no
+                    ' match, j ends one past the last row.
                     For j = 0 To dsorari.Tables(0).Rows.Count - 1
                         If dsorari.Tables(0).Rows(j).Item(0) = CInt(datiPers(h, 1)) Then
 
@@ -390,6 +390,7 @@ Partial Public Class Form1
                         End If
 
                     Next
+                    If j > dsorari.Tables(0).Rows.Count - 1 Then Continue For
                     ' The weekday column is 5 plus GiornoSettimana2's result. "x" writes every
                     ' stored time. Any other non-empty value is a number of hours, handled below.
                     ' An empty value leaves the employee out of that day's file.
@@ -442,18 +443,18 @@ Partial Public Class Form1
                         End If
                         Dim ps As String = ""
                         Dim mediona As Short
-                        ' This reads the first two characters after the space as the hour, so the
-                        ' start hour must have two digits here. The sum is not wrapped at 24, so
+                        ' This reads the characters after the space up to the first colon as the
+                        ' hour. The sum is not wrapped at 24, so
                         ' 20 + 6 writes 26.
-                        mediona = CInt(dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(" ") + 1, 2))
+                        mediona = CInt(dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(" ") + 1).Split(":"c)(0))
                         mediona = mediona + CInt(dsorari.Tables(0).Rows(j).Item(5 + GiornoSettimana2(i, mes, ann)).ToString)
 
                         ' 8 + 4 gives ";12:00:00", and 3 + 4 gives ";07:00:00". The minutes and
                         ' seconds are copied from the start time.
                         If mediona < 10 Then
-                            testo += ";0" & mediona & dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(" ") + 3)
+                            testo += ";0" & mediona & dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(":"))
                         Else
-                            testo += ";" & mediona & dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(" ") + 3)
+                            testo += ";" & mediona & dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(":"))
                         End If
 
                         testo += vbNewLine
