@@ -225,6 +225,7 @@ Partial Public Class Form1
             If giorno = 5 Or giorno = 6 Then
                 entr = arrotondaEcc(Ore2Double(CDate(ora1)), "0:30")
                 ente1 = arrotondaDif(Ore2Double(CDate(ora2)), "0:30")
+                If ora2 = "00:00" Then ente1 = 24
                 ' The lunch hour is deducted only when the span covers all of it, unless
                 ' saltapausa is set.
                 If entr <= 13 And ente1 >= 14 Then
