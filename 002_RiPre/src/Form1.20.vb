@@ -228,8 +228,9 @@ Partial Public Class Form1
 12:     If orafine <> 0 And orafine > 1 And System.IO.File.Exists(Application.StartupPath & "\toglipausa.txt") Then MinutiDaTogliere = "15"
         ' When toglipausa.txt sits beside the executable and the day exceeds one hour, the line
         ' above sets the shared MinutiDaTogliere field to 15, so later calls keep deducting it.
-        ' Dividing by 60 turns minutes into hours: 15 removes 0.25.
-        orafine = orafine - (MinutiDaTogliere / 60)
+        ' Dividing by 60 turns minutes into hours: 15 removes 0.25. A day with no worked time
+        ' stays at zero.
+        If orafine <> 0 Then orafine = orafine - (MinutiDaTogliere / 60)
 
         ' Floating subtraction can leave totals such as 7.9999999; the small nudge lifts them
         ' before the comparison with the daily hours.
@@ -416,7 +417,7 @@ Partial Public Class Form1
         End If
 
 TogliMinuti:
-        orafine = orafine - (MinutiDaTogliere / 60)
+        If orafine <> 0 Then orafine = orafine - (MinutiDaTogliere / 60)
         ' This variant always adds the nudge, not only when the total contains "99".
         orafine = orafine + 0.000001
         If orafine < 0 Then
