@@ -51,16 +51,12 @@ Partial Public Class Form1
                 Throw New FormatException("Anno o mese non valido.")
             End If
 
-            ' The text "year/month/01" is parsed with the current culture. The last day follows
-            ' from adding one month and subtracting one day, so month 4 ends on day 30.
+            ' The text "year/month/01" is parsed with the current culture.
             Dim datademese As Date = ComboBox2.Text & "/" & ComboBox3.Text & "/01"
 
-            Dim datademeseinverso As Date
-
-            datademeseinverso = datademese.AddMonths(1).AddDays(-1)
-
-            ' Sites come only from location rows dated within the chosen month.
-            Dim queryinfo2 As String = "Select distinct descrizione from location where data between '" & datademese & "' and '" & datademeseinverso & "' order by descrizione asc"
+            ' Sites come only from location rows dated within the chosen month. Location.Data is
+            ' dd/MM/yyyy text, so the month is matched on its "/MM/yyyy" end.
+            Dim queryinfo2 As String = "Select distinct descrizione from location where data like '%/" & datademese.ToString("MM/yyyy", Globalization.CultureInfo.InvariantCulture) & "' order by descrizione asc"
             Dim ds2 As New DataSet
             ds2 = GestioneDB.Seleziona(queryinfo2, PercorsoDatabase, "")
             Dim max As Integer = ds2.Tables(0).Rows.Count - 1

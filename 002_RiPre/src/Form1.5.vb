@@ -272,13 +272,10 @@ Partial Public Class Form1
         Try
             ComboBox10.Items.Clear()
             ComboBox10.Items.Add("Tutti")
-            ' The first day of the chosen month is parsed with the current culture. dataB is the
-            ' last day: 2024/02/01 gives 29 February 2024.
+            ' The first day of the chosen month is parsed with the current culture. Location.Data
+            ' is dd/MM/yyyy text, so the month is matched on its "/MM/yyyy" end.
             Dim dataA As Date = ComboBox2.Text & "/" & ComboBox3.Text & "/01"
-            Dim dataB As Date = dataA.AddMonths(1).AddDays(-1)
-            ' Both dates are inserted as text with their default formatting, so the BETWEEN
-            ' matches only if location.data is stored in a comparable form.
-            Dim salst As String = "Select distinct descrizione from location where data between '" & dataA & "' and '" & dataB & "' order by descrizione asc"
+            Dim salst As String = "Select distinct descrizione from location where data like '%/" & dataA.ToString("MM/yyyy", Globalization.CultureInfo.InvariantCulture) & "' order by descrizione asc"
             Dim SelSedi As New DataSet
             SelSedi = GestioneDB.Seleziona(salst, PercorsoDatabase, "")
             Dim i As Integer
