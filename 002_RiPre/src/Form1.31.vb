@@ -32,8 +32,7 @@ Partial Public Class Form1
             entrata2Mem = entrata2gg
             Dim ore As Int16
             ore = 0
-            ' Mensilegg is indexed by the position of the row in the month query plus one, so it
-            ' matches the day number only when the month has one row per day starting from day 1.
+            ' Mensilegg is indexed by the Giorno of each row of the month.
             If Mensilegg(CInt(ComboBox6.Text), 4) <> "" Then
                 entrata1gg = Mensilegg(CInt(ComboBox6.Text), 0)
                 ' Pads "H:mm:ss" to "HH:mm:ss", e.g. "8:00:00" becomes "08:00:00", so the value
@@ -502,7 +501,7 @@ nomensile:
 
                 End If
                 Dim passaggioggMens As Int16
-                passaggioggMens = II2 + 1
+                passaggioggMens = ds1.Tables(0).Rows(II2).Item("Giorno")
                 Mensilegg(passaggioggMens, 0) = entrata1
                 Mensilegg(passaggioggMens, 1) = entrata2
                 ' Column 2 holds Item 8, which Ricalcolagg reads back as the second entry time.
