@@ -6,9 +6,8 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Public Sub EsportaZucchetti()
-        Folder1.ShowDialog()
+        If Folder1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim folder As String = Folder1.SelectedPath
-        ' Cancelling the dialog leaves SelectedPath empty.
         If folder = "" Then
             MsgBox("Selezionare una cartella di destinazione del file")
             Exit Sub
@@ -488,7 +487,7 @@ primoExit:
     Private Sub BackupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BackupToolStripMenuItem.Click
         MsgBox("Selezionare una cartella per la destinazione del database di RiPre")
         Try
-            Folder1.ShowDialog()
+            If Folder1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
             If Not Folder1.SelectedPath = "" Then
                 backupdatabase(Folder1.SelectedPath)

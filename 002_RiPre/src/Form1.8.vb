@@ -35,7 +35,7 @@ Partial Public Class Form1
             Form23.ShowDialog()
             If FileErrato Then Return
         Else
-            Folder1.ShowDialog()
+            If Folder1.ShowDialog() <> DialogResult.OK Then Return
 
             If Folder1.SelectedPath.ToString = "" Then
                 Return

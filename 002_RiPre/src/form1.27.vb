@@ -288,7 +288,7 @@ Partial Public Class Form1
         Else
             MsgBox("Selezionare una cartella di destinazione dei cartellini")
         End If
-        Folder1.ShowDialog()
+        If Folder1.ShowDialog() <> DialogResult.OK Then Exit Sub
         ' An empty path ends the export without writing anything.
         If Folder1.SelectedPath.ToString = "" Then
             Exit Sub
