@@ -229,7 +229,7 @@ Partial Public Class Form1
                 mvDtsrc2 = SelezionaParametriPosizionali(mvstring2, If(Me.pivaSel, ""), Form86.convertidata(DataA), Form86.convertidata(DataDa))
                 Dim pp As Integer
                 For pp = 0 To mvDtsrc2.Tables(0).Rows.Count - 1
-                    Dim row2 As String() = New String(4) {mvDtsrc2.Tables(0).Rows(pp)(11).ToString, mvDtsrc2.Tables(0).Rows(pp)(1).ToString + " " + mvDtsrc2.Tables(0).Rows(pp)(2).ToString, mvDtsrc2.Tables(0).Rows(pp)(1).ToString, "Fine Contratto", mvDtsrc2.Tables(0).Rows(pp)(7).ToString.Substring(0, 10)}
+                    Dim row2 As String() = New String(4) {mvDtsrc2.Tables(0).Rows(pp)(11).ToString, mvDtsrc2.Tables(0).Rows(pp)(1).ToString + " " + mvDtsrc2.Tables(0).Rows(pp)(2).ToString, mvDtsrc2.Tables(0).Rows(pp)("Qualifica").ToString, "Fine Contratto", mvDtsrc2.Tables(0).Rows(pp)(7).ToString.Substring(0, 10)}
                     dt.Tables(0).Rows.Add(row2)
                 Next
             End If
