@@ -234,7 +234,7 @@ Partial Public Class Form1
             findd = False
 
             Dim cortrasl As Integer
-            Dim giornoincongruo As Boolean
+            Dim giornoincongruo As Boolean = False
             If CancellaPresenti Then
                 'cancella giorni del mese e corrispondenti
                 Try
@@ -244,7 +244,8 @@ Partial Public Class Form1
                     cortrasl = command.ExecuteNonQuery
                     connessione.Close()
                 Catch exe As Exception
-
+                    MsgBox(exe.Message)
+                    Continue For
                 Finally
                     connessione.Close()
 
@@ -279,6 +280,12 @@ Partial Public Class Form1
                     Form13.PB1.Value = index * 100 / (ds.Tables(0).Rows.Count - 1)
                 End If
 
+                For indice As Integer = 0 To 6
+                    orariFest(indice) = False
+                    orariStraord(indice) = False
+                    hFest(indice) = 0
+                Next
+                worktimeLavoro = 0
                 For ciclo As Integer = 0 To dsOrari.Tables(0).Rows.Count - 1
                     ' TipoOrario marks the step reached, so the error message of this
                     ' employee's Try shows where it failed.
