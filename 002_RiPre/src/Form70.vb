@@ -67,14 +67,14 @@ Public Class Form70
                 ' Items 22, 23 and 24 name the site of each shift, paired with times 6-7, 8-9 and
                 ' 10-11. Rows with no site add only to totPres, not to any site column.
                 If dsCartellino.Tables(0).Rows(a).Item(22).ToString = "" And dsCartellino.Tables(0).Rows(a).Item(23).ToString = "" And dsCartellino.Tables(0).Rows(a).Item(24).ToString = "" Then
-                    totPres = totPres + CDbl(dsCartellino.Tables(0).Rows(a).Item(12).ToString)
-                    totPres = totPres + CDbl(dsCartellino.Tables(0).Rows(a).Item(14).ToString)
+                    If IsNumeric(dsCartellino.Tables(0).Rows(a).Item(12)) Then totPres = totPres + CDbl(dsCartellino.Tables(0).Rows(a).Item(12))
+                    If IsNumeric(dsCartellino.Tables(0).Rows(a).Item(14)) Then totPres = totPres + CDbl(dsCartellino.Tables(0).Rows(a).Item(14))
                 ElseIf dsCartellino.Tables(0).Rows(a).Item(22).ToString <> "" And dsCartellino.Tables(0).Rows(a).Item(23).ToString = "" And dsCartellino.Tables(0).Rows(a).Item(24).ToString = "" Then
 
                     For z = 0 To sede.Length - 1
                         If dsCartellino.Tables(0).Rows(a).Item(22).ToString.Replace(" ", "").ToLower = sede(z).Replace(" ", "").ToLower Then
-                            totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(12).ToString)
-                            totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(14).ToString)
+                            If IsNumeric(dsCartellino.Tables(0).Rows(a).Item(12)) Then totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(12))
+                            If IsNumeric(dsCartellino.Tables(0).Rows(a).Item(14)) Then totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(14))
                             Exit For
                         End If
                     Next
@@ -108,8 +108,8 @@ Public Class Form70
                     Else
                         For z = 0 To sede.Length - 1
                             If dsCartellino.Tables(0).Rows(a).Item(22).ToString.Replace(" ", "").ToLower = sede(z).Replace(" ", "").ToLower Then
-                                totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(12).ToString)
-                                totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(14).ToString)
+                                If IsNumeric(dsCartellino.Tables(0).Rows(a).Item(12)) Then totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(12))
+                                If IsNumeric(dsCartellino.Tables(0).Rows(a).Item(14)) Then totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(14))
                                 Exit For
                             End If
                         Next
@@ -156,8 +156,8 @@ Public Class Form70
                     ' items 12 and 14 to the site in item 22 only.
                     For z = 0 To sede.Length - 1
                         If dsCartellino.Tables(0).Rows(a).Item(22).ToString.Replace(" ", "").ToLower = sede(z).Replace(" ", "").ToLower Then
-                            totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(12).ToString)
-                            totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(14).ToString)
+                            If IsNumeric(dsCartellino.Tables(0).Rows(a).Item(12)) Then totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(12))
+                            If IsNumeric(dsCartellino.Tables(0).Rows(a).Item(14)) Then totSede(z) += CDbl(dsCartellino.Tables(0).Rows(a).Item(14))
                             Exit For
                         End If
                     Next
