@@ -47,6 +47,7 @@ Public Class Form59
             DataGridView1.DataSource = ds.Tables(0)
             DataGridView1.AutoResizeColumns()
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
