@@ -366,15 +366,17 @@ Partial Public Class Form1
                         End If
                     Next
                     ' Same deletion rule as for SediMensili, applied to the daily table.
-                    GestioneDB.Aggiorna("Delete from SediMensiliGiornaliere where anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and Descrizione = 'Ordinarie' " & " AND (" & ripete12 & ")", PercorsoDatabase, "")
+                    queryCancella = "Delete from SediMensiliGiornaliere where anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and Descrizione = 'Ordinarie' " & " AND (" & ripete12 & ")"
                 Else
-                    GestioneDB.Aggiorna("Delete from SediMensiliGiornaliere where anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and Descrizione = 'Ordinarie' ", PercorsoDatabase, "")
+                    queryCancella = "Delete from SediMensiliGiornaliere where anno = '" & ComboBox2.Text & "' and mese = '" & ComboBox3.Text & "' and Descrizione = 'Ordinarie' "
                 End If
 
 
                 cn.Open()
 
                 Dim Transazione As SQLiteTransaction = cn.BeginTransaction()
+                Dim cmdCancella As New SQLiteCommand(queryCancella, cn)
+                cmdCancella.ExecuteNonQuery()
 
                 For i = 0 To mydataset.Tables(0).Rows.Count - 1
                     Dim trovatomod As Boolean
@@ -525,6 +527,7 @@ saforse:
                 cn.Close()
 
             Catch ex As Exception
+                If cn.State = ConnectionState.Open Then cn.Close()
                 MsgBox("Errore nel controllo delle sedi, riprovare o contattare l'amministratore del programma.")
                 MsgBox(ex.ToString)
             End Try
