@@ -70,7 +70,8 @@ Public Class Form41
                 sr.Close()
             Catch ex As Exception
                 sr.Close()
-                Dim sr2 As New System.IO.StreamReader(Application.StartupPath & "\Impostazioniemail.txt")
+                Try
+                Using sr2 As New System.IO.StreamReader(Application.StartupPath & "\Impostazioniemail.txt")
                 denomin = decripta(sr2.ReadLine)
                 mail = decripta(sr2.ReadLine)
                 server = decripta(sr2.ReadLine)
@@ -80,7 +81,10 @@ Public Class Form41
                 password = decripta(sr2.ReadLine)
                 porta = CShort(CInt(decripta(sr2.ReadLine)))
                 ssl = CBool(decripta(sr2.ReadLine))
-                sr2.Close()
+                End Using
+                Catch ex2 As Exception
+                    MsgBox(ex2.Message)
+                End Try
             End Try
             Me.TextBox2.Text = "Cartellino " & Form10.ComboBox4.Text & "-" & Form10.ComboBox5.Text
             Me.TextBox3.Text = "Cartellino " & Form10.ComboBox4.Text & "-" & Form10.ComboBox5.Text
