@@ -285,10 +285,11 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Impostazioni.txt must exist and its first line must hold at least 9 backslash-separated
-    ''' fields. There is no Try here, so a missing file or a short line throws to the caller.
+    ''' fields. A missing file or a short line throws to the caller; the file is closed either way.
     ''' </summary>
     Public Sub aggiornaGlobali()
         Dim InpFile1 As New System.IO.StreamReader(Application.StartupPath & "\Impostazioni.txt")
+        Try
 
         Dim a1 As String = InpFile1.ReadLine
 
@@ -321,7 +322,9 @@ Partial Public Class Form1
 
         Dim a2 As String = InpFile1.ReadLine
 
+        Finally
         InpFile1.Close()
+        End Try
 
         ' Each optional file sits in its own Try, so a missing file leaves its setting as it was.
         ' These flags are only ever set to True here, never reset.
