@@ -32,6 +32,8 @@ Public Class Form43
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         SampleForm.Show()
+        SampleForm.dataGridView.Rows.Clear()
+        SampleForm.dataGridView.Columns.Clear()
         SampleForm.TextBox2.Text = "Riepilogo buoni pasto " & ComboBox3.Text & "/" & ComboBox2.Text
         Dim i, j As Integer
         For i = 0 To DataGridView1.ColumnCount - 1

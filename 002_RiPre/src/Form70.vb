@@ -207,6 +207,8 @@ Public Class Form70
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         SampleForm.Show()
+        SampleForm.dataGridView.Rows.Clear()
+        SampleForm.dataGridView.Columns.Clear()
         Dim i, j As Integer
         For i = 0 To DataGridView1.ColumnCount - 1
             SampleForm.dataGridView.Columns.Add(DataGridView1.Columns(i).Name, DataGridView1.Columns(i).HeaderText)

@@ -397,6 +397,8 @@ Partial Public Class Form8
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         SampleForm.Show()
+        SampleForm.dataGridView.Rows.Clear()
+        SampleForm.dataGridView.Columns.Clear()
 
         Dim columnIndex As Integer
         Dim rowIndex As Integer

@@ -528,6 +528,8 @@ Partial Public Class Form8
     Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
         ' The deadlines grid goes to SampleForm the same way Button5 sends the list.
         SampleForm.Show()
+        SampleForm.dataGridView.Rows.Clear()
+        SampleForm.dataGridView.Columns.Clear()
 
         Dim columnIndex As Integer
         Dim rowIndex As Integer

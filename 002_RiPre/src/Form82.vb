@@ -308,6 +308,8 @@ Public Class Form82
             'trasferisci tutto su un datagrid che serve come appoggio
 
             SampleForm.Show()
+            SampleForm.dataGridView.Rows.Clear()
+            SampleForm.dataGridView.Columns.Clear()
             For r = 0 To DataGridView2.ColumnCount - 1
                 SampleForm.dataGridView.Columns.Add(DataGridView2.Columns(r).Name, DataGridView2.Columns(r).HeaderText)
                 'forza il numero di lettere della colonna giorni
