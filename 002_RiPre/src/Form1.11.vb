@@ -138,6 +138,7 @@ Partial Public Class Form1
                         Else
                             orecalcolate = CalcolaOre(foundRow1, foundRowo, oredastraordlav, 0.0)
                         End If
+                        If orecalcolate > orelavoratetaglio Then orecalcolate = orelavoratetaglio
                         If Not orecalcolate = 0.0 Then
                             ' cerco nella matrice la prima 'ora a descrizione eguale o vuota
                             i = 0
@@ -164,10 +165,10 @@ Partial Public Class Form1
                                 End If
                             Loop
                         End If
-                        orelavoratetaglio = orelavoratetaglio - orecalcolate
+                        orelavoratetaglio = arrotonda(orelavoratetaglio - orecalcolate)
                     End If
                     ' The loop stops once all ordinary hours have gone to bands.
-                    If orelavoratetaglio =0.0 Then Exit For
+                    If orelavoratetaglio <= 0.0 Then Exit For
                 Next
             End If
             ' ripristino compensativo prima degli straordinari

@@ -141,6 +141,7 @@ Partial Public Class Form1
                             End If
                             Ore = CalcolaOre(dtrexel1, dtrexel, OreDaEstrarreComprendendoContrario, 0)
 ultimofilm:
+                            If Ore > OreConsolidare Then Ore = OreConsolidare
                             If Not Ore = 0 Then
                                 'riga del dtr
                                 y = 0
@@ -160,10 +161,11 @@ ultimofilm:
                                     y = y + 1
                                 Loop While y <= 31
                             End If
-                            ' The loop stops only when the remainder is exactly zero.
-                            OreConsolidare = OreConsolidare - Ore
+                            ' The loop stops once no remainder is left.
+                            OreConsolidare = arrotonda(OreConsolidare - Ore)
                         End If
                     Else
+                        If Ore > OreConsolidare Then Ore = OreConsolidare
                         If Not Ore = 0 Then
                             'riga del dtr
                             y = 0
@@ -183,9 +185,9 @@ ultimofilm:
                                 y = y + 1
                             Loop While y <= 31
                         End If
-                        OreConsolidare = OreConsolidare - Ore
+                        OreConsolidare = arrotonda(OreConsolidare - Ore)
                     End If
-                    If OreConsolidare = 0 Then Exit For
+                    If OreConsolidare <= 0 Then Exit For
                 Next
             End If
 

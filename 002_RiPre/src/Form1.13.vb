@@ -105,6 +105,7 @@ Partial Public Class Form1
                         nore = CalcolaOre(riga, riga1, norefest, 0)
 
                     End If
+                    If nore > norestr Then nore = norestr
 
                     If nore <> 0 Then
                         index = 0
@@ -128,10 +129,10 @@ Partial Public Class Form1
                             If index > 31 Then Exit While
                         End While
                     End If
-                    ' The loop ends once the remaining extra hours reach exactly zero.
-                    norestr = norestr - nore
+                    ' The loop ends once none of the remaining extra hours is left.
+                    norestr = arrotonda(norestr - nore)
 Avant1:
-                    If norestr = 0 Then GoTo Avant2
+                    If norestr <= 0 Then GoTo Avant2
                 Next
             End If
 Avant2:

@@ -335,6 +335,7 @@ Partial Public Class Form1
 
                                     straordinarioos = CalcolaOre(myDataRow, myDataRow_o, straordinarioML, 0)
 pipp:
+                                    If straordinarioos > straordinario Then straordinarioos = straordinario
                                     If Not straordinarioos = 0 Then
                                         For indice = 0 To 31
                                             If OrePeriodo(indice, 0) = Nothing Then
@@ -349,12 +350,13 @@ pipp:
                                             End If
                                         Next
                                     End If
-                                    straordinario = straordinario - straordinarioos
+                                    straordinario = arrotonda(straordinario - straordinarioos)
                                 End If
 
                             Else
 
                                 straordinarioos = CalcolaOre(myDataRow, myDataRow_o, straordinarioML, 0)
+                                If straordinarioos > straordinario Then straordinarioos = straordinario
                                 If Not straordinarioos = 0 Then
                                     For indice = 0 To 31
                                         If OrePeriodo(indice, 0) = Nothing Then
@@ -369,14 +371,14 @@ pipp:
                                         End If
                                     Next
                                 End If
-                                straordinario = straordinario - straordinarioos
+                                straordinario = arrotonda(straordinario - straordinarioos)
                             End If
 
 
                         End If
 
                         ' Stops once the day's hours are used up, so lower bands take nothing.
-                        If straordinario = 0 Then
+                        If straordinario <= 0 Then
                             Exit For
                         End If
                     Next
