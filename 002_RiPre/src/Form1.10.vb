@@ -158,6 +158,7 @@ Partial Public Class Form1
         ' The delete, the inserts and the TipoStraord update below all run on this connection
         ' before Commit.
         Dim Trans As SQLiteTransaction = ConnessioneDB.BeginTransaction
+        Try
         'elimina Straordinari
         Query = "DELETE FROM DettaglioStraordinari2 WHERE Anno = " & anno & " AND Mese = " & mese & " AND Giorno = " & giornata & " AND CodDip = " & Coddip
         cmd = New SQLite.SQLiteCommand(Query, ConnessioneDB)
@@ -204,7 +205,12 @@ Partial Public Class Form1
             End If
         Next
         Trans.Commit()
+        Catch
+            Trans.Rollback()
+            Throw
+        Finally
         ConnessioneDB.Close()
+        End Try
 
 
     End Sub
@@ -283,6 +289,7 @@ Partial Public Class Form1
         Dim r As Int16
         ConnessioneDB.Open()
         Dim Trans As SQLiteTransaction = ConnessioneDB.BeginTransaction
+        Try
         'elimina Straordinari
         Query = "DELETE FROM DettaglioStraordinari2 WHERE Anno = " & anno & " AND Mese = " & mese & " AND Giorno = " & giornata & " AND CodDip = " & Coddip
         cmd = New SQLite.SQLiteCommand(Query, ConnessioneDB)
@@ -323,7 +330,12 @@ Partial Public Class Form1
         Next
 
         Trans.Commit()
+        Catch
+            Trans.Rollback()
+            Throw
+        Finally
         ConnessioneDB.Close()
+        End Try
 
     End Sub
 

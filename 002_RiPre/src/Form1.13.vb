@@ -229,6 +229,7 @@ avanti:
         cn.Open()
         ' The delete and the inserts commit together, so the day's detail is replaced as a whole.
         mesef = cn.BeginTransaction
+        Try
 
         ' Removing the day's rows first keeps a rerun from duplicating them.
         ss = "DELETE FROM DettaglioStraordinari2 WHERE Anno = " & anno & " AND Mese = " & mese & " AND Giorno = " & giornata & " AND CodDip = " & Coddip
@@ -273,7 +274,12 @@ avanti:
         Next
 avanti1:
         mesef.Commit()
+        Catch
+            mesef.Rollback()
+            Throw
+        Finally
         cn.Close()
+        End Try
 Avanti2:
     End Sub
 

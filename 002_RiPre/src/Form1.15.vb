@@ -205,6 +205,7 @@ Partial Public Class Form1
         ' The delete and the inserts share one transaction. The day's breakdown is replaced as a
         ' unit at Commit.
         cmdTrans = Connection.BeginTransaction
+        Try
         ' Deleting first lets a recalculation of the same day replace its rows rather than add to
         ' them.
         sqlquery = "DELETE FROM DettaglioStraordinari2 WHERE Anno = " & anno & " AND Mese = " & mese & " AND Giorno = " & giornata & " AND CodDip = " & Coddip
@@ -246,7 +247,12 @@ Partial Public Class Form1
             End If
         Next
         cmdTrans.Commit()
+        Catch
+            cmdTrans.Rollback()
+            Throw
+        Finally
         Connection.Close()
+        End Try
     End Sub
 
     Public Function CalcolaOre2(ByVal row1 As DataRow, ByVal row2 As DataRow, ByVal extr As Double) As Double

@@ -476,6 +476,7 @@ pippo:
         ' All of the month's inserts run in one transaction. Maggiorazione and TotaleOre are
         ' written as unquoted numbers, which is why the comma-to-dot change is needed.
         transazione4 = connessione.BeginTransaction()
+        Try
         For indice = 0 To 31
             If OrePeriodo(indice, 0) = Nothing Then
                 Exit For
@@ -485,7 +486,12 @@ pippo:
             RowOperate = Comando.ExecuteNonQuery()
         Next
         transazione4.Commit()
+        Catch
+            transazione4.Rollback()
+            Throw
+        Finally
         connessione.Close()
+        End Try
         If Opzione = "renberix" Then
             straordinarirenberix(ComboBox2.Text, ComboBox3.Text, Coddip)
         End If
