@@ -281,6 +281,8 @@ elab:
             connectione.Open()
             adaptere.Fill(ds, "Dipendenti")
         Catch ex As Exception
+            MsgBox("errore " & ex.Message)
+            Exit Sub
         Finally
             connectione.Close()
         End Try

@@ -173,6 +173,7 @@ Public Class Form20
 
             End If
             conn.Open()
+            Try
 
             If risposta Then
                 'calcolo il totale residuo
@@ -199,7 +200,9 @@ Public Class Form20
                 cm.Parameters.AddWithValue("@TotDisponibile", TextBox4.Text)
                 Dim ris As Integer = cm.ExecuteNonQuery
             End If
-            conn.Close()
+            Finally
+                conn.Close()
+            End Try
 
         Catch ex As Exception
             MsgBox("errore " & ex.ToString)
@@ -220,6 +223,8 @@ Public Class Form20
             conn.Open()
             da.Fill(ds, "Assenze")
         Catch ex As Exception
+            MsgBox("errore " & ex.Message)
+            Exit Sub
         Finally
             conn.Close()
         End Try
