@@ -158,6 +158,27 @@ Public Class CartellinoTest
         End Using
     End Sub
 
+    ''' <summary>
+    ''' An ordinary band counts the day's hours in its span less the overtime, which is taken from
+    ''' the end of the day: with 08-12, 13-17 and 18-20 the 2 overtime hours are the third pair, and
+    ''' the band 06-22 keeps the 8 ordinary hours.
+    ''' </summary>
+    <Fact>
+    Public Sub LaFasciaOrdinariaPerdeLoStraordinarioDallUltimaCoppia()
+        Using amb As New Ambiente()
+            Try
+                Dim cartellino = Apri(amb)
+                amb.Esegui("INSERT INTO Straordinari (Qualifica, Descrizione, Maggiorazione, TipoOre, TipoGiorno, OreMassime, OreSoglia, Inizio, Fine) " _
+                           & "VALUES ('Impiegato', 'Diurno', 10, 'ordinarie', 'lavorativo', '', '', '6', '22')")
+                Timbra(cartellino, 5, "08:00", "12:00", "13:00", "17:00", "18:00", "20:00")
+                cartellino.Button3.PerformClick()
+                Assert.Equal({"Diurno", "8"}, amb.Righe("SELECT Descrizione, TotaleOre FROM DettaglioStraordinari WHERE CodDip = 1")(0).ItemArray.Select(Function(v) v.ToString).ToArray())
+            Finally
+                Chiudi()
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AssenzaMultiplaSuiGiorniLavorativiDiPiuLavoratori()
         Using amb As New Ambiente()

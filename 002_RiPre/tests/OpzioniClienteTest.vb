@@ -226,6 +226,34 @@ Public Class OpzioniClienteTest
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The day's hours: Britenix takes its 30 minutes off a worked day but not off a day with no
+    ''' punches, which stays at zero instead of wrapping to 23.5 hours; under welleromalta an exit
+    ''' at 24:00 counts up to midnight, less the lunch hour.
+    ''' </summary>
+    <Fact>
+    Public Sub GiornoSenzaTimbratureEUscitaAMezzanotte()
+        Using amb As New Ambiente()
+            Try
+                Dim principale = Avvia(amb, "Britenix")
+                Dim vuoto = principale.Ricalcola("  :", "  :", "  :", "  :", "  :", "  :", 8, "1", "", 0, 0)
+                Assert.Equal({0.0, 0.0}, {CDbl(vuoto(0)), CDbl(vuoto(1))})
+                Assert.Equal(0.0, CDbl(principale.Ricalcolamini("  :", "  :", "  :", "  :", "  :", "  :", 0, False)(0)))
+            Finally
+                Chiudi()
+            End Try
+        End Using
+        Using amb As New Ambiente()
+            Try
+                Dim principale = Avvia(amb, "welleromalta")
+                Dim mezzanotte = principale.Ricalcola("08:00", "24:00", "", "", "", "", 8, "1", "", 0, 0)
+                Assert.Equal({8.0, 7.0}, {CDbl(mezzanotte(0)), CDbl(mezzanotte(1))})
+            Finally
+                Chiudi()
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PrinenexTabellaOrariDeiCartellini()
         Using amb As New Ambiente()

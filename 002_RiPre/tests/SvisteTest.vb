@@ -250,13 +250,15 @@ Public Class SvisteTest
         Using amb As New Ambiente()
             Dim principale = Avvia(amb)
             amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Azienda) VALUES (1, 'Rossi', 'Mario', '" & Piva & "')")
-            amb.Esegui("INSERT INTO Location (Codice, Nominativo, Data, Ora, IO, Descrizione) VALUES ('100', 'Rossi Mario', '20/12/2024', '08:00', 'E', 'Nord')")
+            amb.Esegui("INSERT INTO Location (Codice, Nominativo, Data, Ora, IO, Descrizione) VALUES ('100', 'Rossi Mario', '20/12/2024', '08:00', 'E', 'Nord'), ('100', 'Rossi Mario', '10/03/2024', '08:00', 'E', 'Sud')")
             amb.Esegui("INSERT INTO Cartellino (CodDip, Anno, Mese, Giorno, entrata1, uscita1, Ordinarie, Loc1) VALUES " _
                 & "(1, 2024, 3, 10, '08:00', '16:00', 8, ''), (1, 2024, 3, 16, '08:00', '16:00', 8, ''), " _
                 & "(1, 2024, 12, 20, '08:00', '16:00', 8, 'Nord'), (1, 2025, 1, 5, '08:00', '16:00', 8, 'Nord'), (1, 2025, 1, 20, '08:00', '16:00', 8, 'Nord')")
             principale.ComboBox2.Text = "2024"
             principale.ComboBox3.Text = "12"
             principale.caricasedicombowill()
+            ' Only the sites of December are listed, not the one of 10 March.
+            Assert.Equal({"Tutti", "Nord"}, principale.ComboBox10.Items.Cast(Of String)().ToArray())
             Dim f = RiPre.My.MyProject.Forms.Form78
             f.Show()
             f.MaskedTextBox3.Text = "15/03/2024"
