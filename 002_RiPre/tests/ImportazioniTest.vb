@@ -69,7 +69,8 @@ Public Class ImportazioniTest
                 principale.Tipo = "Jalvizo"
                 principale.PercorsoGP = Path.Combine(amb.Cartella, "GiorniPresenze")
                 Directory.CreateDirectory(Path.Combine(principale.PercorsoGP, "2024-03"))
-                File.WriteAllText(Path.Combine(principale.PercorsoGP, "2024-03", "4.csv"), "000001;08:00:00;12:00:00;14:00:00;18:00:00" & vbCrLf & vbCrLf)
+                ' The day file also holds the badges of two other people, before this employee's.
+                File.WriteAllText(Path.Combine(principale.PercorsoGP, "2024-03", "4.csv"), "900001;07:00:00;11:00:00" & vbCrLf & "900002;07:00:00;11:00:00" & vbCrLf & "000001;08:00:00;12:00:00;14:00:00;18:00:00" & vbCrLf & vbCrLf)
                 Quando(Function() RiPre.My.MyProject.Forms.Form23, Sub(f) RiPre.My.MyProject.Forms.Form23.Button2.PerformClick())
                 principale.Button1.PerformClick()
                 Dim righe = Giorni(amb)
