@@ -34,7 +34,7 @@ TABLES = {
     'Timbrature': 'Cookie Code_id Nominativo Anno:i Mese:i Giorno:i Entrata1 Uscita1 Entrata2 '
                   'Uscita2 Entrata3 Uscita3',
 }
-# Stored procedures RiPre calls (Form1.28.vb). DammiDati reads SingolaAzienda's columns by name;
+# Stored procedures RiPre calls (Form1.EsportazionePaghe.vb). DammiDati reads SingolaAzienda's columns by name;
 # GetArray reads ElencoNomi's columns 0,1,2,3,6 as CodRilVir; full name; -; badge; "Periodo:...".
 PROCEDURES = {
     'singolaazienda': 'SELECT Username, Azienda, Password, Referente, Luncod, Versione, Email '

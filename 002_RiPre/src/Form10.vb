@@ -47,7 +47,7 @@ Public Class Form10
             Form1.creaCart(CShort(annoCaricato), CShort(meseCaricato), codCaricato)
         End If
         aggiorna()
-        ' "Ricalcola tutti i cartellini" (Form1.29.vb) loads every employee's month through this
+        ' "Ricalcola tutti i cartellini" (Form1.RicalcolaCartellini.vb) loads every employee's month through this
         ' button: then the month is recomputed and saved too.
         If Form1.tuttincongrui Then salva()
     End Sub
@@ -121,7 +121,7 @@ Public Class Form10
     ''' <summary>
     ''' Recomputes every day of the loaded month and stores it: each day goes through Form1's
     ''' Ricalcola with the hours the schedule expects, with the import's rules for holidays, days
-    ''' off and days that don't add up (Form1.8.vb AggiornamentoDiverso); then the month's
+    ''' off and days that don't add up (Form1.ImportaCsvGiornalieri.vb AggiornamentoDiverso); then the month's
     ''' Incongruenze row, the overtime chain (AggiornaStraordinari) and the Presenze and Riepiloghi
     ''' rows the main window lists.
     ''' </summary>
@@ -166,7 +166,7 @@ Public Class Form10
             imp2 = Numero(compFest.Tables(0).Rows(0)(3))
         End If
         Dim festivi As DataSet = Form1.SelezionaParametri("SELECT Giorno FROM Festivi WHERE Mese = @mese", "@mese", mese)
-        ' Nota2 is the employee's short-day threshold, read for Ricalcola as Form1.31.vb does.
+        ' Nota2 is the employee's short-day threshold, read for Ricalcola as Form1.RicalcoloGiorno.vb does.
         Dim codult As Integer = 0
         Try
             codult = CInt(Form1.SelezionaParametri("SELECT Nota2 FROM Dipendenti WHERE ID = @id", "@id", coddip).Tables(0).Rows(0)(0))
@@ -184,7 +184,7 @@ Public Class Form10
             Dim oreGiorno As Double = ss
             If TextBox40.Text <> "" Then
                 ' A day of the employee's monthly schedule replaces the weekly one, as in the
-                ' InOut import (Form1.25.vb): its times give a full day, else its Ore fixed hours,
+                ' InOut import (Form1.ImportaReport.vb): its times give a full day, else its Ore fixed hours,
                 ' else a day off.
                 Dim mensile As DataSet = Form1.SelezionaParametri("SELECT * FROM OrariMensili WHERE Anno = @anno AND Mese = @mese AND Giorno = @giorno AND Descrizione = @descrizione", _
                                                                   "@anno", anno, "@mese", mese, "@giorno", giorno, "@descrizione", TextBox40.Text)
@@ -265,7 +265,7 @@ Public Class Form10
 
     ''' <summary>
     ''' Nothing else in the program writes Presenze and Riepiloghi, which the main window lists
-    ''' (Form1.21.vb aggiorna). The month's rows of the employee are written again: one per kind
+    ''' (Form1.ArrotondamentiEGriglie.vb aggiorna). The month's rows of the employee are written again: one per kind
     ''' of hours, "ordinarie", "straordinarie" and each absence by name; in Presenze day i is in
     ''' column [i] (column i + 5) and Tot is the month's total, in Riepiloghi Ore is the total and
     ''' Maturato 0: nothing accrues hours month by month (Form86 sums both columns).

@@ -31,7 +31,7 @@ Public Class Form56
     ''' <summary>
     ''' Replaces the month's rows with one per employee with a timecard in the month: for every
     ''' day, ordinary hours plus absence hours less the hours the work schedule expects, as the
-    ''' clock-report import checks a day (Form1.25.vb): the schedule's hours on a day marked "x",
+    ''' clock-report import checks a day (Form1.ImportaReport.vb): the schedule's hours on a day marked "x",
     ''' the hours written for that weekday, or none on a day off.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -30,7 +30,7 @@ Public Class Form57
 
     ''' <summary>
     ''' Replaces the month's rows with one per employee whose timecard has absence hours with a
-    ''' cause that is not in the Assenze table (what the payroll export in Form1.28.vb calls "un
+    ''' cause that is not in the Assenze table (what the payroll export in Form1.EsportazionePaghe.vb calls "un
     ''' assenza non giustificata"): the sum of those hours.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -30,7 +30,7 @@ Public Class Form6
 
     ''' <summary>
     ''' The times are kept as "date time" text, which the readers split on the space and pass to
-    ''' CDate (Form1.31, form1.27, Form14): "08:00" becomes "30/12/1899 08:00:00". An empty box
+    ''' CDate (Form1.RicalcoloGiorno, Form1.CartelliniAutomatici, Form14): "08:00" becomes "30/12/1899 08:00:00". An empty box
     ''' stays empty (no second shift).
     ''' </summary>
     Function orario(ByVal testo As String) As String

@@ -1,6 +1,6 @@
 Public Class Form97
 
-    ' The values the start read from skebby.txt (Form1.3.vb), or saved here since.
+    ' The values the start read from skebby.txt (Form1.Avvio.vb), or saved here since.
     Private Sub Form97_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TextBox1.Text = Form1.usernameskebby
         TextBox2.Text = Form1.passwordskebby

@@ -3,7 +3,7 @@ Public Class AssenzeTest
     <Fact>
     Public Sub UnAssenzaSiAggiungeCambiaEdElimina()
         Using amb As New Ambiente()
-            ' The columns Form1_Load adds to Assenze at start (Form1.3.vb).
+            ' The columns Form1_Load adds to Assenze at start (Form1.Avvio.vb).
             amb.Esegui("ALTER TABLE [Assenze] ADD COLUMN [TotMese] VARCHAR(10) NULL")
             amb.Esegui("ALTER TABLE [Assenze] ADD COLUMN [CodiceEsportazione] varchar(10) NULL")
             Dim f = RiPre.My.MyProject.Forms.Form12
@@ -13,7 +13,7 @@ Public Class AssenzeTest
             f.TextBox3.Text = "160"
             f.TextBox5.Text = "F01"
             f.Button3.PerformClick()
-            ' FDisponibile (Form1.24.vb) reads the available total as column 2 of the row found by
+            ' FDisponibile (Form1.MenuOpzionali.vb) reads the available total as column 2 of the row found by
             ' Descrizione.
             Dim riga = amb.Righe("SELECT * FROM Assenze WHERE Descrizione = 'Ferie'")(0)
             Assert.Equal({"FE", "Ferie", "160", "", "F01"}, Enumerable.Range(0, 5).Select(Function(i) riga(i).ToString()).ToArray())

@@ -41,7 +41,7 @@ Public Class FestiviTest
     <Fact>
     Public Sub IFestiviDelloValtatoSiTengonoInFestiviCalnorix()
         Using amb As New Ambiente()
-            ' The table Form1_Load creates for Opzione "valtato" (Form1.3.vb).
+            ' The table Form1_Load creates for Opzione "valtato" (Form1.Avvio.vb).
             amb.Esegui("CREATE TABLE [FestiviCalnorix] ([ID] INTEGER  PRIMARY KEY AUTOINCREMENT NOT NULL, [Giorno] integer null, [Mese] integer null);")
             Dim f = RiPre.My.MyProject.Forms.Form87
             f.Show()

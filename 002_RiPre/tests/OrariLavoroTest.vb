@@ -1,6 +1,6 @@
 Public Class OrariLavoroTest
 
-    ' The columns Form1_Load adds to OrariLavoro at start (Form1.3.vb).
+    ' The columns Form1_Load adds to OrariLavoro at start (Form1.Avvio.vb).
     Private Sub ColonneDiAvvio(ByVal amb As Ambiente)
         amb.Esegui("ALTER TABLE [OrariLavoro] ADD COLUMN [TotSett] Numeric NULL")
         amb.Esegui("ALTER TABLE [OrariLavoro] ADD COLUMN [Descrizione] VARCHAR(50) NULL")
@@ -24,7 +24,7 @@ Public Class OrariLavoroTest
             f.TextBox15.Text = "44"
             f.Button3.PerformClick()
             Dim riga = amb.Righe("SELECT * FROM OrariLavoro")(0)
-            ' By position as Form1.31's cerchiamoilgiorno reads it: two shifts of "date time" text
+            ' By position as Form1.RicalcoloGiorno's cerchiamoilgiorno reads it: two shifts of "date time" text
             ' that CDate takes, Lu..Do in 5..11, the weekly hours in 12.
             Dim ore = RiPre.My.MyProject.Forms.Form10.Ore2Double(CDate(riga(4).ToString)) - RiPre.My.MyProject.Forms.Form10.Ore2Double(CDate(riga(3).ToString)) + RiPre.My.MyProject.Forms.Form10.Ore2Double(CDate(riga(2).ToString)) - RiPre.My.MyProject.Forms.Form10.Ore2Double(CDate(riga(1).ToString))
             Assert.Equal(8.0, ore)

@@ -13,7 +13,7 @@ Public Class StraordinariTest
             f.ComboBox2.Text = "straordinarie"
             f.ComboBox3.Text = "lavorativo"
             f.Button3.PerformClick()
-            ' The query of the overtime chain (Form1.9.vb); columns 5 to 8 left empty are "",
+            ' The query of the overtime chain (Form1.SestaEStraordinari.vb); columns 5 to 8 left empty are "",
             ' which the chain compares with "".
             Dim righe = amb.Righe("SELECT * FROM Straordinari WHERE Qualifica = 'Operaio' AND TipoOre = 'straordinarie' ORDER BY Maggiorazione DESC")
             Assert.Equal(1, righe.Count)

@@ -49,7 +49,7 @@ Partial Public Class Form1
             End If
             stringacon = "Server=tcp:presenze-db.example,1433;Initial Catalog=<database>;Persist Security Info=False;User ID=<user>;Password=<password>;MultipleActiveResultSets=False;Encrypt=True;TrustServerCertificate=False;Connection Timeout=120;"
             ' InOutServer.txt, when present, holds the whole connection string on line 1 (and the
-            ' report address on line 2, Form1.26.vb), to reach another server such as a stand-in.
+            ' report address on line 2, Form1.ElencoInOutEBackup.vb), to reach another server such as a stand-in.
             If System.IO.File.Exists(Application.StartupPath & "\InOutServer.txt") Then stringacon = System.IO.File.ReadAllLines(Application.StartupPath & "\InOutServer.txt")(0)
             Try
                 ' skebby.txt is read as three lines: user, password, closing time. Missing lines
