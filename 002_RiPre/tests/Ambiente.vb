@@ -14,6 +14,8 @@ Public Class Ambiente
     Public ReadOnly Database As String
     Public ReadOnly Messaggi As New List(Of String)
     Public Risposta As DialogResult = DialogResult.Yes
+    ' When set, answers each message by its text instead of Risposta.
+    Public Rispondi As Func(Of String, DialogResult)
     Private WithEvents Guardia As New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
 
     Public Sub New()
@@ -49,7 +51,7 @@ Public Class Ambiente
             If testo IsNot Nothing AndAlso f.Visible Then
                 Messaggi.Add(CStr(testo.GetValue(f)))
                 Dim pulsanti = CType(f.GetType().GetField("msgbox_buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), MessageBoxButtons)
-                f.DialogResult = If(pulsanti = MessageBoxButtons.OK, DialogResult.OK, Risposta)
+                f.DialogResult = If(pulsanti = MessageBoxButtons.OK, DialogResult.OK, If(Rispondi Is Nothing, Risposta, Rispondi(Messaggi.Last())))
             End If
         Next
     End Sub

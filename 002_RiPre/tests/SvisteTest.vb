@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Plain slips of the first commit's code: each test runs the job a slip touches on data that
-''' shows it.
+''' Jobs of several windows, each run on data that shows a wrong index, column, date format or
+''' answer in it.
 ''' </summary>
 Public Class SvisteTest
     Implements IDisposable
@@ -177,13 +177,8 @@ Public Class SvisteTest
                 f.ComboBox3.Text = assenza.Split("|"c)(0)
                 f.TextBox2.Text = assenza.Split("|"c)(1)
                 ' Yes to "insert?", then No to "an absence exists: modify it?", which adds one.
-                Dim prima = amb.Messaggi.Count
-                Dim cambio As New Timer With {.Interval = 10}
-                AddHandler cambio.Tick, Sub() amb.Risposta = If(amb.Messaggi.Count > prima, DialogResult.No, DialogResult.Yes)
-                amb.Risposta = DialogResult.Yes
-                cambio.Start()
+                amb.Rispondi = Function(m) If(m.StartsWith("Esiste già un'assenza"), DialogResult.No, DialogResult.Yes)
                 f.Button3.PerformClick()
-                cambio.Dispose()
             Next
             Assert.Contains(amb.Messaggi, Function(m) m.StartsWith("Esiste già un'assenza"))
             Assert.Equal(2, amb.Righe("SELECT * FROM AssenzeGiorni WHERE Anno = 2024 AND Mese = 3 AND Giorno = 4").Count)
