@@ -321,8 +321,8 @@ Partial Public Class Form1
 
             ' Festivita
             For Each row2 As DataRow In datasetFest.Tables(0).Rows
-                ' A holiday takes the weekday's fixed hours, else ss, even on a day off. Step 339
-                ' replaces that value for days off.
+                ' A holiday takes the weekday's fixed hours, else ss, even on a day off. The holiday
+                ' branch of the day loop below replaces that value for days off.
                 Dim aaa As Short = GiornoSettimana2(row2(1), meseString, annoString)
                 If comp(aaa) Then
 
