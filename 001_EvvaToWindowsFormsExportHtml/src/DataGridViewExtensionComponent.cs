@@ -92,8 +92,7 @@ namespace EvvaTo.Windows.DataGridViewExtension
             List<ToolStripItem> added = new List<ToolStripItem>();
             foreach (BaseExportDescription description in AllowedExports(grid))
             {
-                BaseExportDescription chosen = description;
-                ToolStripMenuItem item = new ToolStripMenuItem(description.DisplayName, description.Image, (s, e) => AskAndExport(grid, chosen));
+                ToolStripMenuItem item = new ToolStripMenuItem(description.DisplayName, description.Image, (s, e) => AskAndExport(grid, description));
                 item.ToolTipText = description.Description;
                 item.Tag = this;
                 added.Add(item);
