@@ -74,8 +74,8 @@ Partial Public Class Form1
             End Try
             ' The Italian culture must be set before the CDate, CInt and CDbl conversions below,
             ' which parse day/month and decimal-comma text.
-            Dim culter As New CultureInfo("it-IT")
-            Thread.CurrentThread.CurrentCulture = culter
+            Dim cultura As New CultureInfo("it-IT")
+            Thread.CurrentThread.CurrentCulture = cultura
 
             Form30.ShowDialog()
 
@@ -1310,14 +1310,14 @@ Partial Public Class Form1
 
                 For i = 0 To DS2.Tables(0).Rows.Count - 1
                     Try
-                        Dim zappaz As String = ""
+                        Dim livello As String = ""
                         If DS2.Tables(0).Rows(i).Item(0).ToString = "55" Then
-                            zappaz = "5S"
+                            livello = "5S"
                         Else
-                            zappaz = DS2.Tables(0).Rows(i).Item(0).ToString
+                            livello = DS2.Tables(0).Rows(i).Item(0).ToString
                         End If
 
-                        GestioneDB.Aggiorna("Insert into LivelliAlfanumerici (descrizione) values ('" & zappaz.Replace("'", "''") & "')", PercorsoDatabase)
+                        GestioneDB.Aggiorna("Insert into LivelliAlfanumerici (descrizione) values ('" & livello.Replace("'", "''") & "')", PercorsoDatabase)
                     Catch ex As Exception
 
                     End Try

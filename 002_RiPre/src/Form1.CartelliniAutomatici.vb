@@ -442,19 +442,19 @@ Partial Public Class Form1
                             End If
                         End If
                         Dim ps As String = ""
-                        Dim mediona As Short
+                        Dim oraFine As Short
                         ' This reads the characters after the space up to the first colon as the
                         ' hour. The sum is not wrapped at 24, so
                         ' 20 + 6 writes 26.
-                        mediona = CInt(dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(" ") + 1).Split(":"c)(0))
-                        mediona = mediona + CInt(dsorari.Tables(0).Rows(j).Item(5 + GiornoSettimana2(i, mes, ann)).ToString)
+                        oraFine = CInt(dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(" ") + 1).Split(":"c)(0))
+                        oraFine = oraFine + CInt(dsorari.Tables(0).Rows(j).Item(5 + GiornoSettimana2(i, mes, ann)).ToString)
 
                         ' 8 + 4 gives ";12:00:00", and 3 + 4 gives ";07:00:00". The minutes and
                         ' seconds are copied from the start time.
-                        If mediona < 10 Then
-                            testo += ";0" & mediona & dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(":"))
+                        If oraFine < 10 Then
+                            testo += ";0" & oraFine & dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(":"))
                         Else
-                            testo += ";" & mediona & dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(":"))
+                            testo += ";" & oraFine & dsorari.Tables(0).Rows(j).Item(1).ToString.Substring(dsorari.Tables(0).Rows(j).Item(1).ToString.IndexOf(":"))
                         End If
 
                         testo += vbNewLine

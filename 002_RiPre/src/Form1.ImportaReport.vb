@@ -336,16 +336,16 @@ Partial Public Class Form1
                 Next
 
                 'copia festivita
-                Dim featIn As Double = 0
-                Dim featFin As Double = 0
+                Dim oreFestivoGiorno1 As Double = 0
+                Dim oreFestivoGiorno2 As Double = 0
 
                 For ciclo1 As Integer = 0 To dsCompFest.Tables(0).Rows.Count - 1
                     TipoOrario = "4"
-                    ' The CompFest row is matched on employee item 4; without a match featIn
-                    ' and featFin stay 0.
+                    ' The CompFest row is matched on employee item 4; without a match oreFestivoGiorno1
+                    ' and oreFestivoGiorno2 stay 0.
                     If dsCompFest.Tables(0).Rows(ciclo1).Item(1) = ds.Tables(0).Rows(index).Item(4) Then
-                        featIn = CDbl(dsCompFest.Tables(0).Rows(ciclo1).Item(2))
-                        featFin = CDbl(dsCompFest.Tables(0).Rows(ciclo1).Item(3))
+                        oreFestivoGiorno1 = CDbl(dsCompFest.Tables(0).Rows(ciclo1).Item(2))
+                        oreFestivoGiorno2 = CDbl(dsCompFest.Tables(0).Rows(ciclo1).Item(3))
                         Exit For
                     End If
                 Next
@@ -511,19 +511,19 @@ Partial Public Class Form1
 
                         If orariFest(GiorniSettimana) = False And orariStraord(GiorniSettimana) = False Then
                             ' On a holiday that is neither a working nor an overtime weekday,
-                            ' the hours depend on the following weekday: featIn if that day is
-                            ' off too, featFin otherwise. Weekday 6 wraps to 0.
+                            ' the hours depend on the following weekday: oreFestivoGiorno1 if that day is
+                            ' off too, oreFestivoGiorno2 otherwise. Weekday 6 wraps to 0.
                             If GiorniSettimana = 6 Then
                                 If orariFest(0) = False And orariStraord(0) = False Then
-                                    Assenza2 = featIn
+                                    Assenza2 = oreFestivoGiorno1
                                 Else
-                                    Assenza2 = featFin
+                                    Assenza2 = oreFestivoGiorno2
                                 End If
                             Else
                                 If orariFest(GiorniSettimana + 1) = False And orariStraord(GiorniSettimana + 1) = False Then
-                                    Assenza2 = featIn
+                                    Assenza2 = oreFestivoGiorno1
                                 Else
-                                    Assenza2 = featFin
+                                    Assenza2 = oreFestivoGiorno2
                                 End If
                             End If
                         End If

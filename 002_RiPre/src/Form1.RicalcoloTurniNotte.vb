@@ -115,7 +115,7 @@ Partial Public Class Form1
         Return elab
     End Function
 
-    Public Function arrotondaEcc(ByVal arr As Double, ByVal framartino As String) As Double
+    Public Function arrotondaEcc(ByVal arr As Double, ByVal frazione As String) As Double
         'arrotonda a quarto, o a scelta, di ora
         Dim inter As Integer
         Dim dec As Double
@@ -124,13 +124,13 @@ Partial Public Class Form1
         inter = Math.Floor(arr)
         dec = arr - inter
         ' With "00:15", 8.1 gives 0.4 steps of 0.25 and rounds up to 8.25.
-        decint = dec / Ore2Double(framartino + ":00")
+        decint = dec / Ore2Double(frazione + ":00")
         If decint = 0 Then
             arr = inter
         ElseIf decint - Int(decint) = 0 Then
-            arr = inter + (decint * Ore2Double(framartino + ":00"))
+            arr = inter + (decint * Ore2Double(frazione + ":00"))
         Else
-            arr = inter + ((Math.Floor(decint) + 1) * Ore2Double(framartino + ":00"))
+            arr = inter + ((Math.Floor(decint) + 1) * Ore2Double(frazione + ":00"))
         End If
         ' This truncates to four decimals, dropping float noise from the step arithmetic.
         resto = Math.Floor(arr * 10000)

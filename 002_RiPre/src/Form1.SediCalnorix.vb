@@ -402,13 +402,13 @@ Partial Public Class Form1
 
                 gstr = "Select sede from TimbraturaPersonalizzataSedeCalnorix"
 
-                Dim qualaquale As New DataSet
-                qualaquale = GestioneDB.Seleziona(gstr, PercorsoDatabase, "")
+                Dim dsSediPersonalizzate As New DataSet
+                dsSediPersonalizzate = GestioneDB.Seleziona(gstr, PercorsoDatabase, "")
                 ' Starts with ";" so every name in the list is enclosed by separators.
                 Dim scelta22 As String = ";"
                 Dim myInt2 As Integer = 0
-                For myInt2 = 0 To qualaquale.Tables(0).Rows.Count - 1
-                    scelta22 = scelta22 & qualaquale.Tables(0).Rows(myInt2).Item(0).ToString & ";"
+                For myInt2 = 0 To dsSediPersonalizzate.Tables(0).Rows.Count - 1
+                    scelta22 = scelta22 & dsSediPersonalizzate.Tables(0).Rows(myInt2).Item(0).ToString & ";"
                 Next
 
                 Dim ds11 As New DataSet

@@ -313,7 +313,7 @@ Partial Public Class Form1
                                         ' end time is counted.
                                         If Ore2Double(CDate(myDataRow(6))) > Ore2Double(CDate(myDataRow(7))) Then
                                             straordinarioos = Ore2Double(CDate(myDataRow(7)))
-                                            GoTo pipp
+                                            GoTo registraFascia
                                         End If
 
                                     End If
@@ -327,14 +327,14 @@ Partial Public Class Form1
                                             org2 = Ore2Double(CDate(myDataRow(6)))
                                             org3 = org - org2
                                             straordinarioos = org3
-                                            GoTo pipp
+                                            GoTo registraFascia
                                         End If
 
 
                                     End If
 
                                     straordinarioos = CalcolaOre(myDataRow, myDataRow_o, straordinarioML, 0)
-pipp:
+registraFascia:
                                     If straordinarioos > straordinario Then straordinarioos = straordinario
                                     If Not straordinarioos = 0 Then
                                         For indice = 0 To 31
@@ -414,17 +414,17 @@ pipp:
 
                                     straordinarioos = CalcolaOre(myDataRow, myDataRow_o, 0, myDataRow(12))
                                     If straordinarioos = 0 Then
-                                        GoTo pippo
+                                        GoTo prossimaFascia
                                     End If
                                     ' Only hours above the column 6 threshold count, capped at
                                     ' what CalcolaOre gave. With 3 hours and a threshold of 2, at
                                     ' most 1 goes here. With no threshold, or one not exceeded,
                                     ' nothing goes here.
                                     If Not myDataRow_o(6) = "" AndAlso straordinarioML > CDbl(myDataRow_o(6)) Then
-                                        Dim pippo2 As Double
-                                        pippo2 = straordinarioML - CDbl(myDataRow_o(6))
-                                        If straordinarioos > pippo2 Then
-                                            straordinarioos = pippo2
+                                        Dim oreOltreSoglia As Double
+                                        oreOltreSoglia = straordinarioML - CDbl(myDataRow_o(6))
+                                        If straordinarioos > oreOltreSoglia Then
+                                            straordinarioos = oreOltreSoglia
                                         End If
                                     Else
                                         straordinarioos = 0
@@ -433,9 +433,9 @@ pipp:
                                 ElseIf Not myDataRow_o(6) = "" AndAlso straordinarioML > CDbl(myDataRow_o(6)) Then
                                     ' With no column 7 value, every hour above the column 6
                                     ' threshold goes to this band.
-                                    Dim pippo2 As Double
-                                    pippo2 = straordinarioML - CDbl(myDataRow_o(6))
-                                    straordinarioos = pippo2
+                                    Dim oreOltreSoglia As Double
+                                    oreOltreSoglia = straordinarioML - CDbl(myDataRow_o(6))
+                                    straordinarioos = oreOltreSoglia
                                 ElseIf Not myDataRow_o(5) = "" AndAlso straordinarioML <= CDbl(myDataRow_o(5)) Then
                                     ' Column 5 is an upper bound: if all remaining hours fit under
                                     ' it, they all go to this band.
@@ -462,7 +462,7 @@ pipp:
                                     straordinarioML = straordinarioML - straordinarioos
                                 End If
                             End If
-pippo:
+prossimaFascia:
                         Next
                     End If
 

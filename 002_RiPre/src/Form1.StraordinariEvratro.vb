@@ -77,13 +77,13 @@ Partial Public Class Form1
         Dim y2 As Short
         Dim sqltrans As SQLiteTransaction
 
-        For Each dtrexel1 As DataRow In dts.Tables(0).Rows
-            TotaleOreRiconosciute = dtrexel1.Item(4)
-            OreConsolidare = dtrexel1.Item(12)
-            OreDaEstrarreComprendendoContrario = dtrexel1.Item(14)
+        For Each rigaCartellino As DataRow In dts.Tables(0).Rows
+            TotaleOreRiconosciute = rigaCartellino.Item(4)
+            OreConsolidare = rigaCartellino.Item(12)
+            OreDaEstrarreComprendendoContrario = rigaCartellino.Item(14)
             DescrizioneContratto = ""
-            If Not Convert.IsDBNull(dtrexel1.Item(13)) Then
-                If CStr(dtrexel1.Item(13)) = "RipComp" Then
+            If Not Convert.IsDBNull(rigaCartellino.Item(13)) Then
+                If CStr(rigaCartellino.Item(13)) = "RipComp" Then
                     DescrizioneContratto = "RipComp"
                 End If
             End If
@@ -95,29 +95,29 @@ Partial Public Class Form1
 
             'Consolidamento
             If Not OreConsolidare = 0 Then
-                For Each dtrexel As DataRow In dtsstraord.Tables(0).Rows
+                For Each rigaFascia As DataRow In dtsstraord.Tables(0).Rows
                     Ore = 0
-                    If dtrexel.Item(3) = "straordinarie" Then
+                    If rigaFascia.Item(3) = "straordinarie" Then
                         Continue For
                     End If
                     ' Only bands with a time window take part in consolidation.
-                    If dtrexel.Item(7) = "" Then
+                    If rigaFascia.Item(7) = "" Then
                         Continue For
                     End If
                     ' Alvitro, or a day without overtime, computes band hours without taking
                     ' overtime into account.
                     If Opzione = "Alvitro" Or OreDaEstrarreComprendendoContrario = 0 Then
-                        Ore = CalcolaOre3(dtrexel1, dtrexel, 0, 0)
+                        Ore = CalcolaOre3(rigaCartellino, rigaFascia, 0, 0)
                     Else
-                        Ore = CalcolaOre(dtrexel1, dtrexel, OreDaEstrarreComprendendoContrario, 0)
+                        Ore = CalcolaOre(rigaCartellino, rigaFascia, OreDaEstrarreComprendendoContrario, 0)
                     End If
                     ' For Evratro, hours are booked only on Saturdays, Sundays and holidays. On
                     ' other days nothing is stored and the remainder is not reduced.
                     If Opzione = "Evratro" Then
-                        If dtrexel1(5).ToString.ToLower = "do" Or dtrexel1(15).tolower = "festivo" Or dtrexel1(5).ToString.ToLower = "sa" Then
-                            If dtrexel1(5).ToString.ToLower = "sa" And dtrexel1(15).tolower <> "festivo" Then
-                                Dim OraIniziale As Double = Ore2Double(dtrexel1(6))
-                                Dim OraFinale As Double = Ore2Double(dtrexel1(7))
+                        If rigaCartellino(5).ToString.ToLower = "do" Or rigaCartellino(15).tolower = "festivo" Or rigaCartellino(5).ToString.ToLower = "sa" Then
+                            If rigaCartellino(5).ToString.ToLower = "sa" And rigaCartellino(15).tolower <> "festivo" Then
+                                Dim OraIniziale As Double = Ore2Double(rigaCartellino(6))
+                                Dim OraFinale As Double = Ore2Double(rigaCartellino(7))
                                 ' Saturday shift crossing midnight (start later than end): only
                                 ' the part after midnight is booked. For 22:00–06:00 that is the
                                 ' 06:00 value.
@@ -125,35 +125,35 @@ Partial Public Class Form1
                                     Ore = OraFinale
                                     ' Jumps past the CalcolaOre call so the overnight value is
                                     ' kept.
-                                    GoTo ultimofilm
+                                    GoTo registraOre
                                 End If
                             End If
                             ' Sunday shift crossing midnight: only the part from the start up to
                             ' 23:59 is booked.
-                            If dtrexel1(5).ToString.ToLower = "do" Then
-                                Dim OraIniziale As Double = Ore2Double(dtrexel1(6))
-                                Dim OraFinale As Double = Ore2Double(dtrexel1(7))
+                            If rigaCartellino(5).ToString.ToLower = "do" Then
+                                Dim OraIniziale As Double = Ore2Double(rigaCartellino(6))
+                                Dim OraFinale As Double = Ore2Double(rigaCartellino(7))
                                 If OraIniziale > OraFinale Then
                                     Dim OraFine As Double = Ore2Double("23:59")
                                     Ore = OraFine - OraIniziale
-                                    GoTo ultimofilm
+                                    GoTo registraOre
                                 End If
                             End If
-                            Ore = CalcolaOre(dtrexel1, dtrexel, OreDaEstrarreComprendendoContrario, 0)
-ultimofilm:
+                            Ore = CalcolaOre(rigaCartellino, rigaFascia, OreDaEstrarreComprendendoContrario, 0)
+registraOre:
                             If Ore > OreConsolidare Then Ore = OreConsolidare
                             If Not Ore = 0 Then
                                 'riga del dtr
                                 y = 0
                                 Do
                                     If matrice(y, 0) = vbNullString Then
-                                        matrice(y, 0) = dtrexel.Item(1)
-                                        matrice(y, 1) = dtrexel.Item(2)
+                                        matrice(y, 0) = rigaFascia.Item(1)
+                                        matrice(y, 1) = rigaFascia.Item(2)
                                         matrice(y, 2) = Ore
                                         matrice(y, 3) = TotaleOreRiconosciute
                                         Exit Do
                                     Else
-                                        If matrice(y, 0) = dtrexel.Item(1) Then
+                                        If matrice(y, 0) = rigaFascia.Item(1) Then
                                             matrice(y, 2) = matrice(y, 2) + Ore
                                             Exit Do
                                         End If
@@ -171,13 +171,13 @@ ultimofilm:
                             y = 0
                             Do
                                 If matrice(y, 0) = vbNullString Then
-                                    matrice(y, 0) = dtrexel.Item(1)
-                                    matrice(y, 1) = dtrexel.Item(2)
+                                    matrice(y, 0) = rigaFascia.Item(1)
+                                    matrice(y, 1) = rigaFascia.Item(2)
                                     matrice(y, 2) = Ore
                                     matrice(y, 3) = TotaleOreRiconosciute
                                     Exit Do
                                 Else
-                                    If matrice(y, 0) = dtrexel.Item(1) Then
+                                    If matrice(y, 0) = rigaFascia.Item(1) Then
                                         matrice(y, 2) = matrice(y, 2) + Ore
                                         Exit Do
                                     End If
@@ -212,23 +212,23 @@ ultimofilm:
                         y = y + 1
                     Loop While y <= 31
                 Else
-                    For Each dtrexel2 As DataRow In dtsstraordstraord.Tables(0).Rows
+                    For Each rigaStraordinaria As DataRow In dtsstraordstraord.Tables(0).Rows
                         Ore = 0
-                        Dim Descrizione As String = dtrexel2.Item(1).ToString
-                        If dtrexel2.Item(3) = "ordinarie" Then
+                        Dim Descrizione As String = rigaStraordinaria.Item(1).ToString
+                        If rigaStraordinaria.Item(3) = "ordinarie" Then
                             Continue For
                         End If
                         ' Workday bands are used only when there are ordinary hours to
                         ' consolidate, except for MelvoNix. Holiday bands are used only when there
                         ' are none.
-                        If dtrexel2.Item(4) = "lavorativo" And dtrexel1(12) = 0 And Not Opzione = "MelvoNix" Then
+                        If rigaStraordinaria.Item(4) = "lavorativo" And rigaCartellino(12) = 0 And Not Opzione = "MelvoNix" Then
                             Continue For
                         End If
-                        If dtrexel2.Item(4) = "festivo" And dtrexel1(12) <> 0 Then
+                        If rigaStraordinaria.Item(4) = "festivo" And rigaCartellino(12) <> 0 Then
                             Continue For
                         Else
                             ' MelvoNix never uses holiday bands on Saturday.
-                            If dtrexel1(5) = "Sa" And Opzione = "MelvoNix" And dtrexel2.Item(4) = "festivo" Then
+                            If rigaCartellino(5) = "Sa" And Opzione = "MelvoNix" And rigaStraordinaria.Item(4) = "festivo" Then
                                 Continue For
                             End If
                         End If
@@ -236,37 +236,37 @@ ultimofilm:
                         ' overtime above the Item(6) threshold. With 5 overtime hours, a threshold
                         ' of 2 and a window yielding 4, the cap is 3, so 3 hours are booked. An
                         ' empty or unreached threshold gives 0.
-                        If dtrexel2.Item(7) <> "" Then 'c'è una fascia oraria
+                        If rigaStraordinaria.Item(7) <> "" Then 'c'è una fascia oraria
                             'Calcola Ore
-                            Ore = CalcolaOre(dtrexel1, dtrexel2, 0, dtrexel1(12))
+                            Ore = CalcolaOre(rigaCartellino, rigaStraordinaria, 0, rigaCartellino(12))
                             If Ore = 0 Then
                                 Continue For
                             End If
-                            If dtrexel2.Item(6) <> "" AndAlso OreDaEstrarreComprendendoContrario > CDbl(dtrexel2.Item(6)) Then
-                                vanno = OreDaEstrarreComprendendoContrario - CDbl(dtrexel2.Item(6))
+                            If rigaStraordinaria.Item(6) <> "" AndAlso OreDaEstrarreComprendendoContrario > CDbl(rigaStraordinaria.Item(6)) Then
+                                vanno = OreDaEstrarreComprendendoContrario - CDbl(rigaStraordinaria.Item(6))
                                 If Ore > vanno Then
                                     Ore = vanno
                                 End If
                             Else
                                 Ore = 0
                             End If
-                        ElseIf dtrexel2.Item(6) <> "" AndAlso OreDaEstrarreComprendendoContrario > CDbl(dtrexel2.Item(6)) Then
-                            vanno = OreDaEstrarreComprendendoContrario - CDbl(dtrexel2.Item(6))
+                        ElseIf rigaStraordinaria.Item(6) <> "" AndAlso OreDaEstrarreComprendendoContrario > CDbl(rigaStraordinaria.Item(6)) Then
+                            vanno = OreDaEstrarreComprendendoContrario - CDbl(rigaStraordinaria.Item(6))
                             Ore = vanno
-                        ElseIf dtrexel2.Item(5) <> "" AndAlso OreDaEstrarreComprendendoContrario <= CDbl(dtrexel2.Item(5)) Then
+                        ElseIf rigaStraordinaria.Item(5) <> "" AndAlso OreDaEstrarreComprendendoContrario <= CDbl(rigaStraordinaria.Item(5)) Then
                             Ore = OreDaEstrarreComprendendoContrario
                         End If
                         If Not Ore = 0 Then
                             y = 0
                             Do
                                 If matrice(y, 0) = vbNullString Then
-                                    matrice(y, 0) = dtrexel2.Item(1)
-                                    matrice(y, 1) = dtrexel2.Item(2)
+                                    matrice(y, 0) = rigaStraordinaria.Item(1)
+                                    matrice(y, 1) = rigaStraordinaria.Item(2)
                                     matrice(y, 2) = Ore
                                     matrice(y, 3) = TotaleOreRiconosciute
                                     Exit Do
                                 Else
-                                    If matrice(y, 0) = dtrexel2.Item(1) Then
+                                    If matrice(y, 0) = rigaStraordinaria.Item(1) Then
                                         matrice(y, 2) = matrice(y, 2) + Ore
                                         Exit Do
                                     End If

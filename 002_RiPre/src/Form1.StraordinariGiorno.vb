@@ -62,10 +62,10 @@ Partial Public Class Form1
         ' prima prendiamo le ore del cartellino
         Dim scn As New SQLite.SQLiteConnection("Providername=System.Data.SQLite;Data Source=" & conStr)
         Dim objDataAdapter As New SQLite.SQLiteDataAdapter(strSQL, scn)
-        Dim felGrid As New DataSet()
+        Dim dsCartellino As New DataSet()
         scn.Open()
         Try
-            objDataAdapter.Fill(felGrid, "Cartellino")
+            objDataAdapter.Fill(dsCartellino, "Cartellino")
         Finally
             scn.Close()
         End Try
@@ -108,7 +108,7 @@ Partial Public Class Form1
         Dim raterip As Integer
         Dim cicloi As Int16
         'ora facciamo il ciclo x popolare la matrice
-        For Each foundRow1 As DataRow In felGrid.Tables(0).Rows
+        For Each foundRow1 As DataRow In dsCartellino.Tables(0).Rows
             ' attenzione : adesso carichiamo i valori nuovi
             raterip = foundRow1.Item(4)
             orelavoratetaglio = foundRow1.Item(12)

@@ -266,11 +266,11 @@ Partial Public Class Form1
                     GestioneDB.Aggiorna(stringa, PercorsoDatabase, "")
                     If tot < 0 Then 'quindi avrà l'eccedenza 
                         'qui faro le ore + delle 28 per cento
-                        Dim hoelaq As Double
-                        hoelaq = tot * -1
+                        Dim oreEccedenza As Double
+                        oreEccedenza = tot * -1
 
                         Dim sql3 As String
-                        sql3 = "Insert into DettaglioStraordinari (Coddip, CognomeNome, Anno, Mese, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','Maggiorazione 28%','28','" & hoelaq.ToString.Replace(",", ".") & "')"
+                        sql3 = "Insert into DettaglioStraordinari (Coddip, CognomeNome, Anno, Mese, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','Maggiorazione 28%','28','" & oreEccedenza.ToString.Replace(",", ".") & "')"
                         GestioneDB.Aggiorna(sql3, PercorsoDatabase, "")
 
                         'qui gesticso i 2
@@ -281,7 +281,7 @@ Partial Public Class Form1
                         Dim arraye() As String
                         arraye = dataeccolo.ToString().Split("/")
                         Dim rev As String
-                        rev = "Insert Into DettaglioStraordinari2 (Coddip, CognomeNome, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','" & arraye(0).ToString & "','Maggiorazione 28%','28','" & hoelaq.ToString.Replace(",", ".") & "')"
+                        rev = "Insert Into DettaglioStraordinari2 (Coddip, CognomeNome, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','" & arraye(0).ToString & "','Maggiorazione 28%','28','" & oreEccedenza.ToString.Replace(",", ".") & "')"
                         GestioneDB.Aggiorna(rev, PercorsoDatabase, "")
                     End If
 
@@ -294,11 +294,11 @@ Partial Public Class Form1
                     GestioneDB.Aggiorna(stringa2, PercorsoDatabase, "")
                     If tot < 0 Then 'quindi avrà l'eccedenza 
                         'qui faro le ore + delle 25 per cento
-                        Dim hoela As Double
-                        hoela = tot * -1
+                        Dim oreEccedenza As Double
+                        oreEccedenza = tot * -1
 
                         Dim sql3 As String
-                        sql3 = "Insert into DettaglioStraordinari (Coddip, CognomeNome, Anno, Mese, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','Straordinari 25%','25%','" & hoela.ToString.Replace(",", ".") & "')"
+                        sql3 = "Insert into DettaglioStraordinari (Coddip, CognomeNome, Anno, Mese, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','Straordinari 25%','25%','" & oreEccedenza.ToString.Replace(",", ".") & "')"
                         GestioneDB.Aggiorna(sql3, PercorsoDatabase, "")
 
                         'qui gesticso i 2
@@ -309,7 +309,7 @@ Partial Public Class Form1
                         Dim arraye() As String
                         arraye = dataeccolo.ToString().Split("/")
                         Dim rev As String
-                        rev = "Insert Into DettaglioStraordinari2 (Coddip, CognomeNome, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','" & arraye(0).ToString & "','Straordinari 25%','25%','" & hoela.ToString.Replace(",", ".") & "')"
+                        rev = "Insert Into DettaglioStraordinari2 (Coddip, CognomeNome, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) Values ('" & ds.Tables(0).Rows(i).Item(0).ToString & "','" & ds.Tables(0).Rows(i).Item(1).ToString.Replace("'", "''") & " " & ds.Tables(0).Rows(i).Item(2).ToString.Replace("'", "''") & "','" & ComboBox2.Text & "','" & ComboBox3.Text & "','" & arraye(0).ToString & "','Straordinari 25%','25%','" & oreEccedenza.ToString.Replace(",", ".") & "')"
                         GestioneDB.Aggiorna(rev, PercorsoDatabase, "")
 
                         'QUI DEVO SOTTRARRE LE ORE ORDINARIE
@@ -320,13 +320,13 @@ Partial Public Class Form1
                         Dim a As Integer
                         For a = 0 To ds9.Tables(0).Rows.Count - 1
                             If ds9.Tables(0).Rows(a).Item(4).ToString = "ordinarie" Then
-                                Dim Hmario As Double
-                                Hmario = ds9.Tables(0).Rows(a).Item(5)
-                                Hmario = Hmario - hoela
-                                rev = "Update Riepiloghi Set Ore = " & Hmario.ToString.Replace(",", ".") & " Where Id = " & ds9.Tables(0).Rows(a).Item(0)
+                                Dim oreOrdinarieRestanti As Double
+                                oreOrdinarieRestanti = ds9.Tables(0).Rows(a).Item(5)
+                                oreOrdinarieRestanti = oreOrdinarieRestanti - oreEccedenza
+                                rev = "Update Riepiloghi Set Ore = " & oreOrdinarieRestanti.ToString.Replace(",", ".") & " Where Id = " & ds9.Tables(0).Rows(a).Item(0)
                                 GestioneDB.Aggiorna(rev, PercorsoDatabase, "")
                             ElseIf ds9.Tables(0).Rows(a).Item(4).ToString = "straordinarie" Then
-                                rev = "Update Riepiloghi Set Ore = " & hoela.ToString.Replace(",", ".") & " Where Id = " & ds9.Tables(0).Rows(a).Item(0)
+                                rev = "Update Riepiloghi Set Ore = " & oreEccedenza.ToString.Replace(",", ".") & " Where Id = " & ds9.Tables(0).Rows(a).Item(0)
                                 GestioneDB.Aggiorna(rev, PercorsoDatabase, "")
                             End If
                         Next

@@ -39,26 +39,26 @@ Partial Public Class Form1
         Try
 
             Dim cercaut As String = "Select * from dipendenti where id = @p0 order by id asc"
-            Dim dutd As New DataSet
-            dutd = SelezionaParametriPosizionali(cercaut, If(codiceutente, ""))
+            Dim dsDipendente As New DataSet
+            dsDipendente = SelezionaParametriPosizionali(cercaut, If(codiceutente, ""))
 
             ' Columns 54 and 55 of the first row decide whether the employee is processed at all.
             ' If the id matches no row, Rows(0) throws and the outer Catch ends the run silently.
-            If dutd.Tables(0).Rows(0)(54) = 0 And dutd.Tables(0).Rows(0)(55) = 0 Then
+            If dsDipendente.Tables(0).Rows(0)(54) = 0 And dsDipendente.Tables(0).Rows(0)(55) = 0 Then
 
             Else
                 Using conn As New SQLite.SQLiteConnection("Providername=System.Data.SQLite;Data Source=" + PercorsoDatabase)
 
-                For rr As Integer = 0 To dutd.Tables(0).Rows.Count - 1
+                For rr As Integer = 0 To dsDipendente.Tables(0).Rows.Count - 1
 
-                    Dim cod As String = dutd.Tables(0).Rows(rr)(0).ToString
-                    Dim cognomenome As String = dutd.Tables(0).Rows(rr)(1).ToString + " " + dutd.Tables(0).Rows(rr)(2).ToString
+                    Dim cod As String = dsDipendente.Tables(0).Rows(rr)(0).ToString
+                    Dim cognomenome As String = dsDipendente.Tables(0).Rows(rr)(1).ToString + " " + dsDipendente.Tables(0).Rows(rr)(2).ToString
 
 
-                    Dim strascost As String = dutd.Tables(0).Rows(rr)(52).ToString
+                    Dim straordinarioFisso As String = dsDipendente.Tables(0).Rows(rr)(52).ToString
                     ' Column 52 is the fixed overtime amount; employees with an empty or zero
                     ' amount get nothing written.
-                    If strascost = "" Or strascost = "0" Then Continue For
+                    If straordinarioFisso = "" Or straordinarioFisso = "0" Then Continue For
                     Dim cerca As String = "Select * from cartellino where anno = @p0 and mese = @p1 and coddip = @p2"
 
                     Dim dtff As New DataSet
@@ -97,7 +97,7 @@ Partial Public Class Form1
                                 sql = ""
                                 ' Fixed overtime always takes the amount from column 52; travel
                                 ' counts 1 for each worked day.
-                                numm = InserisciDettaglio(conn, cod, cognomenome, anno, mese, dtff.Tables(0).Rows(cc)(4).ToString, "Straordinario Fisso", CDbl(strascost))
+                                numm = InserisciDettaglio(conn, cod, cognomenome, anno, mese, dtff.Tables(0).Rows(cc)(4).ToString, "Straordinario Fisso", CDbl(straordinarioFisso))
                                 numm = InserisciDettaglio(conn, cod, cognomenome, anno, mese, dtff.Tables(0).Rows(cc)(4).ToString, "Trasferta", "1")
                             End If
                             ' An overnight row needs a worked day and the marker
@@ -110,7 +110,7 @@ Partial Public Class Form1
                         Else
                             If dtff.Tables(0).Rows(cc)(12).ToString <> 0 Then
                                 sql = ""
-                                numm = InserisciDettaglio(conn, cod, cognomenome, anno, mese, dtff.Tables(0).Rows(cc)(4).ToString, "Straordinario Fisso", CDbl(strascost))
+                                numm = InserisciDettaglio(conn, cod, cognomenome, anno, mese, dtff.Tables(0).Rows(cc)(4).ToString, "Straordinario Fisso", CDbl(straordinarioFisso))
                                 numm = InserisciDettaglio(conn, cod, cognomenome, anno, mese, dtff.Tables(0).Rows(cc)(4).ToString, "Trasferta", "1")
                             End If
 

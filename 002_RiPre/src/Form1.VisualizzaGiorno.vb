@@ -352,9 +352,9 @@ Partial Public Class Form1
                         DataGridView11.Columns(3).Visible = False
                         DataGridView11.Columns(4).Visible = False
                     Else
-                        Dim sedeeniente As String = "Select sede from TimbraturaPersonalizzataSedeCalnorix WHERE sede = '" & ComboBox10.Text.Replace("'", "''") & "'"
+                        Dim sqlSede As String = "Select sede from TimbraturaPersonalizzataSedeCalnorix WHERE sede = '" & ComboBox10.Text.Replace("'", "''") & "'"
                         Dim ds88 As New DataSet
-                        ds88 = GestioneDB.Seleziona(sedeeniente, PercorsoDatabase, "")
+                        ds88 = GestioneDB.Seleziona(sqlSede, PercorsoDatabase, "")
 
                         ' totalizzatore
                         qry3 = "Select * from SediMensiliGiornaliere where anno = '" & ComboBox2.Text.Replace("'", "''") & "' and mese = '" & ComboBox3.Text.Replace("'", "''") & "' and giorno = '" & ComboBox6.Text.Replace("'", "''") & "' and sede = '" & ComboBox10.Text.Replace("'", "''") & "' order by nominativo asc"

@@ -142,8 +142,8 @@ Public Class Form2
         Try
             ' Assigning to Int16 also rejects numbers above 32767 by overflow, which lands in the
             ' Catch.
-            Dim kq1 As Int16 = CInt(TB1.Text)
-            If kq1 > 60 Then
+            Dim frazione As Int16 = CInt(TB1.Text)
+            If frazione > 60 Then
                 contr = False
             End If
 

@@ -478,7 +478,6 @@ Partial Public Class Form28
 
                 Dim LCdaero As Boolean = False
 
-                Dim aeromobile As String = ""
                 If DataGridView1.SelectedRows(j).Cells(8).Value.ToString <> "" Then
                     ' LC sets channel 01 and marks the employee, so each day's hours are later
                     ' moved into an LC entry.

@@ -118,17 +118,17 @@ Partial Public Class Form8
             Dim select_query As String = "SELECT Descrizione FROM OrariMensili order by Descrizione"
             ott = GestioneDB.Seleziona(select_query, Form1.PercorsoDatabase, "")
             Dim i As Int16
-            Dim vecchiobecco As String = ""
+            Dim descrizionePrecedente As String = ""
 
 
             For i = 0 To (ott.Tables(0).Rows.Count() - 1)
                 ' Duplicates are skipped by comparing each value with the previous one. This
                 ' depends on the query ordering by Descrizione, which keeps equal values next to
                 ' each other.
-                If ott.Tables(0).Rows(i).Item(0) <> vecchiobecco Then
-                    vecchiobecco = ott.Tables(0).Rows(i).Item(0)
+                If ott.Tables(0).Rows(i).Item(0) <> descrizionePrecedente Then
+                    descrizionePrecedente = ott.Tables(0).Rows(i).Item(0)
 
-                    ComboBox4.Items.Add(vecchiobecco)
+                    ComboBox4.Items.Add(descrizionePrecedente)
                 End If
             Next
         Catch ex As Exception
