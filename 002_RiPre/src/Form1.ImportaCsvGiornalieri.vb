@@ -245,11 +245,6 @@ Partial Public Class Form1
             For Each row1 As DataRow In datasetmen.Tables(0).Rows
                 ' The schedule row is the one whose column 0 equals employee column 8.
                 If row1(0) = datasetMenu.Tables(0).Rows(h)(8) Then
-                    For k = 0 To 6
-                        giCongrui(k) = False
-                        comp(k) = False
-                        complFest(k) = 0
-                    Next
 
                     If IsDate(row1(3).ToString) And IsDate(row1(4).ToString) Then
                         ' Daily hours are the sum of two spans: (col 4 − col 3) + (col 2 − col 1).

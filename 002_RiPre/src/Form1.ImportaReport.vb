@@ -291,11 +291,6 @@ Partial Public Class Form1
                     ' employee's Try shows where it failed.
                     TipoOrario = "1"
                     If dsOrari.Tables(0).Rows(ciclo).Item(0) = ds.Tables(0).Rows(index).Item(8) Then    'trovato il tipo di orario
-                        For indice As Integer = 0 To 6
-                            orariFest(indice) = False
-                            orariStraord(indice) = False
-                            hFest(indice) = 0
-                        Next
                         TipoOrario = "2"
                         If IsDate(dsOrari.Tables(0).Rows(ciclo).Item(3).ToString) And IsDate(dsOrari.Tables(0).Rows(ciclo).Item(4).ToString) Then
                             ' Two-shift schedule: (item 4 - item 3) + (item 2 - item 1), e.g.
