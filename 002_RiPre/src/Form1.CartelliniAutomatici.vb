@@ -328,7 +328,7 @@ Partial Public Class Form1
             ' An employee is kept only if the date in column 6 is on or before the last day of the
             ' month and the date in column 7 is on or after the first. The date strings are built
             ' day first, so CDate must read them as day/month/year under the current culture.
-            If CDate(dspers.Tables(0).Rows(i).Item(6)) > CDate(UltimoGiorno(mes, ann) & "/" & mes & "/" & ann) Or CDate(dspers.Tables(0).Rows(i).Item(7)) < CDate("01/" & mes & "/" & ann) Then
+            If CDate(dspers.Tables(0).Rows(i).Item(6)) > CDate(UltimoGiorno(mes, ann) & "/" & mes & "/" & ann) OrElse CDate(dspers.Tables(0).Rows(i).Item(7)) < CDate("01/" & mes & "/" & ann) Then
 
             Else
                 num += 1
@@ -340,7 +340,7 @@ Partial Public Class Form1
         Dim datiPers(num - 1, 1) As String
         num = 0
         For i = 0 To dspers.Tables(0).Rows.Count - 1
-            If CDate(dspers.Tables(0).Rows(i).Item(6)) > CDate(UltimoGiorno(mes, ann) & "/" & mes & "/" & ann) Or CDate(dspers.Tables(0).Rows(i).Item(7)) < CDate("01/" & mes & "/" & ann) Then
+            If CDate(dspers.Tables(0).Rows(i).Item(6)) > CDate(UltimoGiorno(mes, ann) & "/" & mes & "/" & ann) OrElse CDate(dspers.Tables(0).Rows(i).Item(7)) < CDate("01/" & mes & "/" & ann) Then
 
             Else
 

@@ -81,14 +81,16 @@ Partial Public Class Form1
         Do
             ricevutoStr = st.ReadLine
             Dim vett() As String = ricevutoStr.Split(chSep)
+            ' A blank line, or one with no date field, is skipped.
+            If vett.Length < 3 Then GoTo 24
             Dim vett2() As String = vett(2).Split("/")      'formato data
-            Anno = vett2(2)
-            Mese = vett2(1)
             ' Year and month are compared as text with the combo boxes, so "03" and "3" do not
-            ' match.
-            If Anno <> ComboBox2.Text Or Mese <> ComboBox3.Text Then    'se il report non è del mese prescelto va nella riga successiva
+            ' match. They are kept only from the rows of the chosen month.
+            If vett2(2) <> ComboBox2.Text Or vett2(1) <> ComboBox3.Text Then    'se il report non è del mese prescelto va nella riga successiva
                 GoTo 24
             End If
+            Anno = vett2(2)
+            Mese = vett2(1)
             gg = vett2(0)
             ' Rows whose badge code is not exactly 6 characters are skipped.
             If vett(0).Length <> 6 Then
@@ -102,7 +104,7 @@ Partial Public Class Form1
                 matricolaOLD = vett(0)
             End If
             Timbrate(gg - 1, conttot, 0) = vett(0)
-            For qq As Short = 3 To 8
+            For qq As Short = 3 To Math.Min(8, vett.Length - 1)
                 ' Times like "8:30:00" have 7 characters; the leading zero makes Substring(0,
                 ' 5) yield "08:30" for every time.
                 If vett(qq).Length = 7 Then
@@ -223,9 +225,9 @@ Partial Public Class Form1
         Dim check As Integer = ds.Tables(0).Rows.Count - 1
         For index As Integer = 0 To check
             Try
-                ' Or evaluates both dates; if either does not convert, the exception is
-                ' swallowed and the employee is processed anyway.
-                If CDate(ds.Tables(0).Rows(index).Item(6)) > data2 Or CDate(ds.Tables(0).Rows(index).Item(7)) < dataFin Then
+                ' The dismissal date is read only when the hiring date is not after the month; a
+                ' date that does not convert is swallowed and the employee processed anyway.
+                If CDate(ds.Tables(0).Rows(index).Item(6)) > data2 OrElse CDate(ds.Tables(0).Rows(index).Item(7)) < dataFin Then
                     GoTo 19
                 End If
             Catch ex As Exception

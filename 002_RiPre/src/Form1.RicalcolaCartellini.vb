@@ -30,7 +30,7 @@ Partial Public Class Form1
             ' Skip anyone whose column 6 date falls after the month's last day or whose column 7
             ' date falls before its first day. CDate parses these day/month/year strings with the
             ' current culture, so the check assumes a day-first format.
-            If CDate(ds3.Tables(0).Rows(i).Item(6)) > CDate(UltimoGiorno(CInt(mese), CInt(anno)) & "/" & mese & "/" & anno) Or CDate(ds3.Tables(0).Rows(i).Item(7)) < CDate("01" & "/" & mese & "/" & anno) Then Continue For
+            If CDate(ds3.Tables(0).Rows(i).Item(6)) > CDate(UltimoGiorno(CInt(mese), CInt(anno)) & "/" & mese & "/" & anno) OrElse CDate(ds3.Tables(0).Rows(i).Item(7)) < CDate("01" & "/" & mese & "/" & anno) Then Continue For
             Form10.TextBox17.Text = ds3.Tables(0).Rows(i).Item(0).ToString
             Form10.TextBox13.Text = ds3.Tables(0).Rows(i).Item(1).ToString
             Form10.TextBox12.Text = ds3.Tables(0).Rows(i).Item(2).ToString

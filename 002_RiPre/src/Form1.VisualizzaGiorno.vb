@@ -58,8 +58,9 @@ Partial Public Class Form1
                         Form79.ProgressBar1.Value = contat2
                         ' The day/month/year string is parsed with the current culture.
                         ' Employees are skipped when Item(6) is after the day or Item(7) is
-                        ' before it. A null date in either column throws.
-                        If CDate(dsASS.Tables(0).Rows(contat2).Item(6)) > CDate(ComboBox6.Text & "/" & ComboBox3.Text & "/" & ComboBox2.Text) Or CDate(dsASS.Tables(0).Rows(contat2).Item(7)) < CDate(ComboBox6.Text & "/" & ComboBox3.Text & "/" & ComboBox2.Text) Then
+                        ' before it. A null date in Item(6) throws, and in Item(7) when Item(6)
+                        ' does not already skip the employee.
+                        If CDate(dsASS.Tables(0).Rows(contat2).Item(6)) > CDate(ComboBox6.Text & "/" & ComboBox3.Text & "/" & ComboBox2.Text) OrElse CDate(dsASS.Tables(0).Rows(contat2).Item(7)) < CDate(ComboBox6.Text & "/" & ComboBox3.Text & "/" & ComboBox2.Text) Then
                             Continue For
                         End If
                         dsCart2 = GestioneDB.Seleziona("SELECT * FROM [Cartellino] WHERE ANNO = " & CInt(ComboBox2.Text) & " AND Mese = " & CInt(ComboBox3.Text) & " AND Giorno = " & CInt(ComboBox6.Text) & " AND CodDip = " & dsASS.Tables(0).Rows(contat2).Item(0), PercorsoDatabase, "")
