@@ -286,12 +286,12 @@ nomensile:
             If OreSettimanali = True Then
                 Dim tot1 As Double
                 tot1 = CDbl(TextBox8.Text) + CDbl(TextBox9.Text)
-                If OreSettimanali >= ripSott1 Then
+                If OreSettimanaligg >= ripSott1 Then
                     TextBox8.Text = tot1.ToString
                     TextBox9.Text = "0"
                 Else
                     Dim maggministr As Double
-                    maggministr = ripSott1 - OreSettimanali
+                    maggministr = ripSott1 - OreSettimanaligg
                     If maggministr < tot1 Then
                         TextBox8.Text = tot1 - maggministr
                         TextBox9.Text = maggministr
@@ -309,9 +309,8 @@ nomensile:
 
         End If
 
-        ' Only a change in the first entry time triggers the restore, so that both weekly times
-        ' are restored together.
-        If entrata1gg <> entrata1Mem And entrata1Mem <> "" Then
+        ' A change in either entry time restores both weekly times together.
+        If (entrata1gg <> entrata1Mem Or entrata2gg <> entrata2Mem) And entrata1Mem <> "" Then
 
             entrata1gg = entrata1Mem
             entrata2gg = entrata2Mem
@@ -343,8 +342,10 @@ nomensile:
             i += 1
         Loop Until i = 7
         OreSettimanali = False
+        OreSettimanaligg = 0
         If IsDBNull(Ds.Tables(0).Rows(0).Item(12)) = False Then
-            OreSettimanali = Not (CDbl(Ds.Tables(0).Rows(0).Item(12)) = 0)
+            OreSettimanaligg = CDbl(Ds.Tables(0).Rows(0).Item(12))
+            OreSettimanali = Not (OreSettimanaligg = 0)
         End If
         If IsDate(Ds.Tables(0).Rows(0).Item(3).ToString) = True And IsDate(Ds.Tables(0).Rows(0).Item(4).ToString) = True Then
             ' Shift 2 plus shift 1, e.g. 14:00-18:00 plus 08:00-12:00 gives 8.

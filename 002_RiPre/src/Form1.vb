@@ -69,6 +69,7 @@ Partial Public Class Form1
     Private entrata2gg As String
     Private uscita1gg As String
     Private OreUGMPgg As Double
+    Private OreSettimanaligg As Double
 
 
     Friend commessappogfacch As String
