@@ -225,12 +225,13 @@ Partial Public Class Form1
         ' A fraction of 1 keeps the exact total; any other fraction rounds it with arrotondaDif.
         If FrazioneOraria <> 1 Then orafine = arrotondaDif(orafine)
 
-12:     If orafine <> 0 And orafine > 1 And System.IO.File.Exists(Application.StartupPath & "\toglipausa.txt") Then MinutiDaTogliere = "15"
+        Dim minutiGiorno As Short = MinutiDaTogliere
+12:     If orafine <> 0 And orafine > 1 And System.IO.File.Exists(Application.StartupPath & "\toglipausa.txt") Then minutiGiorno = "15"
         ' When toglipausa.txt sits beside the executable and the day exceeds one hour, the line
-        ' above sets the shared MinutiDaTogliere field to 15, so later calls keep deducting it.
+        ' above deducts 15 minutes from this day only; MinutiDaTogliere stays as it was.
         ' Dividing by 60 turns minutes into hours: 15 removes 0.25. A day with no worked time
         ' stays at zero.
-        If orafine <> 0 Then orafine = orafine - (MinutiDaTogliere / 60)
+        If orafine <> 0 Then orafine = orafine - (minutiGiorno / 60)
 
         ' Floating subtraction can leave totals such as 7.9999999; the small nudge lifts them
         ' before the comparison with the daily hours.
