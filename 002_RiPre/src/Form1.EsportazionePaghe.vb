@@ -63,6 +63,7 @@ Partial Public Class Form1
                     ' changes. The ORDER BY in the query must stay.
                     If codice <> dt.Tables(0).Rows(righea).Item(1).ToString Then
                         Straordinarie = ""
+                        maggiorazioni = ""
                         codice = dt.Tables(0).Rows(righea).Item(1).ToString
                         ' Column order matters: Straordinarie receives the Maggiorazioni column
                         ' and maggiorazioni receives the straordinari column.
@@ -71,9 +72,10 @@ Partial Public Class Form1
                         Try
                             Matricola = dtc.Tables(0).Rows(0).Item(0)
                         Catch ex As Exception
-                            ' With no Dipendenti row, only this timesheet row is skipped. codice
-                            ' has already changed, so the next rows with the same code do not
-                            ' query again.
+                            ' With no Dipendenti row this timesheet row is skipped. codice is
+                            ' cleared, so the next rows with the same code query again and are
+                            ' skipped too.
+                            codice = ""
                             GoTo fine
                         End Try
                         Try
@@ -181,7 +183,8 @@ Partial Public Class Form1
                         If arr.IndexOf(".") <> -1 Or arr.IndexOf(",") <> -1 Then
                             arr = arr.Replace(".", "")
                             arr = arr.Replace(",", "")
-                            If arr.Length = 3 Then
+                            ' Two decimals: the whole part's digits plus two.
+                            If arr.Length = Int(Round(dec, 2)).ToString.Length + 2 Then
                                 arr = arr & "0"
                             Else
                                 arr = arr & "00"
@@ -192,7 +195,7 @@ Partial Public Class Form1
                         End If
                         ' For 10 hours or more the prefix has one zero less, so the field stays
                         ' nine characters. Examples: 7.5 gives "00000" & "7500", 12.5 gives "0000"
-                        ' & "1250" & "0", and 12 gives "0000" & "12000".
+                        ' & "12500", 10.25 gives "0000" & "10250", and 12 gives "0000" & "12000".
                         If dec >= 10 Then
                             line = codiceAzienda & Matricola & giorno & Datina & "    0000" & arr
                             If arr.Length = 4 Then
