@@ -453,6 +453,18 @@ Partial Public Class Form28
                                     nameAssenza = "0" & nameAssenza
                                 Next
                                 nameAssenza += "00"
+                            Else
+                                Dim columnExArr() As String = nameAssenza.Split(".")
+
+                                For rowlar = columnExArr(0).Length To 7
+                                    columnExArr(0) = "0" & columnExArr(0)
+                                Next
+                                For rowlar = columnExArr(1).Length To 1
+                                    columnExArr(1) = columnExArr(1) & "0"
+
+                                Next
+
+                                nameAssenza = columnExArr(0) & columnExArr(1)
                             End If
                             resetExport += columnEx & codiceAssenza & tmp & columnPart & columnPart2 & ColumnExStr & nameAssenza & "0000" & columnEx2 & columnEx3
                             resetExport += vbCrLf

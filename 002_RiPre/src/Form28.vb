@@ -410,12 +410,12 @@ Partial Public Class Form28
 
             MsgBox("Dati esportati correttamente")
 
-            ' Reached only when nothing threw. Any error jumps to the empty outer Catch, so the
-            ' user sees no message and the form stays open.
+            ' Reached only when nothing threw. Any error jumps to the outer Catch, which shows it
+            ' and leaves the form open.
             Me.Close()
 
         Catch ex As Exception
-
+            MsgBox("Esportazione non riuscita:" & ex.Message)
         End Try
 
     End Sub
@@ -793,12 +793,12 @@ Partial Public Class Form28
 
             MsgBox("Dati esportati correttamente")
 
-            ' Reached only when nothing threw. Otherwise the empty outer Catch hides the error and
-            ' the form stays open.
+            ' Reached only when nothing threw. Otherwise the outer Catch shows the error and the
+            ' form stays open.
             Me.Close()
 
         Catch ex As Exception
-
+            MsgBox("Esportazione non riuscita:" & ex.Message)
         End Try
     End Sub
 
