@@ -23,7 +23,7 @@ Public Class Form70
         Dim sql As String = "Select Distinct loc1, loc2, loc3 from cartellino group by loc1 "
         Dim dsSede As DataSet
         dsSede = GestioneDB.Seleziona(sql, Form1.PercorsoDatabase, "")
-        Dim csede As String
+        Dim csede As String = ""
         Dim dt As New DataSet
         dt.DataSetName = "Elenco"
         dt.Tables.Add("Elenco")

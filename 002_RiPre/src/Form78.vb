@@ -133,9 +133,9 @@ Public Class Form78
             valore = ";"
             Form79.Show()
             Form79.TopMost = True
-            ' With no records Maximum would be -1, which ProgressBar rejects by throwing. The
-            ' outer Catch then closes Form79, and the grid keeps its old contents.
-            Form79.ProgressBar1.Maximum = x.Tables(0).Rows.Count - 1
+            ' With no records Maximum stays 0, as ProgressBar rejects -1 by throwing, and the
+            ' grid is emptied instead of keeping the previous period's rows.
+            Form79.ProgressBar1.Maximum = Math.Max(x.Tables(0).Rows.Count - 1, 0)
             For i = 0 To x.Tables(0).Rows.Count - 1
                 Form79.ProgressBar1.Value = i
 

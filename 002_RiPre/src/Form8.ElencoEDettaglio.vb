@@ -197,10 +197,9 @@ Partial Public Class Form8
                         comm.ExecuteNonQuery()
                     End Using
                 End Using
-                ' This statement has no WHERE, so it clears Livello on every row and runs once per
-                ' loop pass. The remaining rows are unaffected because their Livello values were
-                ' already read into DS.
-                up = "Update Dipendenti set Livello = null "
+                ' Livello is cleared only on the rows already converted, so if a later pass
+                ' fails, the rows still to convert keep their Livello for the next load.
+                up = "Update Dipendenti set Livello = null where LivelloAlfa is not null"
                 GestioneDB.Aggiorna(up, Form1.PercorsoDatabase, "")
             Next
         Catch ex As Exception

@@ -35,7 +35,7 @@ Public Class Form95
             caricacategorie()
             pulisci()
         Catch ex As Exception
-
+            MsgBox("errore " & ex.Message)
         End Try
     End Sub
 
@@ -52,7 +52,7 @@ Public Class Form95
             pulisci()
             caricacategorie()
         Catch ex As Exception
-
+            MsgBox("errore " & ex.Message)
         End Try
     End Sub
 
