@@ -68,10 +68,12 @@ Partial Public Class Form1
                     ' The connection is opened for each employee and closed after the commit, so
                     ' Open and Close must stay paired inside the loop.
                     conn.Open()
+                    Dim tr5 As SQLite.SQLiteTransaction
+                    tr5 = conn.BeginTransaction
                     ' Clearing this month's three allowance kinds first lets a rerun replace them
                     ' instead of duplicating them; other descriptions are left alone. The delete
-                    ' runs before the transaction begins, so it stays even if the inserts are
-                    ' never committed.
+                    ' runs inside the transaction, so if the inserts are never committed the
+                    ' month's rows stay as they were.
                     Using del As New SQLite.SQLiteCommand("delete from dettaglioStraordinari2 where coddip = @cod and cognomenome = @nome and anno = @anno and mese = @mese and (Descrizione = 'Trasferta' or Descrizione = 'Straordinario Fisso'or Descrizione = 'Pernottamento')", conn)
                         del.Parameters.AddWithValue("@cod", cod)
                         del.Parameters.AddWithValue("@nome", cognomenome)
@@ -80,10 +82,8 @@ Partial Public Class Form1
                         del.ExecuteNonQuery()
                     End Using
 
-                    Dim tr5 As SQLite.SQLiteTransaction
                     Dim sql As String = ""
                     Dim numm As Integer
-                    tr5 = conn.BeginTransaction
 
                     For cc As Integer = 0 To dtff.Tables(0).Rows.Count - 1
 
