@@ -92,9 +92,9 @@ Partial Public Class Form1
                 If bhit(1, 0) <> 0 Then
                     bhit(1, 1) = bhit(1, 1) - extr
                     If bhit(1, 1) <= bhit(1, 0) Then
+                        extr = bhit(1, 0) - bhit(1, 1)
                         bhit(1, 0) = 0
                         bhit(1, 1) = 0
-                        extr = extr - (bhit(1, 1) - bhit(1, 0))
                     Else
                         extr = 0
                     End If
@@ -102,10 +102,10 @@ Partial Public Class Form1
 
             End If
             If extr <> 0 Then
-                bhit(1, 1) = bhit(1, 1) - extr
-                If bhit(1, 1) <= bhit(1, 0) Then
-                    bhit(1, 0) = 0
-                    bhit(1, 1) = 0
+                bhit(0, 1) = bhit(0, 1) - extr
+                If bhit(0, 1) <= bhit(0, 0) Then
+                    bhit(0, 0) = 0
+                    bhit(0, 1) = 0
                 End If
             End If
             ' The scheduled start and end come in dotted form. Appending ".00" and swapping dots
@@ -287,9 +287,9 @@ Partial Public Class Form1
                 If bhit(2, 0) <> 0 Then
                     bhit(2, 1) = bhit(2, 1) - extr
                     If bhit(2, 1) <= bhit(2, 0) Then
+                        extr = bhit(2, 0) - bhit(2, 1)
                         bhit(2, 0) = 0
                         bhit(2, 1) = 0
-                        extr = extr - (bhit(2, 1) - bhit(2, 0))
                     Else
                         extr = 0
                     End If
@@ -299,9 +299,9 @@ Partial Public Class Form1
                 If bhit(1, 0) <> 0 Then
                     bhit(1, 1) = bhit(1, 1) - extr
                     If bhit(1, 1) <= bhit(1, 0) Then
+                        extr = bhit(1, 0) - bhit(1, 1)
                         bhit(1, 0) = 0
                         bhit(1, 1) = 0
-                        extr = extr - (bhit(1, 1) - bhit(1, 0))
                     Else
                         extr = 0
                     End If
@@ -309,10 +309,10 @@ Partial Public Class Form1
 
             End If
             If extr <> 0 Then
-                bhit(1, 1) = bhit(1, 1) - extr
-                If bhit(1, 1) <= bhit(1, 0) Then
-                    bhit(1, 0) = 0
-                    bhit(1, 1) = 0
+                bhit(0, 1) = bhit(0, 1) - extr
+                If bhit(0, 1) <= bhit(0, 0) Then
+                    bhit(0, 0) = 0
+                    bhit(0, 1) = 0
                 End If
             End If
             bhit1 = Ore2Double((row2(7).ToString() + ".00").Replace(".", ":"))
@@ -660,9 +660,9 @@ Partial Public Class Form1
                 If bhit(1, 0) <> 0 Then
                     bhit(1, 1) = bhit(1, 1) - extr
                     If bhit(1, 1) <= bhit(1, 0) Then
+                        extr = bhit(1, 0) - bhit(1, 1)
                         bhit(1, 0) = 0
                         bhit(1, 1) = 0
-                        extr = extr - (bhit(1, 1) - bhit(1, 0))
                     Else
                         extr = 0
                     End If
@@ -670,10 +670,10 @@ Partial Public Class Form1
 
             End If
             If extr <> 0 Then
-                bhit(1, 1) = bhit(1, 1) - extr
-                If bhit(1, 1) <= bhit(1, 0) Then
-                    bhit(1, 0) = 0
-                    bhit(1, 1) = 0
+                bhit(0, 1) = bhit(0, 1) - extr
+                If bhit(0, 1) <= bhit(0, 0) Then
+                    bhit(0, 0) = 0
+                    bhit(0, 1) = 0
                 End If
             End If
             bhit1 = Ore2Double(row1(14))

@@ -307,9 +307,9 @@ Partial Public Class Form1
                 If oreLavor(2, 0) <> 0 Then
                     oreLavor(2, 1) = oreLavor(2, 1) - extr
                     If oreLavor(2, 1) <= oreLavor(2, 0) Then
+                        extr = oreLavor(2, 0) - oreLavor(2, 1)
                         oreLavor(2, 0) = 0
                         oreLavor(2, 1) = 0
-                        extr = extr - (oreLavor(2, 1) - oreLavor(2, 0))
                     Else
                         extr = 0
                     End If
@@ -321,9 +321,9 @@ Partial Public Class Form1
                 If oreLavor(1, 0) <> 0 Then
                     oreLavor(1, 1) = oreLavor(1, 1) - extr
                     If oreLavor(1, 1) <= oreLavor(1, 0) Then
+                        extr = oreLavor(1, 0) - oreLavor(1, 1)
                         oreLavor(1, 0) = 0
                         oreLavor(1, 1) = 0
-                        extr = extr - (oreLavor(1, 1) - oreLavor(1, 0))
                     Else
                         extr = 0
                     End If
@@ -331,10 +331,10 @@ Partial Public Class Form1
             End If
             If extr <> 0 Then
                 'elimino notturno
-                oreLavor(1, 1) = oreLavor(1, 1) - extr
-                If oreLavor(1, 1) <= oreLavor(1, 0) Then
-                    oreLavor(1, 0) = 0
-                    oreLavor(1, 1) = 0
+                oreLavor(0, 1) = oreLavor(0, 1) - extr
+                If oreLavor(0, 1) <= oreLavor(0, 0) Then
+                    oreLavor(0, 0) = 0
+                    oreLavor(0, 1) = 0
                 End If
             End If
 
@@ -454,9 +454,9 @@ Partial Public Class Form1
                 If oreLavor(1, 0) <> 0 Then
                     oreLavor(1, 1) = oreLavor(1, 1) - extr
                     If oreLavor(1, 1) <= oreLavor(1, 0) Then
+                        extr = oreLavor(1, 0) - oreLavor(1, 1)
                         oreLavor(1, 0) = 0
                         oreLavor(1, 1) = 0
-                        extr = extr - (oreLavor(1, 1) - oreLavor(1, 0))
                     Else
                         extr = 0
                     End If
@@ -464,10 +464,10 @@ Partial Public Class Form1
             End If
             If extr <> 0 Then
                 'elimino notturno
-                oreLavor(1, 1) = oreLavor(1, 1) - extr
-                If oreLavor(1, 1) <= oreLavor(1, 0) Then
-                    oreLavor(1, 0) = 0
-                    oreLavor(1, 1) = 0
+                oreLavor(0, 1) = oreLavor(0, 1) - extr
+                If oreLavor(0, 1) <= oreLavor(0, 0) Then
+                    oreLavor(0, 0) = 0
+                    oreLavor(0, 1) = 0
                 End If
             End If
 
