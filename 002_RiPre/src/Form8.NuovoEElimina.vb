@@ -145,13 +145,13 @@ Partial Public Class Form8
         End Try
 
         ' In this mode the code is the highest codrilvir plus one, with no padding, and it
-        ' replaces the code built above.
+        ' replaces the code built above; with no codrilvir yet the code above stays.
         If Form1.Opzione = "clientedemo" Then
             'dobbiamo prendere questo id da un altro posto
             Dim s As String = "SELECT codrilvir FROM Dipendenti Order by codrilvir desc"
             Dim MyDataSet2 As DataSet
             MyDataSet2 = GestioneDB.Seleziona(s, Form1.PercorsoDatabase, "")
-            id = CInt(MyDataSet2.Tables(0).Rows(0).Item(0)) + 1
+            If MyDataSet2.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(MyDataSet2.Tables(0).Rows(0).Item(0)) Then id = CInt(MyDataSet2.Tables(0).Rows(0).Item(0)) + 1
         End If
 
 
