@@ -161,7 +161,8 @@ Public Class CartellinoTest
     ''' <summary>
     ''' An ordinary band counts the day's hours in its span less the overtime, which is taken from
     ''' the end of the day: with 08-12, 13-17 and 18-20 the 2 overtime hours are the third pair, and
-    ''' the band 06-22 keeps the 8 ordinary hours.
+    ''' the band 06-22 keeps the 8 ordinary hours; with one pair 08-18 they come off its end, and the
+    ''' band 16-22 gets nothing.
     ''' </summary>
     <Fact>
     Public Sub LaFasciaOrdinariaPerdeLoStraordinarioDallUltimaCoppia()
@@ -173,6 +174,18 @@ Public Class CartellinoTest
                 Timbra(cartellino, 5, "08:00", "12:00", "13:00", "17:00", "18:00", "20:00")
                 cartellino.Button3.PerformClick()
                 Assert.Equal({"Diurno", "8"}, amb.Righe("SELECT Descrizione, TotaleOre FROM DettaglioStraordinari WHERE CodDip = 1")(0).ItemArray.Select(Function(v) v.ToString).ToArray())
+            Finally
+                Chiudi()
+            End Try
+        End Using
+        Using amb As New Ambiente()
+            Try
+                Dim cartellino = Apri(amb)
+                amb.Esegui("INSERT INTO Straordinari (Qualifica, Descrizione, Maggiorazione, TipoOre, TipoGiorno, OreMassime, OreSoglia, Inizio, Fine) " _
+                           & "VALUES ('Impiegato', 'Serale', 10, 'ordinarie', 'lavorativo', '', '', '16', '22')")
+                Timbra(cartellino, 6, "08:00", "18:00")
+                cartellino.Button3.PerformClick()
+                Assert.Equal(0, amb.Righe("SELECT * FROM DettaglioStraordinari WHERE CodDip = 1").Count)
             Finally
                 Chiudi()
             End Try

@@ -92,6 +92,32 @@ Public Class EsportazionePagheTest
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Opzionale 1 with stete.txt writes 80126p.dat, one line a day: Rossi's ordinary plus
+    ''' overtime (straordinari SI), Bianchi's ordinary only, and nothing for a code with no employee.
+    ''' </summary>
+    <Fact>
+    Public Sub Opzionale1Scrive80126pConLeOreDiOgniLavoratore()
+        Dim stete = Path.Combine(Application.StartupPath, "stete.txt")
+        Using amb As New Ambiente()
+            Try
+                Dim f1 = Principale(amb, "")
+                amb.Esegui("UPDATE Dipendenti SET Straordinari = 'SI' WHERE ID = 1")
+                Giorno(amb, 1, 5, "8", "2.25", "", "0")
+                Giorno(amb, 2, 5, "8", "2", "", "0")
+                Giorno(amb, 9, 5, "8", "0", "", "0")
+                Giorno(amb, 9, 6, "8", "0", "", "0")
+                File.WriteAllText(stete, "")
+                amb.Scegli(amb.Cartella)
+                f1.Opzionale1ToolStripMenuItem.PerformClick()
+                Assert.Contains("Operazione terminata", amb.Messaggi)
+                Assert.Equal({"801260100123050126    000010250", "801260100045050126    000008000"}, File.ReadAllLines(Path.Combine(amb.Cartella, "80126p.dat")))
+            Finally
+                File.Delete(stete)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SkillScriveRilpreConLaDittaFissaEIlFestivo()
         Using amb As New Ambiente()
@@ -103,6 +129,10 @@ Public Class EsportazionePagheTest
 
             Dim atteso = Testata("1543", "05", "123", "Rossi", "Mario") & Blocco("0800") & Blocco("0000", "  FS0800") & Riempimento(2)
             Assert.Equal(atteso, File.ReadAllText(uscita))
+            ' A day with no absence hours stored stops the export, and the user is told.
+            Giorno(amb, 1, 3, "8", "0", "", "NULL")
+            Apri(uscita, "", 1).Button1.PerformClick()
+            Assert.Contains(amb.Messaggi, Function(m) m.StartsWith("Esportazione non riuscita:"))
         End Using
     End Sub
 
@@ -116,6 +146,8 @@ Public Class EsportazionePagheTest
                            "INSERT INTO Assenze (ID, Descrizione, CodiceEsportazione) SELECT 'Fe', 'Ferie', 'FE' WHERE NOT EXISTS (SELECT 1 FROM Assenze WHERE Descrizione = 'Ferie');" &
                            "INSERT INTO DettaglioStraordinari2 (CodDip, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) VALUES (1, 2026, 1, 5, 'STRAORDINARIO DIURNO 30%', 'Z30', 2.5);" &
                            "INSERT INTO DettaglioStraordinari2 (CodDip, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) VALUES (1, 2026, 1, 5, 'Trasferta', 'TRAS', 1);" &
+                           "INSERT INTO DettaglioStraordinari2 (CodDip, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) VALUES (1, 2026, 1, 5, 'TrasfertaEstero', 'TR10', 1);" &
+                           "UPDATE Dipendenti SET MinTrasferte = 38.5, TrasfertaEstero = 'TR10' WHERE ID = 1;" &
                            "INSERT INTO DettaglioStraordinari2 (CodDip, Anno, Mese, Giorno, Descrizione, Maggiorazione, TotaleOre) VALUES (1, 2026, 1, 5, 'Pernottamento', 'PERN', 1)")
                 Giorno(amb, 1, 1, "8", "0", "", "0")       ' giovedì
                 Giorno(amb, 1, 2, "0", "0", "Ferie", "8")  ' venerdì
@@ -133,7 +165,8 @@ Public Class EsportazionePagheTest
                     dip & "XRIP 04/01/2026H" & z & z & z & "0000G  ",
                     dip & "ORD  05/01/2026H" & z & "0000000800" & z & "0800G  ",
                     dip & "Z30  05/01/2026H" & z & "0000000250" & z & "0000G  ",
-                    dip & "TRAS 05/01/2026I" & z & z & "0000003000" & "0000G  ",
+                    dip & "TRAS 05/01/2026I" & z & z & "0000003850" & "0000G  ",
+                    dip & "TR10 05/01/2026I" & z & z & "0000003850" & "0000G  ",
                     dip & "PERNT05/01/2026I" & z & z & "0000002550" & "0000G  "}
                 Assert.Equal(String.Join(vbCrLf, righe) & vbCrLf, File.ReadAllText(valdetia))
                 Assert.All(righe, Sub(r) Assert.Equal(righe(0).Length, r.Length))

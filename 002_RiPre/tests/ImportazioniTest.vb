@@ -41,10 +41,15 @@ Public Class ImportazioniTest
     Public Sub IlReportDelRilevatoreRiempieICartellini()
         Using amb As New Ambiente()
             Dim principale = Apri(amb)
+            ' Hired after March, with no dismissal date: not in March's timecards.
+            amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Assunzione, Dimissione, CodiceOrario, Azienda, CodRilVir) VALUES (2, 'Bianchi', 'Anna', '2024-04-15', NULL, 1, '01234567890', '000002')")
             Dim report = Path.Combine(amb.Cartella, "Report.csv")
+            ' A line with only the first pair, an April line last and a blank line at the end.
             File.WriteAllLines(report, {"Badge;Nome;Data;E1;U1;E2;U2;E3;U3",
                                         "000001;Rossi Mario;04/03/2024;08:00:00;12:00:00;14:00:00;18:00:00;;",
-                                        "000001;Rossi Mario;05/03/2024;08:00:00;12:00:00;14:00:00;17:00:00;;"})
+                                        "000001;Rossi Mario;05/03/2024;08:00:00;12:00:00;14:00:00;17:00:00;;",
+                                        "000001;Rossi Mario;06/03/2024;08:00:00;12:00:00",
+                                        "000001;Rossi Mario;01/04/2024;08:00:00;12:00:00;;;;", ""})
             amb.Scegli(report)
             principale.Button1.PerformClick()
             Dim righe = Giorni(amb)
@@ -53,6 +58,8 @@ Public Class ImportazioniTest
             Assert.Equal("18:00", righe(3)("uscita2"))
             Assert.Equal(8.0, righe(3)("Ordinarie"))
             Assert.Equal(7.0, righe(4)("Ordinarie"))
+            Assert.Equal(4.0, righe(5)("Ordinarie"))
+            Assert.Equal(0, amb.Righe("SELECT * FROM Cartellino WHERE Mese = 4 OR CodDip = 2").Count)
             ' The 7-hour day and the working days without punches don't add up.
             Assert.StartsWith("1, 5, 6, ", amb.Righe("SELECT GiorniNonCongrui FROM Incongruenze WHERE CodDip = 1")(0)(0).ToString)
             Assert.Contains("Database Aggiornato!", amb.Messaggi)

@@ -83,6 +83,21 @@ Public Class LavoratoriTest
         End Using
     End Sub
 
+    ' Under the clientedemo option the clock code is the highest one plus one; the first one is
+    ' 100001, as without the option.
+    <Fact>
+    Public Sub NuovoInClientedemoNumeraICodiciDalPiuAlto()
+        Using amb As New Ambiente()
+            amb.Principale().Opzione = "clientedemo"
+            Dim f = Apri(amb)
+            Assert.Equal("100001", f.TextBox7.Text)
+            Aggiungi(f, "Bianchi", "Mario")
+            amb.Esegui("UPDATE Dipendenti SET CodRilVir = '100040'")
+            f.Button1.PerformClick()
+            Assert.Equal("100041", f.TextBox7.Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ModificaESalvaAggiornaIlLavoratoreScelto()
         Using amb As New Ambiente()
@@ -296,6 +311,22 @@ Public Class LavoratoriTest
             Assert.Equal("3A", amb.Righe("SELECT Descrizione FROM LivelliAlfanumerici")(0)(0))
             RiPre.My.MyProject.Forms.Form96 = Nothing
             Assert.Equal({"3A"}, Apri(amb).ComboBox2.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
+        End Using
+    End Sub
+
+    ' Opening the window turns the old numeric levels into LivelloAlfa ("55" becomes "5S"); a row
+    ' whose turn fails keeps its Livello and is turned at the next opening.
+    <Fact>
+    Public Sub ILivelliNumericiPassanoALivelloAlfaAncheDopoUnErrore()
+        Using amb As New Ambiente()
+            amb.Principale()
+            amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Livello, Azienda) VALUES (1, 'Rossi', 'Mario', 55, '" & Piva & "'), (2, 'Verdi', 'Luca', 4, '" & Piva & "');" &
+                       "CREATE TRIGGER blocca BEFORE UPDATE OF LivelloAlfa ON Dipendenti WHEN NEW.ID = 2 BEGIN SELECT RAISE(ABORT, 'bloccato'); END")
+            Dim f = Apri(amb)
+            amb.Esegui("DROP TRIGGER blocca")
+            f.passalivelli()
+            Dim righe = amb.Righe("SELECT LivelloAlfa FROM Dipendenti ORDER BY ID")
+            Assert.Equal({"5S", "4"}, {righe(0)(0), righe(1)(0)})
         End Using
     End Sub
 

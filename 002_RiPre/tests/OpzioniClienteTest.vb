@@ -254,6 +254,27 @@ Public Class OpzioniClienteTest
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Under valtato with toglipausa.txt a quarter hour comes off each day of more than an hour,
+    ''' and a half-hour day after a long one keeps its half hour.
+    ''' </summary>
+    <Fact>
+    Public Sub ValtatoTogliePausaSoloAiGiorniDiPiuDiUnOra()
+        Dim togliPausa = Path.Combine(Application.StartupPath, "toglipausa.txt")
+        Using amb As New Ambiente()
+            Try
+                Dim principale = Avvia(amb, "valtato")
+                File.WriteAllText(togliPausa, "")
+                Dim corto = principale.Ricalcola("08:00", "08:30", "", "", "", "", 8, "1", "", 0, 0)
+                Dim lungo = principale.Ricalcola("08:00", "17:00", "", "", "", "", 8, "1", "", 0, 0)
+                Assert.Equal({8.75, CDbl(corto(0))}, {CDbl(lungo(0)) + CDbl(lungo(1)), CDbl(principale.Ricalcola("08:00", "08:30", "", "", "", "", 8, "1", "", 0, 0)(0))})
+            Finally
+                File.Delete(togliPausa)
+                Chiudi()
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub PrinenexTabellaOrariDeiCartellini()
         Using amb As New Ambiente()
@@ -287,6 +308,13 @@ Public Class OpzioniClienteTest
                 Assert.Equal({"Rossi Mario", "4", "Straordinario 25%"}, Enumerable.Range(0, 3).Select(Function(c) g.Rows(0).Cells(c).Value.ToString).ToArray())
                 Assert.Equal(2.0, CDbl(g.Rows(0).Cells(4).Value))
                 RiPre.My.MyProject.Forms.Form94 = Nothing
+                ' Fixed overtime and travel: a rerun that stops on a Saturday with no overtime
+                ' stored leaves the month's rows as they were.
+                amb.Esegui("UPDATE Dipendenti SET StaordinarioFisso = 10, MaggTrasferte = 1, MinTrasferte = 1 WHERE ID = 1")
+                principale.AggiornaStraordinari(1, "Rossi Mario", 3, 2024, "Operaio")
+                amb.Esegui("INSERT INTO Cartellino (CodDip, Anno, Mese, Giorno, GiornoSet, Ordinarie, Straordinarie) VALUES (1, 2024, 3, 2, 'Sa', 0, NULL)")
+                principale.straordinarirenberix("2024", "03", "1")
+                Assert.Equal(1L, amb.Righe("SELECT COUNT(*) FROM DettaglioStraordinari2 WHERE Descrizione = 'Straordinario Fisso'")(0)(0))
             Finally
                 Chiudi()
             End Try

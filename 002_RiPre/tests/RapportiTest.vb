@@ -64,12 +64,17 @@ Public Class RapportiTest
     Public Sub Form70DaUnaRigaPerLavoratoreConLeOreDiOgniSede()
         Using amb As New Ambiente()
             Principale(amb)
+            Dim f = RiPre.My.MyProject.Forms.Form70
+            f.Show()
+            ' No timecard has a site yet: no site columns, and the report still runs.
+            Giorno(amb, 2026, 1, 8, "4", "0", "", "")
+            f.Button1.PerformClick()
+            Assert.Equal({"1|Rossi Mario|2026|01"}, Righe(f.DataGridView1))
+            amb.Esegui("DELETE FROM Cartellino")
             Giorno(amb, 2026, 1, 5, "8", "1", "Sede A", "")
             Giorno(amb, 2026, 1, 6, "6", "0", "Sede B", "")
             Giorno(amb, 2026, 1, 7, "2", "0", "Sede A", "")
             Giorno(amb, 2026, 2, 2, "5", "0", "Sede B", "")
-            Dim f = RiPre.My.MyProject.Forms.Form70
-            f.Show()
             f.Button1.PerformClick()
             Assert.Equal({"1|Rossi Mario|2026|01|11|6"}, Righe(f.DataGridView1))
             Assert.Equal("SEDEA", f.DataGridView1.Columns(4).HeaderText)
@@ -122,6 +127,11 @@ Public Class RapportiTest
             f.Button1.PerformClick()
             Assert.Equal("Dati Periodo 05/01/2026 06/01/2026", RiPre.My.MyProject.Forms.SampleForm.TextBox2.Text)
             AlloStampaCome(f.DataGridView7)
+            ' A period with no timecards empties the list.
+            f.MaskedTextBox3.Text = "01/02/2026"
+            f.MaskedTextBox4.Text = "02/02/2026"
+            f.Button11.PerformClick()
+            Assert.Equal(0, f.DataGridView7.Rows.Count)
             RiPre.My.MyProject.Forms.Form78 = Nothing
         End Using
     End Sub
@@ -175,6 +185,11 @@ Public Class RapportiTest
             f.TextBox2.Text = "Corso sicurezza"
             f.Button3.PerformClick()
             Assert.Equal({"2|Corso sicurezza", "1|Visita medica"}, Righe(f.DataGridView1))
+            ' A save the database refuses is shown, not passed over.
+            amb.Esegui("CREATE TRIGGER blocca BEFORE INSERT ON CategorieScadenze BEGIN SELECT RAISE(ABORT, 'bloccato'); END")
+            f.TextBox2.Text = "Formazione"
+            f.Button3.PerformClick()
+            Assert.Contains(amb.Messaggi, Function(m) m.StartsWith("errore "))
             RiPre.My.MyProject.Forms.Form95 = Nothing
         End Using
     End Sub

@@ -101,6 +101,44 @@ Public Class SvisteTest
     End Sub
 
     ''' <summary>
+    ''' The day recalculation on an ordinary April week: a monthly row that moves only the second
+    ''' entry leaves the next day on the weekly times, and a schedule with 40 weekly hours keeps an
+    ''' 8-hour Monday ordinary.
+    ''' </summary>
+    <Fact>
+    Public Sub RicalcoloDelGiornoTieneLOrarioDellaSettimana()
+        Using amb As New Ambiente()
+            Dim principale = Avvia(amb)
+            amb.Esegui("INSERT INTO OrariLavoro (ID, inizio1, fine1, inizio2, fine2, Lu, Ma, Me, Gi, Ve, Sa, Do) VALUES " _
+                & "(1, '30/12/1899 08:00:00', '30/12/1899 12:00:00', '30/12/1899 13:00:00', '30/12/1899 17:00:00', 'x', 'x', 'x', 'x', 'x', 'x', 'x')")
+            principale.ComboBox2.Text = "2024"
+            principale.ComboBox3.Text = "04"
+            Imposta(principale, "codiceOrariogg", "1")
+            principale.cerchiamoilgiorno()
+            Imposta(principale, "codmensilegg", "M")
+            Dim mensile = CType(GetType(RiPre.Form1).GetField("Mensilegg", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(principale), String(,))
+            mensile(1, 0) = "08:00:00"
+            mensile(1, 2) = "14:00:00"
+            mensile(1, 4) = "8"
+            For Each giorno In {"1", "2"}
+                principale.ComboBox6.Text = giorno
+                principale.MaskedTextBox1.Text = "08:00"
+                principale.MaskedTextBox2.Text = "12:00"
+                principale.MaskedTextBox3.Text = If(giorno = "1", "14:00", "13:00")
+                principale.MaskedTextBox4.Text = If(giorno = "1", "18:00", "17:00")
+                principale.Ricalcolagg()
+            Next
+            Assert.Equal({"13:00", "8"}, {principale.MaskedTextBox3.Text, principale.TextBox8.Text})
+            amb.Esegui("UPDATE OrariLavoro SET TotSett = 40")
+            Imposta(principale, "codmensilegg", "")
+            principale.cerchiamoilgiorno()
+            principale.ComboBox6.Text = "1"
+            principale.Ricalcolagg()
+            Assert.Equal({"8", "0"}, {principale.TextBox8.Text, principale.TextBox9.Text})
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A double click on a row of the site hours opens that employee's timecard.
     ''' </summary>
     <Fact>
