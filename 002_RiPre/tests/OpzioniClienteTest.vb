@@ -267,7 +267,9 @@ Public Class OpzioniClienteTest
                 File.WriteAllText(togliPausa, "")
                 Dim corto = principale.Ricalcola("08:00", "08:30", "", "", "", "", 8, "1", "", 0, 0)
                 Dim lungo = principale.Ricalcola("08:00", "17:00", "", "", "", "", 8, "1", "", 0, 0)
-                Assert.Equal({8.75, CDbl(corto(0))}, {CDbl(lungo(0)) + CDbl(lungo(1)), CDbl(principale.Ricalcola("08:00", "08:30", "", "", "", "", 8, "1", "", 0, 0)(0))})
+                Dim cortoDopo = principale.Ricalcola("08:00", "08:30", "", "", "", "", 8, "1", "", 0, 0)
+                Assert.Equal(8.75, CDbl(lungo(0)) + CDbl(lungo(1)))
+                Assert.Equal(CDbl(corto(0)), CDbl(cortoDopo(0)))
             Finally
                 File.Delete(togliPausa)
                 Chiudi()
