@@ -96,6 +96,8 @@ Partial Public Class Form1
             If vett(0).Length <> 6 Then
                 GoTo 24
             End If
+            ' A badge of no employee of the company takes no slot; the row still counts as read.
+            If ds.Tables(0).Select("CodRilVir = '" & vett(0).Replace("'", "''") & "'").Length = 0 Then CFOK = True : GoTo 24
             ' The slot index advances only when the badge code changes, so each employee's
             ' rows must be contiguous in the report; a badge that shows up again after another
             ' one takes a new slot. The array has Rows.Count + 1 slots per day.

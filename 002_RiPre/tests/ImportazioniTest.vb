@@ -44,8 +44,10 @@ Public Class ImportazioniTest
             ' Hired after March, with no dismissal date: not in March's timecards.
             amb.Esegui("INSERT INTO Dipendenti (ID, Cognome, Nome, Assunzione, Dimissione, CodiceOrario, Azienda, CodRilVir) VALUES (2, 'Bianchi', 'Anna', '2024-04-15', NULL, 1, '01234567890', '000002')")
             Dim report = Path.Combine(amb.Cartella, "Report.csv")
-            ' A line with only the first pair, an April line last and a blank line at the end.
+            ' Three badges of no employee here, a line with only the first pair, an April line
+            ' last and a blank line at the end.
             File.WriteAllLines(report, {"Badge;Nome;Data;E1;U1;E2;U2;E3;U3",
+                                        "900001;Verdi;04/03/2024;07:00:00;11:00:00;;;;", "900002;Neri;04/03/2024;07:00:00;11:00:00;;;;", "900003;Gialli;04/03/2024;07:00:00;11:00:00;;;;",
                                         "000001;Rossi Mario;04/03/2024;08:00:00;12:00:00;14:00:00;18:00:00;;",
                                         "000001;Rossi Mario;05/03/2024;08:00:00;12:00:00;14:00:00;17:00:00;;",
                                         "000001;Rossi Mario;06/03/2024;08:00:00;12:00:00",
