@@ -483,7 +483,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' This deletes the selected month's rows from five tables. Totali is filtered by year only, so
     ''' every month's totals for that year are removed. The first exception skips the remaining
-    ''' deletes without a message.
+    ''' deletes and is shown.
     ''' </summary>
     Sub cancellatutto()
         'TUTTO
@@ -510,7 +510,7 @@ Partial Public Class Form1
             GestioneDB.Aggiorna(strsql, PercorsoDatabase, "")
 
         Catch ex As Exception
-
+            MsgBox("Cancellazione non riuscita: " & ex.Message)
         End Try
     End Sub
 

@@ -105,6 +105,11 @@ Public Class FinestraPrincipaleTest
             Assert.Equal("4", amb.Righe("SELECT Mese FROM Riepiloghi")(0)(0).ToString)
             Assert.Equal(1, amb.Righe("SELECT * FROM Riepiloghi").Count)
             Assert.Equal(0, principale.DataGridView3.Rows.Count)
+            ' A delete the database refuses is shown.
+            amb.Esegui("INSERT INTO Presenze (CodDip, Anno, Mese) VALUES (1, 2024, 3)")
+            amb.Esegui("CREATE TRIGGER blocca BEFORE DELETE ON Presenze BEGIN SELECT RAISE(ABORT, 'bloccato'); END")
+            finestra.Button1.PerformClick()
+            Assert.Contains(amb.Messaggi, Function(m) m.StartsWith("Cancellazione non riuscita"))
             finestra.Close()
         End Using
     End Sub
