@@ -162,7 +162,7 @@ Partial Public Class Form1
                 GestioneDB.Aggiorna(sqlOut, PercorsoDatabase, "")
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub

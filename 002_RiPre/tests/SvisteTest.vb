@@ -227,7 +227,8 @@ Public Class SvisteTest
 
     ''' <summary>
     ''' Loading the site hours of the month: a site whose name has a space keeps its hours and
-    ''' shows them under the name the sites list gives.
+    ''' shows them under the name the sites list gives. The month's site details take them, and
+    ''' a failure while rebuilding the details is shown.
     ''' </summary>
     <Fact>
     Public Sub CaricamentoOreSediTieneLeSediConSpaziNelNome()
@@ -245,6 +246,11 @@ Public Class SvisteTest
             Assert.Equal(1, griglia.Rows.Count)
             Assert.Equal("Sede Nord", griglia.Rows(0).Cells("Sede").Value)
             Assert.Equal("8", griglia.Rows(0).Cells("Totale Ore").Value.ToString)
+            Premi(principale.Button25)
+            Assert.Equal("8", amb.Righe("SELECT TotaleOre FROM DettaglioSediMensili WHERE Sede = 'Sede Nord' AND Descrizione = 'Ordinarie'")(0)(0).ToString)
+            amb.Esegui("CREATE TRIGGER blocca BEFORE INSERT ON DettaglioSediMensili BEGIN SELECT RAISE(ABORT, 'bloccato'); END")
+            Premi(principale.Button25)
+            Assert.Contains(amb.Messaggi, Function(m) m.Contains("bloccato"))
         End Using
     End Sub
 
