@@ -30,11 +30,11 @@ Partial Public Class Form8
 
     Private Sub DataGridView1_DoubleClick(sender As System.Object, e As System.EventArgs) Handles DataGridView1.CellDoubleClick
 
+        ' A double-click with no row selected, as on an empty grid, hands on nobody.
+        If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
         ' TextBox6 holds a mode code set by the calling form; it picks which form gets the
         ' selected employee and which grid columns it gets.
         If TextBox6.Text = "1" Then
-            ' SelectedRows.Item(0) throws when no row is selected, and this handler has no Try
-            ' around it.
             Form10.TextBox17.Text = DataGridView1.SelectedRows.Item(0).Cells(0).Value.ToString()
             Form10.TextBox13.Text = DataGridView1.SelectedRows.Item(0).Cells(1).Value.ToString()
             Form10.TextBox12.Text = DataGridView1.SelectedRows.Item(0).Cells(2).Value.ToString()

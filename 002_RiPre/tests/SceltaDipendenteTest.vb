@@ -14,6 +14,10 @@ Public Class SceltaDipendenteTest
                 f63.Button1.PerformClick()
                 Dim lavoratori = RiPre.My.MyProject.Forms.Form8
                 Assert.Equal("6", lavoratori.TextBox6.Text)
+                ' A double-click with no row selected hands on nobody.
+                lavoratori.DataGridView1.ClearSelection()
+                GetType(DataGridView).GetMethod("OnCellDoubleClick", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).Invoke(lavoratori.DataGridView1, {New DataGridViewCellEventArgs(1, 0)})
+                Assert.Equal("", f63.TextBox4.Text)
                 DoppioClic(lavoratori.DataGridView1, RigaDi(lavoratori, "Verdi"))
                 Assert.Equal({"2", "Verdi"}, {f63.TextBox4.Text, f63.TextBox7.Text})
 
